@@ -1,0 +1,209 @@
+Imports Leadtools
+Imports Leadtools.Codecs
+Imports Leadtools.ImageProcessing.Effects
+Imports Leadtools.ImageProcessing.Color
+
+''' <summary>
+''' Wrappers around LEADTOOLS commands. Each one changes the passed image in place.
+''' </summary>
+Public Class ClassLeadTool
+    Private com As New Leadtools.RasterCommentMetadataCollection
+
+    Property comments() As Leadtools.RasterCommentMetadataCollection
+        Get
+            Return com
+        End Get
+        Set(ByVal Value As Leadtools.RasterCommentMetadataCollection)
+            com = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' stärke is scaled by 20, so stärke 5 gives a sharpness of 100. Kontrast, Helligkeit and
+    ''' farbintensität use the same factor.
+    ''' </summary>
+    Public Function Schärfe(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer)
+        Dim cmd As New Leadtools.ImageProcessing.Effects.SharpenCommand()
+
+        cmd.Sharpness = stärke * 20
+
+        cmd.Run(image)
+    End Function
+
+    Public Function Schärfe(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer, ByVal rec As Rectangle)
+        Dim cmd As New Leadtools.ImageProcessing.Effects.SharpenCommand()
+
+        ' Set replaces any region already on the image, so the command only touches the pixels
+        ' inside rec.
+        image.AddRectangleToRegion(RasterRegionXForm.Default, rec, RasterRegionCombineMode.Set)
+        cmd.Sharpness = stärke * 20
+
+        cmd.Run(image)
+    End Function
+
+    Public Function Kontrast(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer)
+        Dim cmd As New Leadtools.ImageProcessing.Color.ChangeContrastCommand()
+
+        cmd.Contrast = stärke * 20
+
+        cmd.Run(image)
+    End Function
+
+    Public Function Kontrast(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer, ByVal rec As Rectangle)
+
+        image.AddRectangleToRegion(RasterRegionXForm.Default, rec, RasterRegionCombineMode.Set)
+        Dim cmd As New Leadtools.ImageProcessing.Color.ChangeContrastCommand()
+
+        cmd.Contrast = stärke * 20
+
+        cmd.Run(image)
+    End Function
+
+    Public Function Helligkeit(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer)
+        Dim cmd As New Leadtools.ImageProcessing.Color.ChangeIntensityCommand()
+
+        cmd.Brightness = stärke * 20
+
+        cmd.Run(image)
+    End Function
+
+    Public Function Helligkeit(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer, ByVal rec As Rectangle)
+        image.AddRectangleToRegion(RasterRegionXForm.Default, rec, RasterRegionCombineMode.Set)
+        Dim cmd As New Leadtools.ImageProcessing.Color.ChangeIntensityCommand()
+
+        cmd.Brightness = stärke * 20
+
+        cmd.Run(image)
+    End Function
+
+    Public Function farbintensität(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer)
+        Dim cmd As New Leadtools.ImageProcessing.Color.ChangeSaturationCommand()
+        cmd.Change = stärke * 20
+        cmd.Run(image)
+    End Function
+
+    Public Function farbintensität(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer, ByVal rec As Rectangle)
+        image.AddRectangleToRegion(RasterRegionXForm.Default, rec, RasterRegionCombineMode.Set)
+        Dim cmd As New Leadtools.ImageProcessing.Color.ChangeSaturationCommand()
+        cmd.Change = stärke * 20
+        cmd.Run(image)
+    End Function
+
+    Public Function drehen(ByVal image As Leadtools.IRasterImage, ByVal winkel As Integer)
+        Dim cmd As New Leadtools.ImageProcessing.RotateCommand()
+        ' Angle is in hundredths of a degree, so winkel counts tenths of a degree. For example,
+        ' winkel 900 rotates by 90 degrees.
+        cmd.Angle = winkel * 10
+        cmd.FillColor = New Leadtools.RasterColor(255, 255, 255)
+        ' Resize grows the canvas to hold the rotated corners, and the new area is filled white.
+        cmd.Flags = ImageProcessing.RotateCommandFlags.Resize
+        cmd.Run(image)
+    End Function
+
+    Public Function spiegeln(ByVal image As Leadtools.IRasterImage)
+        Dim cmd As New Leadtools.ImageProcessing.FlipCommand()
+        cmd.Horizontal = True
+        cmd.Run(image)
+    End Function
+
+    Public Function größeNeu(ByVal image As Leadtools.IRasterImage, ByVal breite As Integer, ByVal höhe As Integer)
+        Dim cmd As New Leadtools.ImageProcessing.SizeCommand()
+        ' Width and height are used exactly as given, so the aspect ratio is kept only when the
+        ' caller passes matching values.
+        cmd.Flags = RasterSizeFlags.None
+        cmd.Width = breite
+        cmd.Height = höhe
+        cmd.Run(image)
+
+    End Function
+
+    Public Function zuschneiden(ByVal image As Leadtools.IRasterImage, ByVal rec As Rectangle)
+        Dim rectangle As New Rectangle
+
+        Dim cmd As New Leadtools.ImageProcessing.CropCommand()
+        ' rec is in image pixel coordinates, and everything outside it is discarded.
+        cmd.Rectangle = rec
+        cmd.Run(image)
+    End Function
+
+    Public Function roteAugenEntfernen(ByVal image As Leadtools.IRasterImage, ByVal rec As Rectangle)
+        ' Only the area inside rec is treated, so red areas elsewhere in the picture stay
+        ' unchanged.
+        image.AddRectangleToRegion(RasterRegionXForm.Default, rec, RasterRegionCombineMode.Set)
+        Dim cmd As New ImageProcessing.Color.RemoveRedEyeCommand()
+        cmd.NewColor = New Leadtools.RasterColor(10, 10, 10)
+        cmd.Threshold = 125
+        cmd.Lightness = 100
+        cmd.Run(image)
+    End Function
+
+    Public Function readComments(ByVal file As String) As Leadtools.RasterCommentMetadataCollection
+        ' Only the comments property is cleared here. The values read go into the returned
+        ' collection, not into that property.
+        comments.Clear()
+        Dim raster As New Leadtools.Codecs.RasterCodecs
+        readComments = New RasterCommentMetadataCollection
+        ' The file is opened before error trapping starts, so a missing or locked file raises an
+        ' exception to the caller.
+        Dim str As New IO.FileStream(file, System.IO.FileMode.Open)
+
+        ' ReadComment fails for a type that is not in the file. Resuming skips that type and still
+        ' tries the rest, so the result holds only the types that are present.
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(32, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(35, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(34, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(0, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(2, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(3, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(25, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(29, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(1, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(230, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(30, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(6, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(5, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(162, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(26, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(235, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(23, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(22, RasterCommentMetadataType)))
+        On Error Resume Next
+        readComments.Add(raster.ReadComment(str, 0, CType(165, RasterCommentMetadataType)))
+
+        str.Close()
+    End Function
+
+    ''' <summary>
+    ''' The parameter comments hides the property of the same name, so the property is not used
+    ''' here. The file must already exist. Any failure is only logged and does not reach the caller.
+    ''' </summary>
+    Public Function writeComments(ByVal file As String, ByVal comments As Leadtools.RasterCommentMetadataCollection)
+        Try
+            Dim raster As New Leadtools.Codecs.RasterCodecs
+            Dim str As New IO.FileStream(file, System.IO.FileMode.Open)
+            raster.WriteComments(str, 0, comments)
+            str.Close()
+        Catch ex As Exception
+            sf.fehlerLog("writecomment - " & ex.Message)
+        End Try
+    End Function
+
+End Class
