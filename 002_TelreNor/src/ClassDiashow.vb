@@ -329,8 +329,9 @@ Public Class ClassDiashow
     ''' </summary>
     ''' <param name="export">False als Verk, True als JPG</param>
     Public Sub speichernXML(ByVal pfadNeu As String, ByVal export As Boolean)
-        ' Pfad takes the new folder before writing, so it changes even if the save fails.
-        Pfad = pfadNeu
+        ' Pfad takes the new folder before writing, so it changes even if the save fails. An
+        ' export leaves the open show in its own folder.
+        If Not export Then Pfad = pfadNeu
         Dim writer As XmlTextWriter
         Dim wert As Integer
 

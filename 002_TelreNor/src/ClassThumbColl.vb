@@ -219,6 +219,7 @@ Public Class ClassThumbColl
 
                 ' With no images there is nothing to show, so the slideshow link is disabled.
                 If bildCount = 0 Then ModInit.formmain.LinkLabelDiashow.Enabled = False Else ModInit.formmain.LinkLabelDiashow.Enabled = True
+                ModInit.formmain.MenuItem5.Enabled = ModInit.formmain.LinkLabelDiashow.Enabled
                 Dim infoDir As New IO.DirectoryInfo(verzeichnis)
                 ModInit.formmain.TextBoxVerzeichnis.Text = verzeichnis
                 ModInit.formmain.TextBoxOrdnerName.Text = infoDir.Name
