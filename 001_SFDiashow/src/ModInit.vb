@@ -28,6 +28,8 @@ Module ModInit
         sf.ProgrammWort = 1337
         sf.ProgrammRegKey = "CdCopy"
         sf.trial = True
+        'sf-tool starten
+        sf.Init()
         ' Ablage für die Dateien generieren
         ' Pfad entstehen lassen
         If Not (IO.Directory.Exists(sf.PfadEigeneDateien & "\Meine Bilderkataloge")) Then
@@ -35,8 +37,6 @@ Module ModInit
             ' parent folders.
             IO.Directory.CreateDirectory(sf.PfadEigeneDateien & "\Meine Bilderkataloge")
         End If
-        'sf-tool starten
-        sf.Init()
         sf.PfadDaten = sf.PfadEigeneDateien & "\Meine Bilderkataloge"
         sf.PfadDatenBackup = "Datensicherung"
         ' Visual Styles sicherheitshalber (WinXP) einschalten

@@ -1,0 +1,18 @@
+#!/bin/bash
+# Builds both programs' tests and runs them under Xvfb; the last line is "N passed, N failed".
+set -o pipefail
+cd "$(dirname "$0")"
+dotnet build Tests.vbproj -c Debug -o out >build.log 2>&1 || { tail -30 build.log; echo "0 passed, 1 failed"; exit 1; }
+runner=$(ls -d ~/.nuget/packages/nunit.consolerunner/3.22.0/tools/nunit3-console.exe)
+export MONO_IOMAP=all SFSOUND_LOG="$PWD/out/sound.log" HOME="$PWD/out/home"
+mkdir -p "$HOME"
+cd out
+xvfb-run -a -s "-screen 0 1280x800x24" mono "$runner" Tests.dll --inprocess --noresult >console.log 2>&1
+rc=$?
+grep -E "^(Test Count|  Failed|[0-9]+\))|Failed :|Error :" console.log | head -40
+summary=$(grep -m1 "Test Count:" console.log)
+passed=$(sed -n 's/.*Passed: \([0-9]*\).*/\1/p' <<<"$summary")
+failed=$(sed -n 's/.*Failed: \([0-9]*\).*/\1/p' <<<"$summary")
+[ -n "$passed" ] || { tail -30 console.log; passed=0; failed=1; }
+echo "$passed passed, $failed failed"
+[ "$rc" = 0 ] && [ "$failed" = 0 ]
