@@ -2,7 +2,8 @@
 # Builds both programs' tests and runs them under Xvfb; the last line is "N passed, N failed".
 set -o pipefail
 cd "$(dirname "$0")"
-dotnet build Tests.vbproj -c Debug -o out >build.log 2>&1 || { tail -30 build.log; echo "0 passed, 1 failed"; exit 1; }
+mkdir -p out
+dotnet build Tests.vbproj -c Debug -o out >out/build.log 2>&1 || { tail -30 out/build.log; echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls -d ~/.nuget/packages/nunit.consolerunner/3.22.0/tools/nunit3-console.exe)
 export MONO_IOMAP=all SFSOUND_LOG="$PWD/out/sound.log" HOME="$PWD/out/home"
 mkdir -p "$HOME"
