@@ -40,7 +40,10 @@ Public Class FrmDiashow2
         End If
         ClassDiashowBild.index = nr
         With diashowBild(nr)
-            Dim bild As Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(diashow.Pfad & "\" & .Bilddatei)))
+            'ein Katalog hält Verknüpfungen (.Verk): ihr erstes Feld ist das Bild
+            Dim datei As String = diashow.Pfad & "\" & .Bilddatei
+            If UCase(IO.Path.GetExtension(datei)) = ".VERK" Then FileOpen(9, datei, OpenMode.Input) : Input(9, datei) : FileClose(9)
+            Dim bild As Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(datei)))
             Dim rec As Rectangle = Rectangle.Round(sf.recEinpassen(New RectangleF(0, 0, PicBox2.Width, PicBox2.Height), bild.Size))
             Dim gr As Graphics = PicBox2.CreateGraphics()
             diashow.paint(gr, bild, rec, PicBox2.Size, .Überblendefekt)
