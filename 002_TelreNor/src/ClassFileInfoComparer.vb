@@ -24,16 +24,16 @@ Public Class ClassFileInfoComparer
         Dim fileB As FileInfo = CType(objB, FileInfo)
 
         Select Case CompareType
-            Case FileInfoCompareType.ByDate
+            Case FileInfoCompareType.CreateDate
 
                 ' Compares creation time, not last write time.
                 returnCompare = [DateTime].Compare(fileA.CreationTime, fileB.CreationTime)
 
-            Case FileInfoCompareType.ByFileName
+            Case FileInfoCompareType.Name
                 ' Culture-aware, case-sensitive comparison of the name only.
                 returnCompare = [String].Compare(fileA.Name, fileB.Name)
 
-            Case FileInfoCompareType.BySize
+            Case FileInfoCompareType.Size
                 returnCompare = [Decimal].Compare(fileA.Length, fileB.Length)
         End Select
 

@@ -107,7 +107,7 @@ Public Class ClassThread
                 ' Any failure while loading or painting is ignored so the loop keeps running.
                 Try
                     If Not IsNothing(ModInit.bild(s1)) AndAlso Not ModInit.bild(s1).geladen Then
-                        ModInit.bild(s1).load(ModInit.design.ThumbGröße(ModInit.anzeige.thumbGröße, 1), ModInit.design.ThumbGröße(ModInit.anzeige.thumbGröße, 2))
+                        ModInit.bild(s1).load(ModInit.design.größe(ModInit.anzeige.thumbGröße, 1), ModInit.design.größe(ModInit.anzeige.thumbGröße, 2))
                     End If
                     If Not IsNothing(ModInit.bild(s1)) Then ModInit.bild(s1).paintThread()
                     ModInit.formmain.StatusBarPanel1.Text = ""

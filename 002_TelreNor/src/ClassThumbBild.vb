@@ -1412,7 +1412,7 @@ Public Class ClassThumbBild
             End If
         End With
 
-        If tab.TabpageRechtsSelect = ClassTabPage.MyTabpage.FarbenHistogramm Then
+        If tab.TabpageRechtsSelect = 3 Then
             formmain.PictureBoxHistogramm.Refresh()
         End If
 

@@ -306,11 +306,11 @@ Public Class ClassTree
                 End If
                 If Album(0).thumbCount > 0 Then
                     For x = 1 To Album(1).thumbCount
-                        If thumb(Album(1).thumb(x)).verzeichnis = PathSelect Then
-                            thumb(Album(1).thumb(x)).selected = True
+                        If thumb(Album(1).thumbId(x)).verzeichnis = PathSelect Then
+                            thumb(Album(1).thumbId(x)).selected = True
                             Album(1).thumbSelect = x
                         Else
-                            thumb(Album(1).thumb(x)).selected = False
+                            thumb(Album(1).thumbId(x)).selected = False
                         End If
                     Next
                 End If
@@ -411,7 +411,7 @@ Public Class ClassTree
                     formmain.PanelSeite.AutoScrollMinSize = New Size(formmain.PanelSeite.AutoScrollMinSize.Width, thumbTMP.höheAnzeige)
 
                     For x = thumbTMP.bildCount To 1 Step -1
-                        bild(thumbTMP.bild(x)).anzuzeigen = True
+                        bild(thumbTMP.bildId(x)).anzuzeigen = True
                     Next
 
 

@@ -326,4 +326,21 @@ Partial Public Class FrmMain
 
 #End Region
 
+#Region " Start und Ende "
+
+    Private Sub FrmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Die Vorschaugrößen richten sich nach der Breite von PanelSeite im gezeigten Fenster
+        anzeige.init()
+    End Sub
+
+    Private Sub FrmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ende()
+    End Sub
+
+    Private Sub MenuItemEnde_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemEnde.Click
+        ende()
+    End Sub
+
+#End Region
+
 End Class

@@ -124,4 +124,132 @@ Public par3 As Integer
 Public par4 As Integer
 Public parText As String
 
+' Empfänger der Meinung aus FrmMeinung
+Public Const MeinungMailadresse As String = "meinung@example.com"
+
+    <STAThread()>
+    Sub main()
+        starten()
+        System.Windows.Forms.Application.Run(formmain)
+    End Sub
+
+    ''' <summary>
+    ''' The start up to Application.Run: creates every global the classes read, fills both trees,
+    ''' creates formmain and reads the ini file.
+    ''' </summary>
+    Sub starten()
+        ' Visual Styles sicherheitshalber (WinXP) einschalten
+        System.Windows.Forms.Application.EnableVisualStyles()
+        System.Windows.Forms.Application.DoEvents()
+        ' Der Ladethread zeichnet selbst in die Steuerelemente
+        Control.CheckForIllegalCrossThreadCalls = False
+
+        'SYDENOR-tool initialisieren
+        sf = New ClassSFTool()
+        sf.ProgrammExtension = "sff"
+        sf.ProgrammName = "SYDENOR-Foto"
+        sf.ProgrammVersion = "1.03"
+        sf.ProgrammWort = 1337
+        sf.ProgrammRegKey = "CdCopy"
+        sf.trial = True
+        'sf-tool starten
+        sf.Init()
+        sf.PfadDaten = sf.PfadEigeneDateien & "\Meine Bilderkataloge"
+        sf.PfadDatenBackup = "Datensicherung"
+        pathKatalog = sf.PfadDaten
+        filterExt = ".JPG.BMP.TIF.GIF.VERK"
+
+        ' Bits/Pixel je Bildtyp (Zeile = MyBildTyp), die Zeile endet beim ersten Wert 0
+        farbenAnzahl(ClassThumbBild.MyBildTyp.JPG, 0) = 24
+        farbenAnzahl(ClassThumbBild.MyBildTyp.BMP, 0) = 1
+        farbenAnzahl(ClassThumbBild.MyBildTyp.BMP, 1) = 4
+        farbenAnzahl(ClassThumbBild.MyBildTyp.BMP, 2) = 8
+        farbenAnzahl(ClassThumbBild.MyBildTyp.BMP, 3) = 24
+        farbenAnzahl(ClassThumbBild.MyBildTyp.TIF, 0) = 24
+        farbenAnzahl(ClassThumbBild.MyBildTyp.GIF, 0) = 1
+        farbenAnzahl(ClassThumbBild.MyBildTyp.GIF, 1) = 4
+        farbenAnzahl(ClassThumbBild.MyBildTyp.GIF, 2) = 8
+        farbenAnzahl(ClassThumbBild.MyBildTyp.RAW, 0) = 24
+
+        ' Standardwerte für den ersten Start (parameter_laden überschreibt sie aus der ini)
+        foto.verhältnisFoto = 1.33
+        foto.VerhältnisZuschnitt = 1.44
+        foto.diashowLängeStandard = 3
+        foto.mailKompression = 2
+        foto.mailBildgröße = 100
+        foto.fontBeschriftungSize = 12
+        foto.bildrahmenStärke = 15
+        foto.druckSchriftgröße = 10
+        foto.druckRahmenStärke = 10
+        ' Leere Texte statt Nothing, damit die ini sie als "" schreibt
+        foto.druckKopfzeile = "" : foto.druckFußzeile = "" : foto.druckDruckername = ""
+        foto.mailAdresse = "" : foto.mailBenutzer = "" : foto.mailPasswort = "" : foto.mailServer = "" : foto.mailVon = ""
+        design.ColorToolbar = SystemColors.Control
+        design.ColorTextbox = Color.LemonChiffon
+        design.ColorLink = Color.Blue
+        design.ColorTitel1 = Color.LightSkyBlue
+        design.ColorTitel2 = Color.White
+        design.ColorTitelText = Color.Black
+        design.ColorTitelSchatten = Color.White
+        design.ColorTabButtonSelect = Color.LightBlue
+        design.ColorTabButtonSelect2 = Color.White
+        design.ColorTabButtonSchriftSelect1 = Color.Black
+        design.ColorTabButtonSchriftSelect2 = Color.DarkBlue
+        design.ColorTabButtonNotSelect1 = Color.Silver
+        design.ColorTabButtonNotSelect2 = Color.WhiteSmoke
+        design.ColorTabButtonNotSchriftSelect1 = Color.DimGray
+        design.ColorTabButtonNotSchriftSelect2 = Color.Black
+        design.diaColor1 = Color.WhiteSmoke
+        design.diaColor2 = Color.Silver
+        design.diaSelectColor1 = Color.LightSkyBlue
+        design.diaSelectColor2 = Color.SteelBlue
+        design.OptionenColor1 = Color.LightBlue
+        design.OptionenColor2 = Color.White
+        design.Ziehpunkt_farbe = Color.Black
+        design.Ziehrahmen_farbe = Color.Black
+
+        Pool = New ClassPool
+        thread = New ClassThread
+        ' Vordergrund-Thread: ClassPool weckt ihn nur, wenn sein Zustand genau Suspended ist
+        threadLaden = New System.Threading.Thread(AddressOf thread.ThreadLadenSub)
+        thread.LadenStart()
+
+        anzeige = New ClassAnzeige
+        anzeige.Color = Color.DarkGray
+        anzeige.thumbGröße = 4
+        anzeige.thumbAbstand = 10
+        tab = New ClassTabPage
+        tab.add("Bildinformation")
+        tab.add("Bildbearbeitung")
+        tab.add("Histogramm & Rahmen")
+        tab.add("Diashow")
+        tab(0) = "Programminformation"
+
+        diashow = New ClassDiashow
+        diashow.DiashowGeschwindigkeit = 40
+        diashowBild(0) = New ClassDiashowBild
+        bild(0) = New ClassThumbBild
+        thumb(0) = New ClassThumbColl
+        Album(0) = New ClassThumbAlbum
+        Album(0).neu("Ordner")
+        Album(0).index = 1
+        treeArbeitsplatz = New ClassTree
+        treeKatalog = New ClassTree
+
+        formmain = New FrmMain()
+        treeArbeitsplatz.FillArbeitsplatz(formmain.TreeViewArbeitsplatz)
+        treeKatalog.FillVerzeichnis(formmain.TreeViewKatalog, pathKatalog)
+        parameter_laden()
+        foto.farbeSetzen()
+        formmain.LabelVersion.Text = "Version " & sf.ProgrammVersion
+
+        ' Testzeitraum prüfen, solange das Programm nicht freigeschaltet ist
+        If Not sf.vollversion Then sf.TrialTage = sf.TrialOk()
+        If sf.trialVorbei Then
+            formmain.LabelTrial.Visible = True
+            formmain.LinkLabelVollversion.Visible = True
+            formmain.LinkLabelFreischalten.Visible = True
+        End If
+    End Sub
+
 End Module
