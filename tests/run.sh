@@ -4,7 +4,7 @@ set -o pipefail
 cd "$(dirname "$0")"
 mkdir -p out
 dotnet build Tests.vbproj -c Debug -o out >out/build.log 2>&1 || { tail -30 out/build.log; echo "0 passed, 1 failed"; exit 1; }
-runner=$(ls -d ~/.nuget/packages/nunit.consolerunner/3.22.0/tools/nunit3-console.exe)
+runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/nunit.consolerunner/3.22.0/tools/nunit3-console.exe)
 export MONO_IOMAP=all SFSOUND_LOG="$PWD/out/sound.log" HOME="$PWD/out/home"
 mkdir -p "$HOME"
 cd out
