@@ -44,6 +44,18 @@ Namespace Leadtools.ImageProcessing
             Dim w = bild.Width, h = bild.Height
             Dim neuW = CInt(Math.Round(Math.Abs(w * Math.Cos(rad)) + Math.Abs(h * Math.Sin(rad))))
             Dim neuH = CInt(Math.Round(Math.Abs(w * Math.Sin(rad)) + Math.Abs(h * Math.Cos(rad))))
+            ' Quarter turns move every pixel exactly.
+            Select Case If(Angle Mod 9000 = 0, (Angle \ 9000 Mod 4 + 4) Mod 4, 0)
+                Case 1
+                    bild.Umordnen(h, w, Function(x, y) (h - 1 - x) * w + y)
+                    Return
+                Case 2
+                    bild.Umordnen(w, h, Function(x, y) (h - 1 - y) * w + w - 1 - x)
+                    Return
+                Case 3
+                    bild.Umordnen(h, w, Function(x, y) x * w + w - 1 - y)
+                    Return
+            End Select
             Dim neu As New Bitmap(neuW, neuH, Imaging.PixelFormat.Format32bppArgb)
             Using g = Graphics.FromImage(neu)
                 g.Clear(FillColor.Farbe)
@@ -52,12 +64,6 @@ Namespace Leadtools.ImageProcessing
                 g.RotateTransform(CSng(winkel))
                 g.DrawImage(bild.Bild, New RectangleF(-w / 2.0F, -h / 2.0F, w, h))
             End Using
-            If Angle Mod 9000 = 0 Then
-                ' Quarter turns move every pixel exactly.
-                neu.Dispose()
-                neu = RasterImage.Kopie(bild.Bild)
-                neu.RotateFlip(CType((Angle \ 9000 Mod 4 + 4) Mod 4, RotateFlipType))
-            End If
             bild.Ersetzen(neu)
         End Sub
     End Class
@@ -67,7 +73,13 @@ Namespace Leadtools.ImageProcessing
         Public Property Horizontal As Boolean
 
         Public Sub Run(image As IRasterImage)
-            CType(image, RasterImage).Bild.RotateFlip(If(Horizontal, RotateFlipType.RotateNoneFlipX, RotateFlipType.RotateNoneFlipY))
+            Dim bild = CType(image, RasterImage)
+            Dim w = bild.Width, h = bild.Height
+            If Horizontal Then
+                bild.Umordnen(w, h, Function(x, y) y * w + w - 1 - x)
+            Else
+                bild.Umordnen(w, h, Function(x, y) (h - 1 - y) * w + x)
+            End If
         End Sub
     End Class
 

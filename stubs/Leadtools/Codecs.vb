@@ -96,14 +96,15 @@ Namespace Leadtools.Codecs
                     Dim parameter As New EncoderParameters(1)
                     parameter.Param(0) = New EncoderParameter(Encoder.Quality, qualität)
                     Dim jpeg = Array.Find(ImageCodecInfo.GetImageEncoders(), Function(c) c.FormatID = ImageFormat.Jpeg.Guid)
-                    Using bild = Tiefen.MitTiefe(quelle, 24)
-                        bild.Save(fileName, jpeg, parameter)
-                    End Using
+                    ' JPEG drops the alpha channel itself: always 24 bits.
+                    quelle.Save(fileName, jpeg, parameter)
                     If format = RasterImageFormat.ExifJpeg Then ExifAnlegen(fileName, quelle.Size)
                 Case RasterImageFormat.Raw
                     File.WriteAllBytes(fileName, Tiefen.Rohdaten(quelle, bitsPerPixel))
                 Case Else
+                    ' GIF holds at most 8 bits; libgdiplus writes TIFF only at 24 or 32.
                     If format = RasterImageFormat.Gif Then bitsPerPixel = Math.Min(bitsPerPixel, 8)
+                    If format = RasterImageFormat.Tif AndAlso bitsPerPixel < 24 Then bitsPerPixel = 24
                     Dim art = If(format = RasterImageFormat.Gif, ImageFormat.Gif, If(format = RasterImageFormat.Tif, ImageFormat.Tiff, If(format = RasterImageFormat.Png, ImageFormat.Png, ImageFormat.Bmp)))
                     Using bild = Tiefen.MitTiefe(quelle, bitsPerPixel)
                         bild.Save(fileName, art)

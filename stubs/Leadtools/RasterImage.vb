@@ -130,6 +130,26 @@ Namespace Leadtools
             bereich = Nothing
         End Sub
 
+        ''' <summary>
+        ''' A new image of neuW x neuH whose pixel (x, y) is the old pixel number quelle(x, y):
+        ''' turns and mirrors by moving pixels (libgdiplus' RotateFlip leaves a bitmap once drawn
+        ''' on showing its old pixels).
+        ''' </summary>
+        Friend Sub Umordnen(neuW As Integer, neuH As Integer, quelle As Func(Of Integer, Integer, Integer))
+            Dim alt = Tiefen.Lesen(Bild)
+            Dim pixel(neuW * neuH - 1) As Integer
+            For y = 0 To neuH - 1
+                For x = 0 To neuW - 1
+                    pixel(y * neuW + x) = alt(quelle(x, y))
+                Next
+            Next
+            Dim neu As New Bitmap(neuW, neuH, PixelFormat.Format32bppArgb)
+            Dim bd = neu.LockBits(New Rectangle(0, 0, neuW, neuH), ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
+            Marshal.Copy(pixel, 0, bd.Scan0, pixel.Length)
+            neu.UnlockBits(bd)
+            Ersetzen(neu)
+        End Sub
+
         ''' <summary>The pixels as B,G,R,A bytes, rows top-down without padding.</summary>
         Friend Function LesePixel() As Byte()
             Dim daten(Width * Height * 4 - 1) As Byte

@@ -1,6 +1,6 @@
 ' Replacement of the imaging library that the program imports as the Leadtools namespaces; that
 ' library cannot be had. This file turns the 32-bit working bitmap into the depth a file is saved
-' at: 32, 24 or 16 bits, or 8, 4 or 1 bit with a palette (the picture's own colours when they
+' at: 32 or 24 bits, or 8, 4 or 1 bit with a palette (the picture's own colours when they
 ' fit, else a fixed palette with the nearest colour), and into a headerless raw pixel dump.
 Imports System.Drawing
 Imports System.Drawing.Imaging
@@ -13,7 +13,7 @@ Namespace Leadtools
         Private ReadOnly Vga16 As Integer() = {&H0, &H800000, &H8000, &H808000, &H80, &H800080, &H8080, &HC0C0C0,
                                                 &H808080, &HFF0000, &HFF00, &HFFFF00, &HFF, &HFF00FF, &HFFFF, &HFFFFFF}
 
-        Private Function Lesen(bild As Bitmap) As Integer()
+        Function Lesen(bild As Bitmap) As Integer()
             Dim daten(bild.Width * bild.Height - 1) As Integer
             Dim bd = bild.LockBits(New Rectangle(0, 0, bild.Width, bild.Height), ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb)
             Marshal.Copy(bd.Scan0, daten, 0, daten.Length)
@@ -21,28 +21,24 @@ Namespace Leadtools
             Return daten
         End Function
 
-        ''' <summary>A new bitmap at bits per pixel (1, 4, 8, 16, 24 or 32; anything else gives 24).</summary>
+        ''' <summary>A new bitmap at bits per pixel (1, 4, 8, 24 or 32; anything else gives 24,
+        ''' as libgdiplus has no 16-bit pixel access).</summary>
         Function MitTiefe(bild As Bitmap, bits As Integer) As Bitmap
             Select Case bits
                 Case 32
                     Return RasterImage.Kopie(bild)
                 Case 1, 4, 8
                     Return MitPalette(bild, bits)
-                Case 16
-                    Return Gepackt(bild, PixelFormat.Format16bppRgb555, 2,
-                                   Function(p) {CByte(((p >> 6) And &HE0) Or ((p >> 3) And &H1F)), CByte(((p >> 17) And &H7C) Or ((p >> 14) And &H3))})
             End Select
-            Return Gepackt(bild, PixelFormat.Format24bppRgb, 3, Function(p) {CByte(p And &HFF), CByte((p >> 8) And &HFF), CByte((p >> 16) And &HFF)})
-        End Function
-
-        ''' <summary>Writes each pixel's bytes (from umrechnen) into the rows of a new bitmap.</summary>
-        Private Function Gepackt(bild As Bitmap, format As PixelFormat, bytes As Integer, umrechnen As Func(Of Integer, Byte())) As Bitmap
             Dim pixel = Lesen(bild)
-            Return Zeilenweise(bild.Width, bild.Height, format, Sub(y, zeile)
-                                                                    For x = 0 To bild.Width - 1
-                                                                        Array.Copy(umrechnen(pixel(y * bild.Width + x)), 0, zeile, x * bytes, bytes)
-                                                                    Next
-                                                                End Sub)
+            Return Zeilenweise(bild.Width, bild.Height, PixelFormat.Format24bppRgb, Sub(y, zeile)
+                                                                                       For x = 0 To bild.Width - 1
+                                                                                           Dim p = pixel(y * bild.Width + x)
+                                                                                           zeile(x * 3) = CByte(p And &HFF)
+                                                                                           zeile(x * 3 + 1) = CByte((p >> 8) And &HFF)
+                                                                                           zeile(x * 3 + 2) = CByte((p >> 16) And &HFF)
+                                                                                       Next
+                                                                                   End Sub)
         End Function
 
         ''' <summary>A new bitmap whose rows füllen writes, one row (of stride bytes, zeroed) at a time.</summary>
