@@ -691,6 +691,10 @@ Partial Public Class FrmMain
         If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         diashowExportieren(FolderBrowserDialog1.SelectedPath)
         MSG("Diashow exportieren", "Die Diashow wurde nach " & FolderBrowserDialog1.SelectedPath & " exportiert.", "ok")
+    End Sub
+
+#End Region
+
 #Region " Start und Ende "
 
     Private Sub FrmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
