@@ -51,7 +51,7 @@ Namespace Tests
             Return form
         End Function
 
-        Private Shared Function warten(ByVal bedingung As Func(Of Boolean), ByVal ms As Integer) As Boolean
+        Friend Shared Function warten(ByVal bedingung As Func(Of Boolean), ByVal ms As Integer) As Boolean
             Dim ende As DateTime = Now.AddMilliseconds(ms)
             Do Until bedingung() OrElse Now > ende
                 Application.DoEvents()

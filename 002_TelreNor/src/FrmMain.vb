@@ -683,7 +683,7 @@ Partial Public Class FrmMain
                 quelle.verknüpfungLaden()
                 quelle.file = quelle.verknüpfung
             End If
-            codec.Save(codec.Load(quelle.file), ziel & "\" & Microsoft.VisualBasic.Left(diashowBild(i).Bilddatei, InStrRev(diashowBild(i).Bilddatei, ".")) & "JPG", RasterImageFormat.ExifJpeg, 24)
+            codec.Save(codec.Load(quelle.file), IO.Path.Combine(ziel, Microsoft.VisualBasic.Left(diashowBild(i).Bilddatei, InStrRev(diashowBild(i).Bilddatei, ".")) & "JPG"), RasterImageFormat.ExifJpeg, 24)
         Next
     End Sub
 
