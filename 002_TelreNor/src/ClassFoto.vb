@@ -512,7 +512,7 @@ Public Class ClassFoto
                     rasterCommentMetadata1 = New Leadtools.RasterCommentMetadata()
                     myCodecs = New Leadtools.Codecs.RasterCodecs()
                     rasterCommentMetadata1.Type = Leadtools.RasterCommentMetadataType.Description
-                    rasterCommentMetadata1.FromAscii(text)
+                    rasterCommentMetadata1.FromAscii(text & "|" & bild(i).ExifStichworte)
                     ' Writes to page 1 of the file. The cached value on bild(i) is updated only
                     ' after the write succeeds, so a failed file keeps its old cached value.
                     myCodecs.WriteComment(bild(i).file, 1, rasterCommentMetadata1)
@@ -575,8 +575,7 @@ Public Class ClassFoto
                     myCodecs = New Leadtools.Codecs.RasterCodecs()
                     rasterCommentMetadata1.Type = Leadtools.RasterCommentMetadataType.Description
                     ' Keywords share the Description comment with the title and are stored as
-                    ' "title|keywords". exifTitel writes Description with the title alone, so a
-                    ' later title change replaces the keywords stored in the file.
+                    ' "title|keywords". exifTitel writes the same form, keeping the keywords.
                     rasterCommentMetadata1.FromAscii(bild(i).ExifTitel & "|" & text)
                     myCodecs.WriteComment(bild(i).file, 1, rasterCommentMetadata1)
                     bild(i).ExifStichworte = text

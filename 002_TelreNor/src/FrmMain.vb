@@ -326,4 +326,315 @@ Partial Public Class FrmMain
 
 #End Region
 
+#Region " Bearbeiten: Spiegeln, Drehen, Regler "
+
+    ''' <summary>
+    ''' Runs one batch edit on the selected pictures: FrmFortschritt walks them and dispatches on
+    ''' ModInit.bearbeitung.
+    ''' </summary>
+    Private Sub bearbeitenStapel(ByVal art As String)
+        ModInit.bearbeitung = art
+        Dim frm As New FrmFortschritt
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub MenuItemSpiegeln_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSpiegeln.Click, LinkLabelSpiegeln.LinkClicked
+        bearbeitenStapel("spiegeln")
+    End Sub
+
+    Private Sub MenuItemDreheLinks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemDreheLinks.Click, LinkLabelDreheLinks.LinkClicked
+        bearbeitenStapel("drehelinks")
+    End Sub
+
+    Private Sub MenuItemDreheRechts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemDreheRechts.Click, LinkLabelDreheRechts.LinkClicked
+        bearbeitenStapel("dreherechts")
+    End Sub
+
+    ''' <summary>
+    ''' Scroll comes from the user only; Bildoptionen sets Value itself. The preview shows the new
+    ''' value at once, and LabelWert shows it above the bar.
+    ''' </summary>
+    Private Sub TrackBar_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarScharf.Scroll, TrackBarKontrast.Scroll, TrackBarHelligkeit.Scroll, TrackBarFarbintensität.Scroll, TrackBarDrehung.Scroll
+        Dim regler As TrackBar = sender
+        If regler Is TrackBarScharf Then foto.Schärfe(regler.Value)
+        If regler Is TrackBarKontrast Then foto.Kontrast(regler.Value)
+        If regler Is TrackBarHelligkeit Then foto.Helligkeit(regler.Value)
+        If regler Is TrackBarFarbintensität Then foto.Farbintensität(regler.Value)
+        If regler Is TrackBarDrehung Then foto.Drehen(regler.Value)
+        ButtonEchtvorschau.Enabled = True
+        ButtonÜbernehmen.Enabled = True
+        LabelWert.Text = regler.Value
+        LabelWert.Top = regler.Top - LabelWert.Height
+        LabelWert.Visible = True
+    End Sub
+
+    Private Sub LabelWert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabelWert.Click
+        LabelWert.Visible = False
+    End Sub
+
+    Private Sub ButtonEchtvorschau_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonEchtvorschau.Click
+        foto.echtvorschau()
+    End Sub
+
+    Private Sub ButtonÜbernehmen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonÜbernehmen.Click
+        bearbeitenStapel("übernehmen")
+        LabelWert.Visible = False
+        ' Sets the bars and the pictures' settings back to 0 and disables both buttons.
+        If Not bild_select Is Nothing Then bild_select.Bildoptionen(False)
+    End Sub
+
+#End Region
+
+#Region " Bearbeiten: Ausschnitt, Zuschneiden, Rote Augen, Zoom "
+
+    ''' <summary>
+    ''' Screen point of the last left button press on PanelSeite, and whether a region is being
+    ''' dragged from it. A region only starts inside the preview of the selected picture.
+    ''' </summary>
+    Private punktAusschnitt As Point
+    Private ausschnittZiehen As Boolean
+
+    ''' <summary>
+    ''' Screen rectangle of the preview image of b, centred in its tile as ClassThumbBild.paint
+    ''' draws it.
+    ''' </summary>
+    Private Function bildRechteckBildschirm(ByVal b As ClassThumbBild) As Rectangle
+        Dim p As New Point(b.x + (b.breite - b.image.Width) \ 2, b.y + (b.höhe - b.image.Height) \ 2)
+        p.Offset(PanelSeite.AutoScrollPosition.X, PanelSeite.AutoScrollPosition.Y)
+        Return New Rectangle(PanelSeite.PointToScreen(p), New Size(b.image.Width, b.image.Height))
+    End Function
+
+    Private Sub PanelSeite_MouseDownAusschnitt(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseDown
+        ausschnittZiehen = False
+        If e.Button = MouseButtons.Left Then punktAusschnitt = PanelSeite.PointToScreen(e.Location)
+    End Sub
+
+    Private Sub PanelSeite_MouseMoveAusschnitt(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseMove
+        If Not e.Button = MouseButtons.Left Then Exit Sub
+        If Not ausschnittZiehen Then
+            If bild_select Is Nothing OrElse bild_select.image Is Nothing Then Exit Sub
+            If Not bildRechteckBildschirm(bild_select).Contains(punktAusschnitt) Then Exit Sub
+            ' An earlier frame is drawn once more to erase it before the stores are cleared.
+            If Not recRubber.IsEmpty Then foto.rubber(recRubber, recClip)
+            foto.RecAuswahlLöschen()
+            recClip = bildRechteckBildschirm(bild_select)
+            ausschnittZiehen = True
+        ElseIf Not recRubber.IsEmpty Then
+            foto.rubber(recRubber, recClip)
+        End If
+        Dim p As Point = PanelSeite.PointToScreen(e.Location)
+        recRubber = Rectangle.FromLTRB(Math.Min(p.X, punktAusschnitt.X), Math.Min(p.Y, punktAusschnitt.Y), Math.Max(p.X, punktAusschnitt.X), Math.Max(p.Y, punktAusschnitt.Y))
+        foto.rubber(recRubber, recClip)
+    End Sub
+
+    ''' <summary>
+    ''' Stores the region in both stores: ModInit.recAuswahl on the screen, ClassThumbBild.recAuswahl
+    ''' in the original picture's pixels (scaled from the preview, offset by recZoom when zoomed).
+    ''' </summary>
+    Private Sub PanelSeite_MouseUpAusschnitt(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseUp
+        If Not ausschnittZiehen Then Exit Sub
+        ausschnittZiehen = False
+        Dim recBild As New Rectangle(0, 0, bild_select.breiteBild, bild_select.höheBild)
+        If Not bild_select.recZoom.IsEmpty Then recBild = bild_select.recZoom
+        Dim fx As Double = recBild.Width / recClip.Width
+        Dim fy As Double = recBild.Height / recClip.Height
+        Dim rec As Rectangle = Rectangle.FromLTRB(recBild.X + (recRubber.Left - recClip.Left) * fx, recBild.Y + (recRubber.Top - recClip.Top) * fy, recBild.X + (recRubber.Right - recClip.Left) * fx, recBild.Y + (recRubber.Bottom - recClip.Top) * fy)
+        recAuswahl = recRubber
+        ClassThumbBild.recAuswahl = Rectangle.Intersect(rec, recBild)
+        LinkLabelZuschneiden.Enabled = True
+        LinkLabelZuschnitt14.Enabled = True
+        LinkLabelRoteAugen.Enabled = True
+        LinkLabelZoomen.Enabled = True
+        MenuItemZuschneiden.Enabled = True
+        MenuItemZuschneiden14.Enabled = True
+        MenuItemRoteAugen.Enabled = True
+        MenuItemZoomen.Enabled = True
+    End Sub
+
+    Private Sub MenuItemZuschneiden_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZuschneiden.Click, LinkLabelZuschneiden.LinkClicked
+        bild_select.zuschneiden(ClassThumbBild.recAuswahl)
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    ''' <summary>
+    ''' Fits the region to foto.VerhältnisZuschnitt (long side to short side, 1.44 for prints),
+    ''' keeping its top left corner and its orientation, and crops to it.
+    ''' </summary>
+    Private Sub MenuItemZuschneiden14_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZuschneiden14.Click, LinkLabelZuschnitt14.LinkClicked
+        Dim rec As Rectangle = ClassThumbBild.recAuswahl
+        Dim v As Single = foto.VerhältnisZuschnitt
+        If rec.Width >= rec.Height Then
+            If rec.Width > rec.Height * v Then rec.Width = rec.Height * v Else rec.Height = rec.Width / v
+        Else
+            If rec.Height > rec.Width * v Then rec.Height = rec.Width * v Else rec.Width = rec.Height / v
+        End If
+        bild_select.zuschneiden(rec)
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    Private Sub MenuItemRoteAugen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemRoteAugen.Click, LinkLabelRoteAugen.LinkClicked
+        bild_select.roteAugenEntfernen(ClassThumbBild.recAuswahl)
+    End Sub
+
+    Private Sub MenuItemZoomen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZoomen.Click, LinkLabelZoomen.LinkClicked
+        bild_select.recZoom = ClassThumbBild.recAuswahl
+        bild_select.refresh()
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    Private Sub MenuItemZoomAus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZoomAus.Click, LinkLabelZoomAus.LinkClicked
+        bild_select.recZoom = Rectangle.Empty
+        bild_select.refresh()
+        bild_select.Bildoptionen(False)
+    End Sub
+
+#End Region
+
+#Region " Bearbeiten: Größe, Bildtyp, Beschriften, Bildrahmen "
+
+    Private Sub TextBoxBildGröße_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBildBreite.Click, TextBoxBildHöhe.Click
+        TextBoxBildBreite.ReadOnly = False
+        TextBoxBildHöhe.ReadOnly = False
+    End Sub
+
+    Private Sub TextBoxBildGröße_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxBildBreite.KeyPress, TextBoxBildHöhe.KeyPress
+        LinkLabelGrößeÄndern.Visible = True
+        ComboBoxEinheit.Visible = True
+        CheckBoxVerhältnisGleich.Visible = True
+    End Sub
+
+    Private Sub LinkLabelGrößeÄndern_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabelGrößeÄndern.LinkClicked
+        par1 = Val(TextBoxBildBreite.Text)
+        par2 = Val(TextBoxBildHöhe.Text)
+        bearbeitenStapel("größeändern")
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    ''' <summary>
+    ''' SelectionChangeCommitted comes from the user only; Bildoptionen sets SelectedIndex itself.
+    ''' A new type refills the colour depths from its farbenAnzahl row and selects the picture's
+    ''' own depth if the row has it, else the last one.
+    ''' </summary>
+    Private Sub ComboBoxBildtyp_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxBildtyp.SelectionChangeCommitted, ComboBoxFarbenanzahl.SelectionChangeCommitted
+        LinkLabelBildtypÄndern.Visible = True
+        If sender Is ComboBoxFarbenanzahl Then Exit Sub
+        Dim typ As Integer = ComboBoxBildtyp.SelectedIndex
+        Dim i As Integer
+        ComboBoxFarbenanzahl.Items.Clear()
+        While farbenAnzahl(typ, i) > 0
+            ComboBoxFarbenanzahl.Items.Add(farbenAnzahl(typ, i) & " Bits/Pixel")
+            If farbenAnzahl(typ, i) = bild_select.bitsPerPixel Or farbenAnzahl(typ, i + 1) <= 0 And ComboBoxFarbenanzahl.SelectedIndex < 0 Then ComboBoxFarbenanzahl.SelectedIndex = i
+            i = i + 1
+        End While
+    End Sub
+
+    Private Sub LinkLabelBildtypÄndern_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabelBildtypÄndern.LinkClicked
+        par1 = ComboBoxBildtyp.SelectedIndex
+        par2 = farbenAnzahl(par1, ComboBoxFarbenanzahl.SelectedIndex)
+        bearbeitenStapel("bildtypändern")
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    Private Sub TextBoxBeschriften_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxBeschriften.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            parText = TextBoxBeschriften.Text
+            bearbeitenStapel("beschriften")
+        End If
+    End Sub
+
+    Private Sub PanelTabPage3_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PanelTabPage3.VisibleChanged
+        ComboBoxBeschriftung.SelectedItem = CStr(foto.fontBeschriftungSize)
+        ComboBoxBildrahmen.SelectedItem = CStr(foto.bildrahmenStärke)
+    End Sub
+
+    Private Sub ComboBoxBeschriftung_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxBeschriftung.SelectionChangeCommitted
+        foto.fontBeschriftungSize = CInt(ComboBoxBeschriftung.SelectedItem)
+    End Sub
+
+    Private Sub ComboBoxBildrahmen_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxBildrahmen.SelectionChangeCommitted
+        foto.bildrahmenStärke = CInt(ComboBoxBildrahmen.SelectedItem)
+    End Sub
+
+    Private Sub LinkLabelRahmenSetzen_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabelRahmenSetzen.LinkClicked
+        bearbeitenStapel("bildrahmensetzen")
+    End Sub
+
+#End Region
+
+#Region " Exif, Löschen, Undo, Umbenennen, Speichern unter "
+
+    ''' <summary>
+    ''' Writes a changed Exif text into the selected pictures when the box is left or Enter is
+    ''' pressed. An unchanged text, such as the one Bildoptionen puts in, writes nothing.
+    ''' </summary>
+    Private Sub TextBoxExif_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxExifTitel.Leave, TextBoxExifAutor.Leave, TextBoxExifStichwörter.Leave
+        If bild_select Is Nothing Then Exit Sub
+        If sender Is TextBoxExifTitel And Not TextBoxExifTitel.Text = bild_select.ExifTitel Then foto.exifTitel(TextBoxExifTitel.Text)
+        If sender Is TextBoxExifAutor And Not TextBoxExifAutor.Text = bild_select.ExifAutor Then foto.exifAutor(TextBoxExifAutor.Text)
+        If sender Is TextBoxExifStichwörter And Not TextBoxExifStichwörter.Text = bild_select.ExifStichworte Then foto.exifStichworte(TextBoxExifStichwörter.Text)
+    End Sub
+
+    Private Sub TextBoxExif_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxExifTitel.KeyDown, TextBoxExifAutor.KeyDown, TextBoxExifStichwörter.KeyDown
+        If e.KeyCode = Keys.Enter Then TextBoxExif_Leave(sender, e)
+    End Sub
+
+    Private Sub MenuItemLöschen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemLöschen.Click, LinkLabelLöschen.LinkClicked
+        If MSG("Löschen", "Sollen die markierten Bilder gelöscht werden?", "ja") = "ja" Then foto.deleteFile()
+    End Sub
+
+    Private Sub MenuItemUndo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemUndo.Click
+        undo.Undo()
+    End Sub
+
+    ''' <summary>
+    ''' True once the user has typed into TextBoxBilddatei. Bildoptionen sets its text without
+    ''' the focus being there.
+    ''' </summary>
+    Private bilddateiGeändert As Boolean
+
+    Private Sub TextBoxBilddatei_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBilddatei.TextChanged
+        bilddateiGeändert = TextBoxBilddatei.Focused
+    End Sub
+
+    Private Sub TextBoxBilddatei_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxBilddatei.KeyDown
+        If e.KeyCode = Keys.Enter Then TextBoxBilddatei_Leave(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Renames the selected picture's file to the typed name with its old extension. When a
+    ''' catalog is shown, its slideshow entry follows the new name.
+    ''' </summary>
+    Private Sub TextBoxBilddatei_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBilddatei.Leave
+        If Not bilddateiGeändert Or bild_select Is Nothing Then Exit Sub
+        bilddateiGeändert = False
+        If TextBoxBilddatei.Text = bild_select.fileNameOhneExt Then Exit Sub
+        Dim nameNeu As String = TextBoxBilddatei.Text & Mid(bild_select.filename, Len(bild_select.fileNameOhneExt) + 1)
+        Try
+            IO.File.Move(bild_select.file, IO.Path.Combine(bild_select.path, nameNeu))
+            If foto.diashowOrdner And diashow.getIndex(bild_select.filename) > 0 Then diashowBild(diashow.getIndex(bild_select.filename)).Bilddatei = nameNeu
+            bild_select.file = IO.Path.Combine(bild_select.path, nameNeu)
+            TextBoxVerzeichnisDatei.Text = bild_select.file
+        Catch ex As Exception
+            MSG("Umbenennen", "Die Datei konnte nicht umbenannt werden!" & vbNewLine & ex.Message, "ok")
+            TextBoxBilddatei.Text = bild_select.fileNameOhneExt
+        End Try
+    End Sub
+
+    Private Sub MenuItemUmbenennen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemUmbenennen.Click
+        TextBoxBilddatei.Focus()
+        TextBoxBilddatei.SelectAll()
+    End Sub
+
+    Private Sub MenuItemSpeichernunter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSpeichernunter.Click
+        SaveFileDialog1.InitialDirectory = bild_select.path
+        SaveFileDialog1.FileName = bild_select.filename
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
+            bild_select.save(SaveFileDialog1.FileName)
+            IO.File.Copy(bild_select.file, bild_select.pathSave, True)
+            Album(1).refreshThumbVerzeichnis(ClassTree.PathSelect)
+        End If
+    End Sub
+
+#End Region
+
 End Class
