@@ -818,10 +818,10 @@ Public Class ClassThumbBild
 
                 myfile = New FileInfo(filename)
 
-                If UCase(myfile.Extension) = ".VERK" Then
+                If UCase(myfile.Extension) = ".VÉRK" Then
                     '-------Ermitteln der Datei anhand eines Verknüpfungscodes------
                     FileOpen(1, file, OpenMode.Input)
-                    ' Files with the ".VERK" extension make this item a Verknüpfung. The image
+                    ' Files with the ".VÉRK" extension make this item a Verknüpfung. The image
                     ' path is read from the first field of that file and used as fileold. File
                     ' number 1 is also used by verknüpfungLaden and bildFormatÄndern and must not
                     ' be open elsewhere at the same time. The lock only covers this instance.
@@ -830,7 +830,7 @@ Public Class ClassThumbBild
                     art = MyThumbBildart.Verknüpfung
                 Else
                     '------Ermitteln ob es eine Kopie ist-----------
-                    If IO.File.Exists(Left(file, Len(file) - Len(extension)) & ".Kopi") Then
+                    If IO.File.Exists(Left(file, Len(file) - 3) & ".Kopi") Then
                         ' art changes to Kopie only when the companion ".Kopi" file exists;
                         ' otherwise it keeps its earlier value.
                         art = MyThumbBildart.Kopie

@@ -58,7 +58,7 @@ Public Class ClassUndo
 
                     datei = sf.PfadTemp & "\" & "TelreNorUndo" & i & ".tmp"
                     Try
-                        If (IO.File.GetAttributes(datei) And IO.FileAttributes.ReadOnly) = IO.FileAttributes.ReadOnly Then
+                        If (IO.File.GetAttributes(datei) And IO.FileAttributes.ReadOnly = IO.FileAttributes.ReadOnly) <> 0 Then
                             IO.File.SetAttributes(datei, IO.FileAttributes.Archive)
                         End If
                     Catch ex As Exception

@@ -2362,7 +2362,7 @@ Partial Public Class FrmMain
         '
         Me.ComboBoxBildtyp.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBoxBildtyp.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ComboBoxBildtyp.Items.AddRange(New Object() {"JPG", "BMP", "TIF", "GIF", "RAW"})
+        Me.ComboBoxBildtyp.Items.AddRange(New Object() {"JPG", "BMP", "TIF", "GIF"})
         Me.ComboBoxBildtyp.Location = New System.Drawing.Point(8, 72)
         Me.ComboBoxBildtyp.Name = "ComboBoxBildtyp"
         Me.ComboBoxBildtyp.Size = New System.Drawing.Size(56, 21)

@@ -561,7 +561,7 @@ Partial Public Class FrmMain
 
 #End Region
 
-#Region " Exif, Löschen, Undo, Umbenennen, Speichern unter "
+#Region " Exif, Löschen, Undo, Umbenennen, Speichern unter, Vollbild "
 
     ''' <summary>
     ''' Writes a changed Exif text into the selected pictures when the box is left or Enter is
@@ -633,6 +633,15 @@ Partial Public Class FrmMain
             IO.File.Copy(bild_select.file, bild_select.pathSave, True)
             Album(1).refreshThumbVerzeichnis(ClassTree.PathSelect)
         End If
+    End Sub
+
+    Private Sub MenuItemVollbild_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemVollbild.Click, LinkLabelVollbild.LinkClicked
+        If formVollbildObjekt Is Nothing Then formVollbildObjekt = New FormVollbild
+        formVollbildObjekt.zeigen(bild_select.file)
+    End Sub
+
+#End Region
+
 #Region " Start und Ende "
 
     Private Sub FrmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
