@@ -1733,6 +1733,8 @@ Public Class ClassThumbBild
         SyncLock Me
             ' rec is in original pixels. An empty rectangle skips the edit but still refreshes.
             If rec.IsEmpty = False Then
+                ' As in drehen, recZoom is cleared: it no longer fits the cropped picture.
+                Me.recZoom = Nothing
                 Dim codec As RasterCodecs
                 Dim image As IRasterImage
                 codec = New RasterCodecs
@@ -2030,7 +2032,7 @@ Public Class ClassThumbBild
     '-------------------------------------Bildrahmen zufügen-----------------------------------------
     Public Sub bildrahmenSetzen()
         ' PenAlignment.Inset keeps the whole border of width foto.bildrahmenStärke inside the
-        ' image edges. The thumbnail is not rebuilt here.
+        ' image edges. The thumbnail is rebuilt afterwards, as in Beschriften.
         Dim codec As RasterCodecs
         Dim container As RasterImageGdiPlusGraphicsContainer
         Dim grafik As Graphics
@@ -2053,6 +2055,7 @@ Public Class ClassThumbBild
             container.Dispose()
             save(image)
             image.Dispose()
+            refresh()
         Catch ex As Exception
             sf.fehlerLog("Beschriften " & ex.Message)
         End Try

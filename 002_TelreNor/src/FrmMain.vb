@@ -366,6 +366,7 @@ Partial Public Class FrmMain
         LabelWert.Text = regler.Value
         LabelWert.Top = regler.Top - LabelWert.Height
         LabelWert.Visible = True
+        LabelWert.BringToFront()
     End Sub
 
     Private Sub LabelWert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabelWert.Click
@@ -500,6 +501,7 @@ Partial Public Class FrmMain
     Private Sub TextBoxBildGröße_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxBildBreite.KeyPress, TextBoxBildHöhe.KeyPress
         LinkLabelGrößeÄndern.Visible = True
         ComboBoxEinheit.Visible = True
+        ComboBoxEinheit.BringToFront()
         CheckBoxVerhältnisGleich.Visible = True
     End Sub
 
