@@ -299,9 +299,9 @@ Public Class ClassTree
                     formmain.MenuItemSortGröße.Checked = False
                     formmain.MenuItemSortName.Checked = False
                 Else
-                    If foto.Sortierung = 0 Then formmain.MenuItemSortName.Checked = True
-                    If foto.Sortierung = 1 Then formmain.MenuItemSortDatum.Checked = True
-                    If foto.Sortierung = 2 Then formmain.MenuItemSortGröße.Checked = True
+                    formmain.MenuItemSortName.Checked = (foto.Sortierung = 0)
+                    formmain.MenuItemSortDatum.Checked = (foto.Sortierung = 1)
+                    formmain.MenuItemSortGröße.Checked = (foto.Sortierung = 2)
                     foto.diashowOrdner = False
                 End If
                 If Album(0).thumbCount > 0 Then

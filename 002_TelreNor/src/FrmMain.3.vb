@@ -879,6 +879,7 @@ Partial Public Class FrmMain
         Me.PanelSeite.AutoScrollMinSize = New System.Drawing.Size(10, 10)
         Me.PanelSeite.BackColor = System.Drawing.Color.DarkGray
         Me.PanelSeite.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.PanelSeite.ContextMenu = Me.ContextMenuAnzahlBilder
         Me.PanelSeite.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelSeite.Location = New System.Drawing.Point(200, 30)
         Me.PanelSeite.Name = "PanelSeite"

@@ -326,4 +326,262 @@ Partial Public Class FrmMain
 
 #End Region
 
+#Region " Ordner und Bilder anzeigen "
+
+    Private Sub TreeViewArbeitsplatz_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeViewArbeitsplatz.BeforeExpand
+        ' Der Platzhalter "." steht für noch nicht gelesene Unterordner.
+        If e.Node.Nodes.Count > 0 AndAlso e.Node.Nodes(0).Text = "." Then treeArbeitsplatz.ReadDirectories(e.Node)
+    End Sub
+
+    Private Sub TreeViewArbeitsplatz_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewArbeitsplatz.AfterSelect
+        ClassTree.treeOrdnerartSelect = ClassThumbColl.MyOrdnertyp.Arbeitsplatz
+        treeArbeitsplatz.Selected(TreeViewArbeitsplatz, e.Node)
+        treeArbeitsplatz.SelectPath(ClassTree.PathSelect)
+        tab.TabPageStatusÄndern(ClassTabPage.MyTabpage.Ordner)
+    End Sub
+
+    Private Sub PanelSeite_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelSeite.Paint
+        ' Die Kacheln liegen in Koordinaten des gescrollten Inhalts.
+        e.Graphics.TranslateTransform(PanelSeite.AutoScrollPosition.X, PanelSeite.AutoScrollPosition.Y)
+        Album(1).paint(e.Graphics)
+    End Sub
+
+    ''' <summary>
+    ''' Größe und Scrollbereich von PanelSeite ändern sich: nach einer halben Sekunde Ruhe legt
+    ''' TimerZoomSet die Vorschaubilder neu aus.
+    ''' </summary>
+    Private Sub FrmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize, PanelSeite.Resize
+        TimerZoomSet.Stop()
+        TimerZoomSet.Start()
+    End Sub
+
+    Private Sub TimerZoomSet_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerZoomSet.Tick
+        TimerZoomSet.Stop()
+        anzeige.zoomset(anzeige.thumbGröße)
+    End Sub
+
+#End Region
+
+#Region " Bilder auswählen "
+
+    ''' <summary>
+    ''' Die Form sieht jede Taste zuerst (KeyPreview), so merken strg und shift die Umschalttasten
+    ''' für den nächsten Klick auf PanelSeite.
+    ''' </summary>
+    Private Sub FrmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown, Me.KeyUp
+        strg = e.Control
+        shift = e.Shift
+    End Sub
+
+    ''' <summary>
+    ''' Id des Vorschaubilds unter dem Punkt p (Koordinaten von PanelSeite), 0 für leeren Platz.
+    ''' </summary>
+    Friend Function bildAnPosition(ByVal p As Point) As Integer
+        Dim coll As ClassThumbColl = thumb(Album(1).thumbSelect)
+        Dim i As Integer
+        p.Offset(-PanelSeite.AutoScrollPosition.X, -PanelSeite.AutoScrollPosition.Y)
+        For i = 1 To coll.bildCount
+            With bild(coll(i))
+                If .anzuzeigen And New Rectangle(.x, .y, .breite, .höhe).Contains(p) Then Return .id
+            End With
+        Next
+        Return 0
+    End Function
+
+    Private Sub auswahlAufheben(ByVal außer As Integer)
+        Dim i As Integer
+        For i = 1 To ClassThumbBild.count
+            If i <> außer And bild(i).selektiert Then bild(i).selektieren(False)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Wählt alle Bilder der Seite von bildVon bis bildBis (in der Reihenfolge der Seite) aus und
+    ''' alle anderen ab.
+    ''' </summary>
+    Private Sub auswahlBereich(ByVal bildVon As Integer, ByVal bildBis As Integer)
+        Dim coll As ClassThumbColl = thumb(Album(1).thumbSelect)
+        Dim i, von, bis As Integer
+        For i = 1 To coll.bildCount
+            If coll(i) = bildVon Then von = i
+            If coll(i) = bildBis Then bis = i
+        Next
+        For i = 1 To coll.bildCount
+            Dim drin As Boolean = i >= Math.Min(von, bis) And i <= Math.Max(von, bis)
+            If bild(coll(i)).selektiert <> drin Then bild(coll(i)).selektieren(drin)
+        Next
+        bild_select = bild(bildBis)
+    End Sub
+
+    ''' <summary>
+    ''' Zeigt die Seite des gewählten Bilds, ohne Auswahl wieder die Ordnerinformation.
+    ''' </summary>
+    Private Sub auswahlAnzeigen()
+        If IsNothing(bild_select) Then
+            tab.TabPageStatusÄndern(ClassTabPage.MyTabpage.Ordner)
+        Else
+            ' selektieren(False) setzt index auf 0, auch wenn noch Bilder gewählt sind.
+            ClassThumbBild.index = bild_select.id
+            bild_select.Bildoptionen(bild(0).getSelectedCount() = 1)
+        End If
+    End Sub
+
+    Private Sub PanelSeite_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseDown
+        ' Die rechte Taste öffnet nur ContextMenuAnzahlBilder.
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        Dim id As Integer = bildAnPosition(e.Location)
+        select_start = id
+        mehrfachSelektionAufheben = False
+        If id = 0 Then
+            auswahlAufheben(0)
+            bildwahl_von = 0
+        ElseIf strg Then
+            bild(id).selektieren(Not bild(id).selektiert)
+            bildwahl_von = id
+        ElseIf shift And bildwahl_von > 0 Then
+            auswahlBereich(bildwahl_von, id)
+        ElseIf bild(id).selektiert And bild(0).getSelectedCount() > 1 Then
+            ' Die Mehrfachauswahl bleibt zum Ziehen stehen; erst MouseUp hebt sie auf.
+            mehrfachSelektionAufheben = True
+        Else
+            auswahlAufheben(id)
+            If Not bild(id).selektiert Then bild(id).selektieren(True)
+            bildwahl_von = id
+        End If
+        auswahlAnzeigen()
+
+        ' Ab hier beginnt das Ziehen auf PanelSeite (Ausschnitt, Bilder auf den Katalog):
+        ' select_start ist das angeklickte Bild (0 = leerer Platz).
+    End Sub
+
+    Private Sub PanelSeite_MouseUpAuswahl(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseUp
+        If mehrfachSelektionAufheben Then
+            mehrfachSelektionAufheben = False
+            auswahlAufheben(select_start)
+            bildwahl_von = select_start
+            auswahlAnzeigen()
+        End If
+    End Sub
+
+    Private Sub MenuItemAlleMarkieren_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAlleMarkieren.Click
+        bild(0).selektierenAlle()
+        auswahlAnzeigen()
+    End Sub
+
+#End Region
+
+#Region " Bilder pro Zeile, Sortierung "
+
+    Private Sub MenuItemAnzahl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAnzahl1.Click, MenuItemAnzahl2.Click, MenuItemAnzahl3.Click, MenuItemAnzahl4.Click, MenuItemAnzahl5.Click, MenuItemAnzahl6.Click, MenuItemanzahl7.Click, MenuItemAnzahl8.Click, MenuItemAnzahl9.Click, MenuItemAnzahl10.Click,
+            MenuItemBild1.Click, MenuItemBild2.Click, MenuItemBild3.Click, MenuItemBild4.Click, MenuItemBild5.Click, MenuItemBild6.Click, MenuItemBild7.Click, MenuItemBild8.Click, MenuItemBild9.Click, MenuItemBild10.Click
+        ' Beide Menüs halten "n Bilder pro Zeile" an Index n - 1.
+        anzeige.zoomset(CType(sender, MenuItem).Index + 1)
+    End Sub
+
+    Private Sub MenuItemSort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSortName.Click, MenuItemSortDatum.Click, MenuItemSortGröße.Click
+        ' Name, Datum, Größe stehen im Menü untereinander wie FileInfoCompareType.
+        foto.Sortierung = CType(sender, MenuItem).Index - MenuItemSortName.Index
+        If foto.diashowOrdner Then
+            diashow.sort(foto.Sortierung)
+        Else
+            Album(1).deleteAlleThumbVerzeichnis()
+        End If
+    End Sub
+
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+        Select Case True
+            Case e.Button Is ToolBarButtonBilder1 : anzeige.zoomset(1)
+            Case e.Button Is ToolBarButtonBilder2 : anzeige.zoomset(2)
+            Case e.Button Is ToolBarButtonBilder3 : anzeige.zoomset(3)
+            Case e.Button Is ToolBarButtonBilder4 : anzeige.zoomset(4)
+            Case e.Button Is ToolBarButtonBilder5 : anzeige.zoomset(5)
+            Case e.Button Is ToolBarButtonBilder6 : anzeige.zoomset(6)
+            Case e.Button Is ToolBarButtonBilder7 : anzeige.zoomset(7)
+            Case e.Button Is ToolBarButtonBilder8 : anzeige.zoomset(8)
+            Case e.Button Is ToolBarButtonBilder9 : anzeige.zoomset(9)
+            Case e.Button Is ToolBarButtonOrdnerliste : MenuItemOrdnerliste_Click(sender, e)
+            Case e.Button Is ToolBarButtonBildoptionen : MenuItemBildoptionen_Click(sender, e)
+        End Select
+    End Sub
+
+#End Region
+
+#Region " Seiten rechts, Kopfzeilen und Leisten "
+
+    ''' <summary>
+    ''' Nummer des Tab-Knopfs für TabButtonPaint und selectButtonRechts: 0 ist die Titelzeile.
+    ''' </summary>
+    Private Function tabKnopf(ByVal sender As Object) As Integer
+        Return Array.IndexOf(New PictureBox() {PictureBoxTabPageTitel, PictureBoxTabPage1, PictureBoxTabpage2, PictureBoxTabPage3, PictureBoxTabPage4}, sender)
+    End Function
+
+    Private Sub PictureBoxTabPage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxTabPageTitel.Paint, PictureBoxTabPage1.Paint, PictureBoxTabpage2.Paint, PictureBoxTabPage3.Paint, PictureBoxTabPage4.Paint
+        tab.TabButtonPaint(e.Graphics, sender.Size, tabKnopf(sender))
+    End Sub
+
+    Private Sub PictureBoxTabPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxTabPage1.Click, PictureBoxTabpage2.Click, PictureBoxTabPage3.Click, PictureBoxTabPage4.Click
+        tab.selectButtonRechts(tabKnopf(sender))
+        If sender Is PictureBoxTabPage3 Then PictureBoxHistogramm.Refresh()
+    End Sub
+
+    Private Sub PictureBoxArbeitsplatz_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxArbeitsplatz.Paint
+        tab.TabButtonPaint(e.Graphics, sender.Size, "Arbeitsplatz")
+    End Sub
+
+    Private Sub PictureBoxKatalog_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxKatalog.Paint
+        tab.TabButtonPaint(e.Graphics, sender.Size, "Bilderkataloge")
+    End Sub
+
+    ''' <summary>
+    ''' Hintergrund der Ordnerliste im Verlauf der Optionen-Farben.
+    ''' </summary>
+    Private Sub PanelSteuerbuttons_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelSteuerbuttons.Paint, PanelKatalog.Paint
+        Dim rec As Rectangle = sender.ClientRectangle
+        If rec.Width > 0 And rec.Height > 0 Then
+            e.Graphics.FillRectangle(New System.Drawing.Drawing2D.LinearGradientBrush(rec, design.OptionenColor1, design.OptionenColor2, Drawing2D.LinearGradientMode.Vertical), rec)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Balken je Helligkeitswert der Vorschau des gewählten Bilds, auf den häufigsten Wert bezogen.
+    ''' </summary>
+    Private Sub PictureBoxHistogramm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxHistogramm.Paint
+        If IsNothing(bild_select) OrElse IsNothing(bild_select.image) Then Exit Sub
+        Dim werte() As Integer = bild_select.Histogram()
+        Dim größe As Size = PictureBoxHistogramm.ClientSize
+        Dim höchster As Integer = 1
+        Dim i As Integer
+        For i = 0 To werte.Length - 1
+            höchster = Math.Max(höchster, werte(i))
+        Next
+        For i = 0 To werte.Length - 1
+            Dim x As Single = CSng(i * größe.Width / werte.Length)
+            e.Graphics.DrawLine(Pens.Black, x, größe.Height, x, CSng(größe.Height - werte(i) / höchster * größe.Height))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Blendet panel ein oder aus; der Haken im Menü und der Knopf der Werkzeugleiste zum
+    ''' Wiedereinblenden folgen.
+    ''' </summary>
+    Private Sub panelEinAus(ByVal panel As Panel, ByVal menu As MenuItem, ByVal knopf As ToolBarButton)
+        panel.Visible = Not panel.Visible
+        menu.Checked = panel.Visible
+        knopf.Visible = Not panel.Visible
+    End Sub
+
+    Private Sub MenuItemOrdnerliste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemOrdnerliste.Click, PictureBoxButtonOrdnerliste.Click
+        panelEinAus(PanelSteuerbuttons, MenuItemOrdnerliste, ToolBarButtonOrdnerliste)
+    End Sub
+
+    Private Sub MenuItemBildoptionen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemBildoptionen.Click, PictureBoxButtonBildbearbeitung.Click
+        panelEinAus(PanelTabPage, MenuItemBildoptionen, ToolBarButtonBildoptionen)
+    End Sub
+
+    Private Sub MenuItemInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemInfo.Click
+        MSG("Info", sf.ProgrammName & vbNewLine & "Version " & sf.ProgrammVersion, "ok")
+    End Sub
+
+#End Region
+
 End Class

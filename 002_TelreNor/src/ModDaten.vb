@@ -260,6 +260,7 @@ Module ModDaten
                 Input(1, foto.druckRahmenStärke)
                 If foto.druckRahmenStärke < 1 Then foto.druckRahmenStärke = 10
 
+                Input(1, foto.Sortierung)
                 If foto.Sortierung = 0 Then
                     formmain.MenuItemSortName.Checked = True
                 End If
@@ -269,7 +270,6 @@ Module ModDaten
                 If foto.Sortierung = 2 Then
                     formmain.MenuItemSortGröße.Checked = True
                 End If
-                Input(1, foto.Sortierung)
 
                 If fass_x > 1.02 Then
                     Input(1, foto.DiashowÜbergang)
