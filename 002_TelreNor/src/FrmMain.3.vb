@@ -1516,9 +1516,11 @@ Partial Public Class FrmMain
         Me.PanelTabPageDiashow.Controls.Add(Me.LinklabelBildSounddatei)
         Me.PanelTabPageDiashow.Controls.Add(Me.TextBoxSoundBild)
         Me.PanelTabPageDiashow.Location = New System.Drawing.Point(8, 400)
+        Me.PanelTabPageDiashow.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelTabPageDiashow.Name = "PanelTabPageDiashow"
         Me.PanelTabPageDiashow.Size = New System.Drawing.Size(184, 64)
         Me.PanelTabPageDiashow.TabIndex = 12
+        Me.PanelTabPageDiashow.Visible = False
         '
         'LinkLabelDiashowExport2
         '
@@ -1727,6 +1729,7 @@ Partial Public Class FrmMain
         Me.PanelTabPageOrdnerinfo.Controls.Add(Me.Label19)
         Me.PanelTabPageOrdnerinfo.Controls.Add(Me.TextBoxOrdnerAnzahl)
         Me.PanelTabPageOrdnerinfo.Location = New System.Drawing.Point(8, 264)
+        Me.PanelTabPageOrdnerinfo.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelTabPageOrdnerinfo.Name = "PanelTabPageOrdnerinfo"
         Me.PanelTabPageOrdnerinfo.Size = New System.Drawing.Size(184, 56)
         Me.PanelTabPageOrdnerinfo.TabIndex = 10
@@ -1953,6 +1956,7 @@ Partial Public Class FrmMain
         Me.PanelTabPageProgramminfo.Controls.Add(Me.Label15)
         Me.PanelTabPageProgramminfo.Controls.Add(Me.LinkLabelVerbesserungsvorschläge)
         Me.PanelTabPageProgramminfo.Location = New System.Drawing.Point(8, 120)
+        Me.PanelTabPageProgramminfo.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelTabPageProgramminfo.Name = "PanelTabPageProgramminfo"
         Me.PanelTabPageProgramminfo.Size = New System.Drawing.Size(184, 56)
         Me.PanelTabPageProgramminfo.TabIndex = 6
@@ -2101,6 +2105,7 @@ Partial Public Class FrmMain
         Me.PanelTabPage3.Controls.Add(Me.Label7)
         Me.PanelTabPage3.Controls.Add(Me.PictureBoxHistogramm)
         Me.PanelTabPage3.Location = New System.Drawing.Point(8, 320)
+        Me.PanelTabPage3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelTabPage3.Name = "PanelTabPage3"
         Me.PanelTabPage3.Size = New System.Drawing.Size(184, 72)
         Me.PanelTabPage3.TabIndex = 9
@@ -2231,6 +2236,7 @@ Partial Public Class FrmMain
         Me.PanelTabPage1.Controls.Add(Me.Label1)
         Me.PanelTabPage1.Controls.Add(Me.TextBoxExifStichwörter)
         Me.PanelTabPage1.Location = New System.Drawing.Point(8, 192)
+        Me.PanelTabPage1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelTabPage1.Name = "PanelTabPage1"
         Me.PanelTabPage1.Size = New System.Drawing.Size(184, 56)
         Me.PanelTabPage1.TabIndex = 7
@@ -2454,6 +2460,7 @@ Partial Public Class FrmMain
         Me.PanelTabPage2.Controls.Add(Me.ButtonEchtvorschau)
         Me.PanelTabPage2.Controls.Add(Me.LabelWert)
         Me.PanelTabPage2.Location = New System.Drawing.Point(8, 264)
+        Me.PanelTabPage2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelTabPage2.Name = "PanelTabPage2"
         Me.PanelTabPage2.Size = New System.Drawing.Size(184, 48)
         Me.PanelTabPage2.TabIndex = 8

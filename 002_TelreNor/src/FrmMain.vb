@@ -580,6 +580,10 @@ Partial Public Class FrmMain
 
     Private Sub MenuItemInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemInfo.Click
         MSG("Info", sf.ProgrammName & vbNewLine & "Version " & sf.ProgrammVersion, "ok")
+    End Sub
+
+#End Region
+
 #Region " Start und Ende "
 
     Private Sub FrmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
