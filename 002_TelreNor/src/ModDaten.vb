@@ -117,8 +117,8 @@ Module ModDaten
 
         Catch ex As Exception
             MSG("Fehlermeldung", "Fehler beim Speichern der Parameterdatei!" + vbNewLine + ex.Message, "ok")
-            sf.fehlerLog("Parameterdatei 001")
             FileClose(1)
+            sf.fehlerLog("Parameterdatei 001")
         End Try
 
 
@@ -300,8 +300,8 @@ Module ModDaten
 
         Catch ex As Exception
             MSG("Fehlermeldung", "Fehler beim Laden der Parameterdatei!" + vbNewLine + ex.Message, "ok")
-            sf.fehlerLog("Parameterdatei 002")
             FileClose(1)
+            sf.fehlerLog("Parameterdatei 002")
         End Try
 
         Try
@@ -348,8 +348,8 @@ Module ModDaten
             End If
         Catch ex As Exception
             MSG("Fehlermeldung", "Fehler beim Laden der Keydatei!" + vbNewLine + ex.Message, "ok")
-            sf.fehlerLog("Keydatei 001")
             FileClose(1)
+            sf.fehlerLog("Keydatei 001")
         End Try
 
     End Sub

@@ -1,0 +1,84 @@
+Imports TelreNor
+
+Namespace Tests
+
+    ' TelreNor: der Start (ModInit.starten, der Teil von Sub Main vor Application.Run) und die ini.
+    <TestFixture, Apartment(Threading.ApartmentState.STA)>
+    Public Class StartTest
+
+        Private meldungen As New List(Of String)
+        Private WithEvents meldungenSchließen As New Timer With {.Interval = 100}
+
+        ' Schließt jede Meldung (FrmMsg) und merkt sich ihren Text, damit kein Dialog den Test anhält.
+        Private Sub meldungenSchließen_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles meldungenSchließen.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                If TypeOf f Is FrmMsg Then
+                    meldungen.Add(CType(f, FrmMsg).TextBox1.Text)
+                    f.Close()
+                End If
+            Next
+        End Sub
+
+        <SetUp>
+        Public Sub Vorbereiten()
+            ' Ein erster Start: keine ini und keine Testzeit-Daten von früheren Läufen
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "sff.ini"))
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "info.rtf"))
+            If GetSetting("CdCopy", "Settings", "1337", "") <> "" Then DeleteSetting("CdCopy")
+            Dim katalog As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Meine Bilderkataloge", "Urlaub")
+            IO.Directory.CreateDirectory(katalog)
+            IO.File.WriteAllText(IO.Path.Combine(katalog, "Katalog.ini"), "Katalog,Urlaub,1,2,Typ=0" & vbCrLf)
+            meldungenSchließen.Start()
+        End Sub
+
+        <TearDown>
+        Public Sub Aufräumen()
+            meldungenSchließen.Stop()
+            ' Der Ladethread ist ein Vordergrund-Thread: anhalten, sonst endet der Testlauf nie
+            ModInit.thread.ThreadLadenStop = True
+            Do While (ModInit.threadLaden.ThreadState And Threading.ThreadState.Suspended) = 0 AndAlso ModInit.threadLaden.IsAlive
+                Threading.Thread.Sleep(10)
+            Loop
+            If ModInit.threadLaden.IsAlive Then ModInit.threadLaden.Resume()
+            ModInit.threadLaden.Join(2000)
+            ModInit.formmain.Dispose()
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "sff.ini"))
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "info.rtf"))
+        End Sub
+
+        <Test>
+        Public Sub StartFülltBäumeUndIniLiestZurück()
+            ModInit.starten()
+
+            Assert.IsFalse(ModInit.threadLaden.IsBackground)
+            Assert.IsTrue(ModInit.threadLaden.IsAlive, "Ladethread gestartet")
+            Assert.AreEqual(1, ModInit.Album(1).id)
+            Assert.AreEqual(1, ModInit.Album(0).index)
+            Assert.AreEqual("Programminformation", ModInit.tab(0))
+            Assert.IsTrue(ModInit.sf.TrialTage > 0 AndAlso Not ModInit.sf.trialVorbei, "im Testzeitraum")
+            Assert.IsFalse(ModInit.formmain.LabelTrial.Visible)
+
+            Dim ordner As List(Of String) = ModInit.formmain.TreeViewArbeitsplatz.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToList()
+            Assert.AreEqual({"eigene Bilder", "eigene Dateien", "Desktop"}, ordner.Take(3))
+            Assert.Greater(ordner.Count, 3, "Laufwerke")
+            Assert.AreEqual("Urlaub", ModInit.formmain.TreeViewKatalog.Nodes(0).Text)
+
+            ' Werte, die die ini erst ab Version 1.03 (Übergang) bzw. über FrmMeinung (Haken) hält
+            ModInit.foto.DiashowÜbergang = 5
+            ModInit.foto.mailServer = "localhost"
+            ModInit.sf.MeinungSendenNichtAnzeigen = True
+            parameter_speichern()
+            ModInit.foto.DiashowÜbergang = 0
+            ModInit.foto.mailServer = ""
+            ModInit.sf.MeinungSendenNichtAnzeigen = False
+            parameter_laden()
+
+            Assert.IsEmpty(meldungen)
+            Assert.AreEqual(5, ModInit.foto.DiashowÜbergang)
+            Assert.AreEqual("localhost", ModInit.foto.mailServer)
+            Assert.IsTrue(ModInit.sf.MeinungSendenNichtAnzeigen)
+        End Sub
+
+    End Class
+
+End Namespace
