@@ -1005,7 +1005,9 @@ Public Class ClassThumbBild
         On Error Resume Next
         com = codec.ReadComment(filereal, 1, RasterCommentMetadataType.Description)
         If Not IsNothing(com) Then
-            Me.ExifTitel = com.ToAscii()
+            ' Description holds "title|keywords" (see ClassFoto.exifStichworte).
+            Me.ExifTitel = Split(com.ToAscii(), "|")(0)
+            Me.ExifStichworte = Mid(com.ToAscii(), Len(Me.ExifTitel) + 2)
         End If
 
 
