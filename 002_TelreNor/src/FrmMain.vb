@@ -358,6 +358,10 @@ Partial Public Class FrmMain
     Private Sub TimerZoomSet_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerZoomSet.Tick
         TimerZoomSet.Stop()
         anzeige.zoomset(anzeige.thumbGröße)
+    End Sub
+
+#End Region ' Ordner und Bilder anzeigen
+
 #Region " Bearbeiten: Spiegeln, Drehen, Regler "
 
     ''' <summary>
@@ -521,6 +525,10 @@ Partial Public Class FrmMain
     Private Sub MenuItemAlleMarkieren_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAlleMarkieren.Click
         bild(0).selektierenAlle()
         auswahlAnzeigen()
+    End Sub
+
+#End Region ' Bilder auswählen
+
 #Region " Bearbeiten: Ausschnitt, Zuschneiden, Rote Augen, Zoom "
 
     ''' <summary>
@@ -731,7 +739,7 @@ Partial Public Class FrmMain
         End Select
     End Sub
 
-#End Region
+#End Region ' Bilder pro Zeile, Sortierung
 
 #Region " Seiten rechts, Kopfzeilen und Leisten "
 
@@ -807,6 +815,10 @@ Partial Public Class FrmMain
 
     Private Sub MenuItemInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemInfo.Click
         MSG("Info", sf.ProgrammName & vbNewLine & "Version " & sf.ProgrammVersion, "ok")
+    End Sub
+
+#End Region ' Seiten rechts, Kopfzeilen und Leisten
+
 #Region " Exif, Löschen, Undo, Umbenennen, Speichern unter, Vollbild "
 
     ''' <summary>
