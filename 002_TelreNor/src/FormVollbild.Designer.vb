@@ -21,6 +21,7 @@ Partial Class FormVollbild
         Me.KeyPreview = True
         Me.Name = "FormVollbild"
         Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Vollbild"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.ResumeLayout(False)

@@ -19,6 +19,8 @@ Public Class FormVollbild
         Using stream As New IO.FileStream(datei, IO.FileMode.Open, IO.FileAccess.Read), bild As Image = Image.FromStream(stream)
             PictureBoxVollbild.Image = New Bitmap(bild)
         End Using
+        ' Ohne Fenstermanager (X11) gilt Maximized nicht: den ganzen Bildschirm selbst nehmen
+        Me.Bounds = Screen.PrimaryScreen.Bounds
         Me.ShowDialog()
     End Sub
 
