@@ -6,18 +6,7 @@ Namespace Tests
     <TestFixture, Apartment(Threading.ApartmentState.STA)>
     Public Class StartTest
 
-        Private meldungen As New List(Of String)
-        Private WithEvents meldungenSchließen As New Timer With {.Interval = 100}
-
-        ' Schließt jede Meldung (FrmMsg) und merkt sich ihren Text, damit kein Dialog den Test anhält.
-        Private Sub meldungenSchließen_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles meldungenSchließen.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                If TypeOf f Is FrmMsg Then
-                    meldungen.Add(CType(f, FrmMsg).TextBox1.Text)
-                    f.Close()
-                End If
-            Next
-        End Sub
+        Private meldungen As New Meldungen
 
         <SetUp>
         Public Sub Vorbereiten()
@@ -28,19 +17,13 @@ Namespace Tests
             Dim katalog As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Meine Bilderkataloge", "Urlaub")
             IO.Directory.CreateDirectory(katalog)
             IO.File.WriteAllText(IO.Path.Combine(katalog, "Katalog.ini"), "Katalog,Urlaub,1,2,Typ=0" & vbCrLf)
-            meldungenSchließen.Start()
+            meldungen.Start()
         End Sub
 
         <TearDown>
         Public Sub Aufräumen()
-            meldungenSchließen.Stop()
-            ' Der Ladethread ist ein Vordergrund-Thread: anhalten, sonst endet der Testlauf nie
-            ModInit.thread.ThreadLadenStop = True
-            Do While (ModInit.threadLaden.ThreadState And Threading.ThreadState.Suspended) = 0 AndAlso ModInit.threadLaden.IsAlive
-                Threading.Thread.Sleep(10)
-            Loop
-            If ModInit.threadLaden.IsAlive Then ModInit.threadLaden.Resume()
-            ModInit.threadLaden.Join(2000)
+            meldungen.Halt()
+            ladethreadBeenden()
             ModInit.formmain.Dispose()
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, "sff.ini"))
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, "info.rtf"))
@@ -73,7 +56,7 @@ Namespace Tests
             ModInit.sf.MeinungSendenNichtAnzeigen = False
             parameter_laden()
 
-            Assert.IsEmpty(meldungen)
+            Assert.IsEmpty(meldungen.Texte)
             Assert.AreEqual(5, ModInit.foto.DiashowÜbergang)
             Assert.AreEqual("localhost", ModInit.foto.mailServer)
             Assert.IsTrue(ModInit.sf.MeinungSendenNichtAnzeigen)

@@ -734,6 +734,8 @@ Partial Public Class FrmMain
             Case e.Button Is ToolBarButtonBilder7 : anzeige.zoomset(7)
             Case e.Button Is ToolBarButtonBilder8 : anzeige.zoomset(8)
             Case e.Button Is ToolBarButtonBilder9 : anzeige.zoomset(9)
+            Case e.Button Is ToolBarButtonZurück : MenuItemUndo_Click(sender, e)
+            Case e.Button Is ToolBarButtonLöschen : MenuItemLöschen_Click(sender, e)
             Case e.Button Is ToolBarButtonOrdnerliste : MenuItemOrdnerliste_Click(sender, e)
             Case e.Button Is ToolBarButtonBildoptionen : MenuItemBildoptionen_Click(sender, e)
         End Select

@@ -1,0 +1,41 @@
+Imports TelreNor
+
+Namespace Tests
+
+    ' Für Tests, die TelreNor wie Sub Main starten (ModInit.starten): schließt jede Meldung (FrmMsg)
+    ' und merkt sich ihren Text, damit kein Dialog den Test anhält.
+    Public Class Meldungen
+        Public ReadOnly Texte As New List(Of String)
+        Private WithEvents uhr As New Timer With {.Interval = 100}
+
+        Private Sub uhr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles uhr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                If TypeOf f Is FrmMsg Then
+                    Texte.Add(CType(f, FrmMsg).TextBox1.Text)
+                    f.Close()
+                End If
+            Next
+        End Sub
+
+        Public Sub Start()
+            uhr.Start()
+        End Sub
+
+        Public Sub Halt()
+            uhr.Stop()
+        End Sub
+    End Class
+
+    Public Module Programmlauf
+        ' Der Ladethread ist ein Vordergrund-Thread: anhalten, sonst endet der Testlauf nie
+        Public Sub ladethreadBeenden()
+            ModInit.thread.ThreadLadenStop = True
+            Do While (ModInit.threadLaden.ThreadState And Threading.ThreadState.Suspended) = 0 AndAlso ModInit.threadLaden.IsAlive
+                Threading.Thread.Sleep(10)
+            Loop
+            If ModInit.threadLaden.IsAlive Then ModInit.threadLaden.Resume()
+            ModInit.threadLaden.Join(2000)
+        End Sub
+    End Module
+
+End Namespace
