@@ -207,6 +207,7 @@ Public Const MeinungMailadresse As String = "meinung@example.com"
         design.OptionenColor2 = Color.White
         design.Ziehpunkt_farbe = Color.Black
         design.Ziehrahmen_farbe = Color.Black
+        design.diaRand = 6
 
         Pool = New ClassPool
         thread = New ClassThread
