@@ -420,7 +420,7 @@ Partial Public Class FrmMain
         If Not bild_select Is Nothing Then bild_select.Bildoptionen(False)
     End Sub
 
-#End Region
+#End Region ' Bearbeiten: Spiegeln, Drehen, Regler
 
 #Region " Bilder auswählen "
 
@@ -633,7 +633,7 @@ Partial Public Class FrmMain
         bild_select.Bildoptionen(False)
     End Sub
 
-#End Region
+#End Region ' Bearbeiten: Ausschnitt, Zuschneiden, Rote Augen, Zoom
 
 #Region " Bearbeiten: Größe, Bildtyp, Beschriften, Bildrahmen "
 
@@ -705,7 +705,7 @@ Partial Public Class FrmMain
         bearbeitenStapel("bildrahmensetzen")
     End Sub
 
-#End Region
+#End Region ' Bearbeiten: Größe, Bildtyp, Beschriften, Bildrahmen
 
 #Region " Bilder pro Zeile, Sortierung "
 
@@ -902,7 +902,7 @@ Partial Public Class FrmMain
         formVollbildObjekt.zeigen(bild_select.file)
     End Sub
 
-#End Region
+#End Region ' Exif, Löschen, Undo, Umbenennen, Speichern unter, Vollbild
 
 #Region " Start und Ende "
 
