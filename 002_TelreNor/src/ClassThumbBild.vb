@@ -1533,7 +1533,7 @@ Public Class ClassThumbBild
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                 sf.fehlerLog("ClassBild-Übernehmen 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            filezoom.Dispose()
+            If Not IsNothing(filezoom) Then filezoom.Dispose()
 
         End SyncLock
     End Function
@@ -1748,7 +1748,7 @@ Public Class ClassThumbBild
                     MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                     sf.fehlerLog("ClassBild-Zuschneiden 001" & Chr(13) & Chr(10) & ex.Message)
                 End Try
-                image.Dispose()
+                If Not IsNothing(image) Then image.Dispose()
             End If
             refresh()
         End SyncLock
@@ -1772,7 +1772,7 @@ Public Class ClassThumbBild
                     MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                     sf.fehlerLog("ClassBild-Zuschneiden 001" & Chr(13) & Chr(10) & ex.Message)
                 End Try
-                image.Dispose()
+                If Not IsNothing(image) Then image.Dispose()
             End If
             refresh()
         End SyncLock
@@ -1914,7 +1914,7 @@ Public Class ClassThumbBild
             Catch ex As Exception
                 sf.fehlerLog("ClassBild-drehen 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            image.Dispose()
+            If Not IsNothing(image) Then image.Dispose()
         End SyncLock
     End Sub
     Public Sub spiegeln()
@@ -1938,7 +1938,7 @@ Public Class ClassThumbBild
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                 sf.fehlerLog("ClassBild-drehen 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            filelead.Dispose()
+            If Not IsNothing(filelead) Then filelead.Dispose()
         End SyncLock
     End Sub
     Public Sub größeÄndern(ByVal breite As Int32, ByVal höhe As Int32)
@@ -1964,7 +1964,7 @@ Public Class ClassThumbBild
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                 sf.fehlerLog("ClassBild-größeändern 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            filelead.Dispose()
+            If Not IsNothing(filelead) Then filelead.Dispose()
         End SyncLock
     End Sub
     ''' <summary>

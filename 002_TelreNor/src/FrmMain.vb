@@ -849,13 +849,14 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' True once the user has typed into TextBoxBilddatei. Bildoptionen sets its text without
-    ''' the focus being there.
+    ''' The picture whose name the user is typing into TextBoxBilddatei (Modified). The text that
+    ''' Bildoptionen puts in clears it. Leave can come after another picture has been selected,
+    ''' so the rename goes to this picture, not to bild_select.
     ''' </summary>
-    Private bilddateiGeändert As Boolean
+    Private bildUmbenennen As ClassThumbBild
 
     Private Sub TextBoxBilddatei_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBilddatei.TextChanged
-        bilddateiGeändert = TextBoxBilddatei.Focused
+        bildUmbenennen = If(TextBoxBilddatei.Modified, bild_select, Nothing)
     End Sub
 
     Private Sub TextBoxBilddatei_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxBilddatei.KeyDown
@@ -863,22 +864,22 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' Renames the selected picture's file to the typed name with its old extension. When a
-    ''' catalog is shown, its slideshow entry follows the new name.
+    ''' Renames the picture's file to the typed name with its old extension. When a catalog is
+    ''' shown, its slideshow entry follows the new name.
     ''' </summary>
     Private Sub TextBoxBilddatei_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBilddatei.Leave
-        If Not bilddateiGeändert Or bild_select Is Nothing Then Exit Sub
-        bilddateiGeändert = False
-        If TextBoxBilddatei.Text = bild_select.fileNameOhneExt Then Exit Sub
-        Dim nameNeu As String = TextBoxBilddatei.Text & Mid(bild_select.filename, Len(bild_select.fileNameOhneExt) + 1)
+        Dim b As ClassThumbBild = bildUmbenennen
+        bildUmbenennen = Nothing
+        If b Is Nothing OrElse TextBoxBilddatei.Text = b.fileNameOhneExt Then Exit Sub
+        Dim nameNeu As String = TextBoxBilddatei.Text & Mid(b.filename, Len(b.fileNameOhneExt) + 1)
         Try
-            IO.File.Move(bild_select.file, IO.Path.Combine(bild_select.path, nameNeu))
-            If foto.diashowOrdner And diashow.getIndex(bild_select.filename) > 0 Then diashowBild(diashow.getIndex(bild_select.filename)).Bilddatei = nameNeu
-            bild_select.file = IO.Path.Combine(bild_select.path, nameNeu)
-            TextBoxVerzeichnisDatei.Text = bild_select.file
+            IO.File.Move(b.file, IO.Path.Combine(b.path, nameNeu))
+            If foto.diashowOrdner And diashow.getIndex(b.filename) > 0 Then diashowBild(diashow.getIndex(b.filename)).Bilddatei = nameNeu
+            b.file = IO.Path.Combine(b.path, nameNeu)
+            TextBoxVerzeichnisDatei.Text = b.file
         Catch ex As Exception
             MSG("Umbenennen", "Die Datei konnte nicht umbenannt werden!" & vbNewLine & ex.Message, "ok")
-            TextBoxBilddatei.Text = bild_select.fileNameOhneExt
+            TextBoxBilddatei.Text = b.fileNameOhneExt
         End Try
     End Sub
 
