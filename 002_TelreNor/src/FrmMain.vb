@@ -453,6 +453,123 @@ Partial Public Class FrmMain
         For i As Integer = 1 To coll.bildCount
             With bild(coll(i))
                 If .anzuzeigen AndAlso (New Rectangle(.x, .y, .breite, .höhe)).Contains(p) Then Return .id
+#Region " Ordner und Bilder anzeigen "
+
+    Private Sub TreeViewArbeitsplatz_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeViewArbeitsplatz.BeforeExpand
+        ' Der Platzhalter "." steht für noch nicht gelesene Unterordner.
+        If e.Node.Nodes.Count > 0 AndAlso e.Node.Nodes(0).Text = "." Then treeArbeitsplatz.ReadDirectories(e.Node)
+    End Sub
+
+    Private Sub TreeViewArbeitsplatz_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewArbeitsplatz.AfterSelect
+        ClassTree.treeOrdnerartSelect = ClassThumbColl.MyOrdnertyp.Arbeitsplatz
+        treeArbeitsplatz.Selected(TreeViewArbeitsplatz, e.Node)
+        treeArbeitsplatz.SelectPath(ClassTree.PathSelect)
+        tab.TabPageStatusÄndern(ClassTabPage.MyTabpage.Ordner)
+    End Sub
+
+    Private Sub PanelSeite_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelSeite.Paint
+        ' Die Kacheln liegen in Koordinaten des gescrollten Inhalts.
+        e.Graphics.TranslateTransform(PanelSeite.AutoScrollPosition.X, PanelSeite.AutoScrollPosition.Y)
+        Album(1).paint(e.Graphics)
+    End Sub
+
+    ''' <summary>
+    ''' Größe und Scrollbereich von PanelSeite ändern sich: nach einer halben Sekunde Ruhe legt
+    ''' TimerZoomSet die Vorschaubilder neu aus.
+    ''' </summary>
+    Private Sub FrmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize, PanelSeite.Resize
+        TimerZoomSet.Stop()
+        TimerZoomSet.Start()
+    End Sub
+
+    Private Sub TimerZoomSet_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerZoomSet.Tick
+        TimerZoomSet.Stop()
+        anzeige.zoomset(anzeige.thumbGröße)
+    End Sub
+
+#End Region ' Ordner und Bilder anzeigen
+
+#Region " Bearbeiten: Spiegeln, Drehen, Regler "
+
+    ''' <summary>
+    ''' Runs one batch edit on the selected pictures: FrmFortschritt walks them and dispatches on
+    ''' ModInit.bearbeitung.
+    ''' </summary>
+    Private Sub bearbeitenStapel(ByVal art As String)
+        ModInit.bearbeitung = art
+        Dim frm As New FrmFortschritt
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub MenuItemSpiegeln_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSpiegeln.Click, LinkLabelSpiegeln.LinkClicked
+        bearbeitenStapel("spiegeln")
+    End Sub
+
+    Private Sub MenuItemDreheLinks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemDreheLinks.Click, LinkLabelDreheLinks.LinkClicked
+        bearbeitenStapel("drehelinks")
+    End Sub
+
+    Private Sub MenuItemDreheRechts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemDreheRechts.Click, LinkLabelDreheRechts.LinkClicked
+        bearbeitenStapel("dreherechts")
+    End Sub
+
+    ''' <summary>
+    ''' Scroll comes from the user only; Bildoptionen sets Value itself. The preview shows the new
+    ''' value at once, and LabelWert shows it above the bar.
+    ''' </summary>
+    Private Sub TrackBar_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarScharf.Scroll, TrackBarKontrast.Scroll, TrackBarHelligkeit.Scroll, TrackBarFarbintensität.Scroll, TrackBarDrehung.Scroll
+        Dim regler As TrackBar = sender
+        If regler Is TrackBarScharf Then foto.Schärfe(regler.Value)
+        If regler Is TrackBarKontrast Then foto.Kontrast(regler.Value)
+        If regler Is TrackBarHelligkeit Then foto.Helligkeit(regler.Value)
+        If regler Is TrackBarFarbintensität Then foto.Farbintensität(regler.Value)
+        If regler Is TrackBarDrehung Then foto.Drehen(regler.Value)
+        ButtonEchtvorschau.Enabled = True
+        ButtonÜbernehmen.Enabled = True
+        LabelWert.Text = regler.Value
+        LabelWert.Top = regler.Top - LabelWert.Height
+        LabelWert.Visible = True
+        LabelWert.BringToFront()
+    End Sub
+
+    Private Sub LabelWert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabelWert.Click
+        LabelWert.Visible = False
+    End Sub
+
+    Private Sub ButtonEchtvorschau_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonEchtvorschau.Click
+        foto.echtvorschau()
+    End Sub
+
+    Private Sub ButtonÜbernehmen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonÜbernehmen.Click
+        bearbeitenStapel("übernehmen")
+        LabelWert.Visible = False
+        ' Sets the bars and the pictures' settings back to 0 and disables both buttons.
+        If Not bild_select Is Nothing Then bild_select.Bildoptionen(False)
+    End Sub
+
+#End Region ' Bearbeiten: Spiegeln, Drehen, Regler
+
+#Region " Bilder auswählen "
+
+    ''' <summary>
+    ''' Die Form sieht jede Taste zuerst (KeyPreview), so merken strg und shift die Umschalttasten
+    ''' für den nächsten Klick auf PanelSeite.
+    ''' </summary>
+    Private Sub FrmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown, Me.KeyUp
+        strg = e.Control
+        shift = e.Shift
+    End Sub
+
+    ''' <summary>
+    ''' Id des Vorschaubilds unter dem Punkt p (Koordinaten von PanelSeite), 0 für leeren Platz.
+    ''' </summary>
+    Friend Function bildAnPosition(ByVal p As Point) As Integer
+        Dim coll As ClassThumbColl = thumb(Album(1).thumbSelect)
+        Dim i As Integer
+        p.Offset(-PanelSeite.AutoScrollPosition.X, -PanelSeite.AutoScrollPosition.Y)
+        For i = 1 To coll.bildCount
+            With bild(coll(i))
+                If .anzuzeigen And New Rectangle(.x, .y, .breite, .höhe).Contains(p) Then Return .id
             End With
         Next
         Return 0
@@ -694,6 +811,462 @@ Partial Public Class FrmMain
     End Sub
 
 #End Region
+    Private Sub auswahlAufheben(ByVal außer As Integer)
+        Dim i As Integer
+        For i = 1 To ClassThumbBild.count
+            If i <> außer And bild(i).selektiert Then bild(i).selektieren(False)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Wählt alle Bilder der Seite von bildVon bis bildBis (in der Reihenfolge der Seite) aus und
+    ''' alle anderen ab.
+    ''' </summary>
+    Private Sub auswahlBereich(ByVal bildVon As Integer, ByVal bildBis As Integer)
+        Dim coll As ClassThumbColl = thumb(Album(1).thumbSelect)
+        Dim i, von, bis As Integer
+        For i = 1 To coll.bildCount
+            If coll(i) = bildVon Then von = i
+            If coll(i) = bildBis Then bis = i
+        Next
+        For i = 1 To coll.bildCount
+            Dim drin As Boolean = i >= Math.Min(von, bis) And i <= Math.Max(von, bis)
+            If bild(coll(i)).selektiert <> drin Then bild(coll(i)).selektieren(drin)
+        Next
+        bild_select = bild(bildBis)
+    End Sub
+
+    ''' <summary>
+    ''' Zeigt die Seite des gewählten Bilds, ohne Auswahl wieder die Ordnerinformation.
+    ''' </summary>
+    Private Sub auswahlAnzeigen()
+        If IsNothing(bild_select) Then
+            tab.TabPageStatusÄndern(ClassTabPage.MyTabpage.Ordner)
+        Else
+            ' selektieren(False) setzt index auf 0, auch wenn noch Bilder gewählt sind.
+            ClassThumbBild.index = bild_select.id
+            bild_select.Bildoptionen(bild(0).getSelectedCount() = 1)
+        End If
+    End Sub
+
+    Private Sub PanelSeite_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseDown
+        ' Die rechte Taste öffnet nur ContextMenuAnzahlBilder.
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        Dim id As Integer = bildAnPosition(e.Location)
+        select_start = id
+        mehrfachSelektionAufheben = False
+        If id = 0 Then
+            auswahlAufheben(0)
+            bildwahl_von = 0
+        ElseIf strg Then
+            bild(id).selektieren(Not bild(id).selektiert)
+            bildwahl_von = id
+        ElseIf shift And bildwahl_von > 0 Then
+            auswahlBereich(bildwahl_von, id)
+        ElseIf bild(id).selektiert And bild(0).getSelectedCount() > 1 Then
+            ' Die Mehrfachauswahl bleibt zum Ziehen stehen; erst MouseUp hebt sie auf.
+            mehrfachSelektionAufheben = True
+        Else
+            auswahlAufheben(id)
+            If Not bild(id).selektiert Then bild(id).selektieren(True)
+            bildwahl_von = id
+        End If
+        auswahlAnzeigen()
+
+        ' Ab hier beginnt das Ziehen auf PanelSeite (Ausschnitt, Bilder auf den Katalog):
+        ' select_start ist das angeklickte Bild (0 = leerer Platz).
+    End Sub
+
+    Private Sub PanelSeite_MouseUpAuswahl(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseUp
+        If mehrfachSelektionAufheben Then
+            mehrfachSelektionAufheben = False
+            auswahlAufheben(select_start)
+            bildwahl_von = select_start
+            auswahlAnzeigen()
+        End If
+    End Sub
+
+    Private Sub MenuItemAlleMarkieren_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAlleMarkieren.Click
+        bild(0).selektierenAlle()
+        auswahlAnzeigen()
+    End Sub
+
+#End Region ' Bilder auswählen
+
+#Region " Bearbeiten: Ausschnitt, Zuschneiden, Rote Augen, Zoom "
+
+    ''' <summary>
+    ''' Screen point of the last left button press on PanelSeite, and whether a region is being
+    ''' dragged from it. A region only starts inside the preview of the selected picture.
+    ''' </summary>
+    Private punktAusschnitt As Point
+    Private ausschnittZiehen As Boolean
+
+    ''' <summary>
+    ''' Screen rectangle of the preview image of b, centred in its tile as ClassThumbBild.paint
+    ''' draws it.
+    ''' </summary>
+    Private Function bildRechteckBildschirm(ByVal b As ClassThumbBild) As Rectangle
+        Dim p As New Point(b.x + (b.breite - b.image.Width) \ 2, b.y + (b.höhe - b.image.Height) \ 2)
+        p.Offset(PanelSeite.AutoScrollPosition.X, PanelSeite.AutoScrollPosition.Y)
+        Return New Rectangle(PanelSeite.PointToScreen(p), New Size(b.image.Width, b.image.Height))
+    End Function
+
+    Private Sub PanelSeite_MouseDownAusschnitt(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseDown
+        ausschnittZiehen = False
+        If e.Button = MouseButtons.Left Then punktAusschnitt = PanelSeite.PointToScreen(e.Location)
+    End Sub
+
+    Private Sub PanelSeite_MouseMoveAusschnitt(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseMove
+        If Not e.Button = MouseButtons.Left Then Exit Sub
+        If Not ausschnittZiehen Then
+            If bild_select Is Nothing OrElse bild_select.image Is Nothing Then Exit Sub
+            If Not bildRechteckBildschirm(bild_select).Contains(punktAusschnitt) Then Exit Sub
+            ' An earlier frame is drawn once more to erase it before the stores are cleared.
+            If Not recRubber.IsEmpty Then foto.rubber(recRubber, recClip)
+            foto.RecAuswahlLöschen()
+            recClip = bildRechteckBildschirm(bild_select)
+            ausschnittZiehen = True
+        ElseIf Not recRubber.IsEmpty Then
+            foto.rubber(recRubber, recClip)
+        End If
+        Dim p As Point = PanelSeite.PointToScreen(e.Location)
+        recRubber = Rectangle.FromLTRB(Math.Min(p.X, punktAusschnitt.X), Math.Min(p.Y, punktAusschnitt.Y), Math.Max(p.X, punktAusschnitt.X), Math.Max(p.Y, punktAusschnitt.Y))
+        foto.rubber(recRubber, recClip)
+    End Sub
+
+    ''' <summary>
+    ''' Stores the region in both stores: ModInit.recAuswahl on the screen, ClassThumbBild.recAuswahl
+    ''' in the original picture's pixels (scaled from the preview, offset by recZoom when zoomed).
+    ''' </summary>
+    Private Sub PanelSeite_MouseUpAusschnitt(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseUp
+        If Not ausschnittZiehen Then Exit Sub
+        ausschnittZiehen = False
+        Dim recBild As New Rectangle(0, 0, bild_select.breiteBild, bild_select.höheBild)
+        If Not bild_select.recZoom.IsEmpty Then recBild = bild_select.recZoom
+        Dim fx As Double = recBild.Width / recClip.Width
+        Dim fy As Double = recBild.Height / recClip.Height
+        Dim rec As Rectangle = Rectangle.FromLTRB(recBild.X + (recRubber.Left - recClip.Left) * fx, recBild.Y + (recRubber.Top - recClip.Top) * fy, recBild.X + (recRubber.Right - recClip.Left) * fx, recBild.Y + (recRubber.Bottom - recClip.Top) * fy)
+        recAuswahl = recRubber
+        ClassThumbBild.recAuswahl = Rectangle.Intersect(rec, recBild)
+        LinkLabelZuschneiden.Enabled = True
+        LinkLabelZuschnitt14.Enabled = True
+        LinkLabelRoteAugen.Enabled = True
+        LinkLabelZoomen.Enabled = True
+        MenuItemZuschneiden.Enabled = True
+        MenuItemZuschneiden14.Enabled = True
+        MenuItemRoteAugen.Enabled = True
+        MenuItemZoomen.Enabled = True
+    End Sub
+
+    Private Sub MenuItemZuschneiden_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZuschneiden.Click, LinkLabelZuschneiden.LinkClicked
+        bild_select.zuschneiden(ClassThumbBild.recAuswahl)
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    ''' <summary>
+    ''' Fits the region to foto.VerhältnisZuschnitt (long side to short side, 1.44 for prints),
+    ''' keeping its top left corner and its orientation, and crops to it.
+    ''' </summary>
+    Private Sub MenuItemZuschneiden14_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZuschneiden14.Click, LinkLabelZuschnitt14.LinkClicked
+        Dim rec As Rectangle = ClassThumbBild.recAuswahl
+        Dim v As Single = foto.VerhältnisZuschnitt
+        If rec.Width >= rec.Height Then
+            If rec.Width > rec.Height * v Then rec.Width = rec.Height * v Else rec.Height = rec.Width / v
+        Else
+            If rec.Height > rec.Width * v Then rec.Height = rec.Width * v Else rec.Width = rec.Height / v
+        End If
+        bild_select.zuschneiden(rec)
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    Private Sub MenuItemRoteAugen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemRoteAugen.Click, LinkLabelRoteAugen.LinkClicked
+        bild_select.roteAugenEntfernen(ClassThumbBild.recAuswahl)
+    End Sub
+
+    Private Sub MenuItemZoomen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZoomen.Click, LinkLabelZoomen.LinkClicked
+        bild_select.recZoom = ClassThumbBild.recAuswahl
+        bild_select.refresh()
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    Private Sub MenuItemZoomAus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemZoomAus.Click, LinkLabelZoomAus.LinkClicked
+        bild_select.recZoom = Rectangle.Empty
+        bild_select.refresh()
+        bild_select.Bildoptionen(False)
+    End Sub
+
+#End Region ' Bearbeiten: Ausschnitt, Zuschneiden, Rote Augen, Zoom
+
+#Region " Bearbeiten: Größe, Bildtyp, Beschriften, Bildrahmen "
+
+    Private Sub TextBoxBildGröße_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBildBreite.Click, TextBoxBildHöhe.Click
+        TextBoxBildBreite.ReadOnly = False
+        TextBoxBildHöhe.ReadOnly = False
+    End Sub
+
+    Private Sub TextBoxBildGröße_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxBildBreite.KeyPress, TextBoxBildHöhe.KeyPress
+        LinkLabelGrößeÄndern.Visible = True
+        ComboBoxEinheit.Visible = True
+        ComboBoxEinheit.BringToFront()
+        CheckBoxVerhältnisGleich.Visible = True
+    End Sub
+
+    Private Sub LinkLabelGrößeÄndern_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabelGrößeÄndern.LinkClicked
+        par1 = Val(TextBoxBildBreite.Text)
+        par2 = Val(TextBoxBildHöhe.Text)
+        bearbeitenStapel("größeändern")
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    ''' <summary>
+    ''' SelectionChangeCommitted comes from the user only; Bildoptionen sets SelectedIndex itself.
+    ''' A new type refills the colour depths from its farbenAnzahl row and selects the picture's
+    ''' own depth if the row has it, else the last one.
+    ''' </summary>
+    Private Sub ComboBoxBildtyp_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxBildtyp.SelectionChangeCommitted, ComboBoxFarbenanzahl.SelectionChangeCommitted
+        LinkLabelBildtypÄndern.Visible = True
+        If sender Is ComboBoxFarbenanzahl Then Exit Sub
+        Dim typ As Integer = ComboBoxBildtyp.SelectedIndex
+        Dim i As Integer
+        ComboBoxFarbenanzahl.Items.Clear()
+        While farbenAnzahl(typ, i) > 0
+            ComboBoxFarbenanzahl.Items.Add(farbenAnzahl(typ, i) & " Bits/Pixel")
+            If farbenAnzahl(typ, i) = bild_select.bitsPerPixel Or farbenAnzahl(typ, i + 1) <= 0 And ComboBoxFarbenanzahl.SelectedIndex < 0 Then ComboBoxFarbenanzahl.SelectedIndex = i
+            i = i + 1
+        End While
+    End Sub
+
+    Private Sub LinkLabelBildtypÄndern_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabelBildtypÄndern.LinkClicked
+        par1 = ComboBoxBildtyp.SelectedIndex
+        par2 = farbenAnzahl(par1, ComboBoxFarbenanzahl.SelectedIndex)
+        bearbeitenStapel("bildtypändern")
+        bild_select.Bildoptionen(False)
+    End Sub
+
+    Private Sub TextBoxBeschriften_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxBeschriften.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            parText = TextBoxBeschriften.Text
+            bearbeitenStapel("beschriften")
+        End If
+    End Sub
+
+    Private Sub PanelTabPage3_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PanelTabPage3.VisibleChanged
+        ComboBoxBeschriftung.SelectedItem = CStr(foto.fontBeschriftungSize)
+        ComboBoxBildrahmen.SelectedItem = CStr(foto.bildrahmenStärke)
+    End Sub
+
+    Private Sub ComboBoxBeschriftung_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxBeschriftung.SelectionChangeCommitted
+        foto.fontBeschriftungSize = CInt(ComboBoxBeschriftung.SelectedItem)
+    End Sub
+
+    Private Sub ComboBoxBildrahmen_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxBildrahmen.SelectionChangeCommitted
+        foto.bildrahmenStärke = CInt(ComboBoxBildrahmen.SelectedItem)
+    End Sub
+
+    Private Sub LinkLabelRahmenSetzen_LinkClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabelRahmenSetzen.LinkClicked
+        bearbeitenStapel("bildrahmensetzen")
+    End Sub
+
+#End Region ' Bearbeiten: Größe, Bildtyp, Beschriften, Bildrahmen
+
+#Region " Bilder pro Zeile, Sortierung "
+
+    Private Sub MenuItemAnzahl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAnzahl1.Click, MenuItemAnzahl2.Click, MenuItemAnzahl3.Click, MenuItemAnzahl4.Click, MenuItemAnzahl5.Click, MenuItemAnzahl6.Click, MenuItemanzahl7.Click, MenuItemAnzahl8.Click, MenuItemAnzahl9.Click, MenuItemAnzahl10.Click,
+            MenuItemBild1.Click, MenuItemBild2.Click, MenuItemBild3.Click, MenuItemBild4.Click, MenuItemBild5.Click, MenuItemBild6.Click, MenuItemBild7.Click, MenuItemBild8.Click, MenuItemBild9.Click, MenuItemBild10.Click
+        ' Beide Menüs halten "n Bilder pro Zeile" an Index n - 1.
+        anzeige.zoomset(CType(sender, MenuItem).Index + 1)
+    End Sub
+
+    Private Sub MenuItemSort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSortName.Click, MenuItemSortDatum.Click, MenuItemSortGröße.Click
+        ' Name, Datum, Größe stehen im Menü untereinander wie FileInfoCompareType.
+        foto.Sortierung = CType(sender, MenuItem).Index - MenuItemSortName.Index
+        If foto.diashowOrdner Then
+            diashow.sort(foto.Sortierung)
+        Else
+            Album(1).deleteAlleThumbVerzeichnis()
+        End If
+    End Sub
+
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
+        Select Case True
+            Case e.Button Is ToolBarButtonBilder1 : anzeige.zoomset(1)
+            Case e.Button Is ToolBarButtonBilder2 : anzeige.zoomset(2)
+            Case e.Button Is ToolBarButtonBilder3 : anzeige.zoomset(3)
+            Case e.Button Is ToolBarButtonBilder4 : anzeige.zoomset(4)
+            Case e.Button Is ToolBarButtonBilder5 : anzeige.zoomset(5)
+            Case e.Button Is ToolBarButtonBilder6 : anzeige.zoomset(6)
+            Case e.Button Is ToolBarButtonBilder7 : anzeige.zoomset(7)
+            Case e.Button Is ToolBarButtonBilder8 : anzeige.zoomset(8)
+            Case e.Button Is ToolBarButtonBilder9 : anzeige.zoomset(9)
+            Case e.Button Is ToolBarButtonZurück : MenuItemUndo_Click(sender, e)
+            Case e.Button Is ToolBarButtonLöschen : MenuItemLöschen_Click(sender, e)
+            Case e.Button Is ToolBarButtonOrdnerliste : MenuItemOrdnerliste_Click(sender, e)
+            Case e.Button Is ToolBarButtonBildoptionen : MenuItemBildoptionen_Click(sender, e)
+        End Select
+    End Sub
+
+#End Region ' Bilder pro Zeile, Sortierung
+
+#Region " Seiten rechts, Kopfzeilen und Leisten "
+
+    ''' <summary>
+    ''' Nummer des Tab-Knopfs für TabButtonPaint und selectButtonRechts: 0 ist die Titelzeile.
+    ''' </summary>
+    Private Function tabKnopf(ByVal sender As Object) As Integer
+        Return Array.IndexOf(New PictureBox() {PictureBoxTabPageTitel, PictureBoxTabPage1, PictureBoxTabpage2, PictureBoxTabPage3, PictureBoxTabPage4}, sender)
+    End Function
+
+    Private Sub PictureBoxTabPage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxTabPageTitel.Paint, PictureBoxTabPage1.Paint, PictureBoxTabpage2.Paint, PictureBoxTabPage3.Paint, PictureBoxTabPage4.Paint
+        tab.TabButtonPaint(e.Graphics, sender.Size, tabKnopf(sender))
+    End Sub
+
+    Private Sub PictureBoxTabPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxTabPage1.Click, PictureBoxTabpage2.Click, PictureBoxTabPage3.Click, PictureBoxTabPage4.Click
+        tab.selectButtonRechts(tabKnopf(sender))
+        If sender Is PictureBoxTabPage3 Then PictureBoxHistogramm.Refresh()
+    End Sub
+
+    Private Sub PictureBoxArbeitsplatz_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxArbeitsplatz.Paint
+        tab.TabButtonPaint(e.Graphics, sender.Size, "Arbeitsplatz")
+    End Sub
+
+    Private Sub PictureBoxKatalog_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxKatalog.Paint
+        tab.TabButtonPaint(e.Graphics, sender.Size, "Bilderkataloge")
+    End Sub
+
+    ''' <summary>
+    ''' Hintergrund der Ordnerliste im Verlauf der Optionen-Farben.
+    ''' </summary>
+    Private Sub PanelSteuerbuttons_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelSteuerbuttons.Paint, PanelKatalog.Paint
+        Dim rec As Rectangle = sender.ClientRectangle
+        If rec.Width > 0 And rec.Height > 0 Then
+            e.Graphics.FillRectangle(New System.Drawing.Drawing2D.LinearGradientBrush(rec, design.OptionenColor1, design.OptionenColor2, Drawing2D.LinearGradientMode.Vertical), rec)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Balken je Helligkeitswert der Vorschau des gewählten Bilds, auf den häufigsten Wert bezogen.
+    ''' </summary>
+    Private Sub PictureBoxHistogramm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBoxHistogramm.Paint
+        If IsNothing(bild_select) OrElse IsNothing(bild_select.image) Then Exit Sub
+        Dim werte() As Integer = bild_select.Histogram()
+        Dim größe As Size = PictureBoxHistogramm.ClientSize
+        Dim höchster As Integer = 1
+        Dim i As Integer
+        For i = 0 To werte.Length - 1
+            höchster = Math.Max(höchster, werte(i))
+        Next
+        For i = 0 To werte.Length - 1
+            Dim x As Single = CSng(i * größe.Width / werte.Length)
+            e.Graphics.DrawLine(Pens.Black, x, größe.Height, x, CSng(größe.Height - werte(i) / höchster * größe.Height))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Blendet panel ein oder aus; der Haken im Menü und der Knopf der Werkzeugleiste zum
+    ''' Wiedereinblenden folgen.
+    ''' </summary>
+    Private Sub panelEinAus(ByVal panel As Panel, ByVal menu As MenuItem, ByVal knopf As ToolBarButton)
+        panel.Visible = Not panel.Visible
+        menu.Checked = panel.Visible
+        knopf.Visible = Not panel.Visible
+    End Sub
+
+    Private Sub MenuItemOrdnerliste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemOrdnerliste.Click, PictureBoxButtonOrdnerliste.Click
+        panelEinAus(PanelSteuerbuttons, MenuItemOrdnerliste, ToolBarButtonOrdnerliste)
+    End Sub
+
+    Private Sub MenuItemBildoptionen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemBildoptionen.Click, PictureBoxButtonBildbearbeitung.Click
+        panelEinAus(PanelTabPage, MenuItemBildoptionen, ToolBarButtonBildoptionen)
+    End Sub
+
+    Private Sub MenuItemInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemInfo.Click
+        MSG("Info", sf.ProgrammName & vbNewLine & "Version " & sf.ProgrammVersion, "ok")
+    End Sub
+
+#End Region ' Seiten rechts, Kopfzeilen und Leisten
+
+#Region " Exif, Löschen, Undo, Umbenennen, Speichern unter, Vollbild "
+
+    ''' <summary>
+    ''' Writes a changed Exif text into the selected pictures when the box is left or Enter is
+    ''' pressed. An unchanged text, such as the one Bildoptionen puts in, writes nothing.
+    ''' </summary>
+    Private Sub TextBoxExif_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxExifTitel.Leave, TextBoxExifAutor.Leave, TextBoxExifStichwörter.Leave
+        If bild_select Is Nothing Then Exit Sub
+        If sender Is TextBoxExifTitel And Not TextBoxExifTitel.Text = bild_select.ExifTitel Then foto.exifTitel(TextBoxExifTitel.Text)
+        If sender Is TextBoxExifAutor And Not TextBoxExifAutor.Text = bild_select.ExifAutor Then foto.exifAutor(TextBoxExifAutor.Text)
+        If sender Is TextBoxExifStichwörter And Not TextBoxExifStichwörter.Text = bild_select.ExifStichworte Then foto.exifStichworte(TextBoxExifStichwörter.Text)
+    End Sub
+
+    Private Sub TextBoxExif_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxExifTitel.KeyDown, TextBoxExifAutor.KeyDown, TextBoxExifStichwörter.KeyDown
+        If e.KeyCode = Keys.Enter Then TextBoxExif_Leave(sender, e)
+    End Sub
+
+    Private Sub MenuItemLöschen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemLöschen.Click, LinkLabelLöschen.LinkClicked
+        If MSG("Löschen", "Sollen die markierten Bilder gelöscht werden?", "ja") = "ja" Then foto.deleteFile()
+    End Sub
+
+    Private Sub MenuItemUndo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemUndo.Click
+        undo.Undo()
+    End Sub
+
+    ''' <summary>
+    ''' The picture whose name the user is typing into TextBoxBilddatei (Modified). The text that
+    ''' Bildoptionen puts in clears it. Leave can come after another picture has been selected,
+    ''' so the rename goes to this picture, not to bild_select.
+    ''' </summary>
+    Private bildUmbenennen As ClassThumbBild
+
+    Private Sub TextBoxBilddatei_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBilddatei.TextChanged
+        bildUmbenennen = If(TextBoxBilddatei.Modified, bild_select, Nothing)
+    End Sub
+
+    Private Sub TextBoxBilddatei_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxBilddatei.KeyDown
+        If e.KeyCode = Keys.Enter Then TextBoxBilddatei_Leave(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Renames the picture's file to the typed name with its old extension. When a catalog is
+    ''' shown, its slideshow entry follows the new name.
+    ''' </summary>
+    Private Sub TextBoxBilddatei_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBilddatei.Leave
+        Dim b As ClassThumbBild = bildUmbenennen
+        bildUmbenennen = Nothing
+        If b Is Nothing OrElse TextBoxBilddatei.Text = b.fileNameOhneExt Then Exit Sub
+        Dim nameNeu As String = TextBoxBilddatei.Text & Mid(b.filename, Len(b.fileNameOhneExt) + 1)
+        Try
+            IO.File.Move(b.file, IO.Path.Combine(b.path, nameNeu))
+            If foto.diashowOrdner And diashow.getIndex(b.filename) > 0 Then diashowBild(diashow.getIndex(b.filename)).Bilddatei = nameNeu
+            b.file = IO.Path.Combine(b.path, nameNeu)
+            TextBoxVerzeichnisDatei.Text = b.file
+        Catch ex As Exception
+            MSG("Umbenennen", "Die Datei konnte nicht umbenannt werden!" & vbNewLine & ex.Message, "ok")
+            TextBoxBilddatei.Text = b.fileNameOhneExt
+        End Try
+    End Sub
+
+    Private Sub MenuItemUmbenennen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemUmbenennen.Click
+        TextBoxBilddatei.Focus()
+        TextBoxBilddatei.SelectAll()
+    End Sub
+
+    Private Sub MenuItemSpeichernunter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSpeichernunter.Click
+        SaveFileDialog1.InitialDirectory = bild_select.path
+        SaveFileDialog1.FileName = bild_select.filename
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
+            bild_select.save(SaveFileDialog1.FileName)
+            IO.File.Copy(bild_select.file, bild_select.pathSave, True)
+            Album(1).refreshThumbVerzeichnis(ClassTree.PathSelect)
+        End If
+    End Sub
+
+    Private Sub MenuItemVollbild_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemVollbild.Click, LinkLabelVollbild.LinkClicked
+        If formVollbildObjekt Is Nothing Then formVollbildObjekt = New FormVollbild
+        formVollbildObjekt.zeigen(bild_select.file)
+    End Sub
+
+#End Region ' Exif, Löschen, Undo, Umbenennen, Speichern unter, Vollbild
 
 #Region " Start und Ende "
 

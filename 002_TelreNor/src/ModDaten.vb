@@ -117,8 +117,8 @@ Module ModDaten
 
         Catch ex As Exception
             MSG("Fehlermeldung", "Fehler beim Speichern der Parameterdatei!" + vbNewLine + ex.Message, "ok")
-            sf.fehlerLog("Parameterdatei 001")
             FileClose(1)
+            sf.fehlerLog("Parameterdatei 001")
         End Try
 
 
@@ -260,6 +260,7 @@ Module ModDaten
                 Input(1, foto.druckRahmenStärke)
                 If foto.druckRahmenStärke < 1 Then foto.druckRahmenStärke = 10
 
+                Input(1, foto.Sortierung)
                 If foto.Sortierung = 0 Then
                     formmain.MenuItemSortName.Checked = True
                 End If
@@ -269,7 +270,6 @@ Module ModDaten
                 If foto.Sortierung = 2 Then
                     formmain.MenuItemSortGröße.Checked = True
                 End If
-                Input(1, foto.Sortierung)
 
                 If fass_x > 1.02 Then
                     Input(1, foto.DiashowÜbergang)
@@ -300,8 +300,8 @@ Module ModDaten
 
         Catch ex As Exception
             MSG("Fehlermeldung", "Fehler beim Laden der Parameterdatei!" + vbNewLine + ex.Message, "ok")
-            sf.fehlerLog("Parameterdatei 002")
             FileClose(1)
+            sf.fehlerLog("Parameterdatei 002")
         End Try
 
         Try
@@ -348,8 +348,8 @@ Module ModDaten
             End If
         Catch ex As Exception
             MSG("Fehlermeldung", "Fehler beim Laden der Keydatei!" + vbNewLine + ex.Message, "ok")
-            sf.fehlerLog("Keydatei 001")
             FileClose(1)
+            sf.fehlerLog("Keydatei 001")
         End Try
 
     End Sub
