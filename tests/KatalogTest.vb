@@ -19,8 +19,7 @@ Namespace Tests
 
         <OneTimeTearDown>
         Public Sub Beenden()
-            ModInit.thread.ThreadLadenStop = True
-            If (ModInit.threadLaden.ThreadState And Threading.ThreadState.Suspended) <> 0 Then ModInit.threadLaden.Resume()
+            ladethreadBeenden()
             ModInit.formmain.Dispose()
         End Sub
 

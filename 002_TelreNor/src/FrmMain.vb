@@ -326,133 +326,6 @@ Partial Public Class FrmMain
 
 #End Region
 
-#Region " Kataloge "
-
-    ''' <summary>
-    ''' Full path of a catalog node. An entry node (SelectedImageIndex 9) stands for its catalog, as
-    ''' in refreshKatalog; Nothing stands for the catalog root.
-    ''' </summary>
-    Private Function katalogKnoten(ByVal knoten As TreeNode) As TreeNode
-        If Not knoten Is Nothing AndAlso knoten.SelectedImageIndex = 9 Then knoten = knoten.Parent
-        Return knoten
-    End Function
-
-    Private Function katalogPfad(ByVal knoten As TreeNode) As String
-        If knoten Is Nothing Then Return pathKatalog
-        Return pathKatalog & "\" & knoten.FullPath
-    End Function
-
-    ''' <summary>
-    ''' Creates the folder and its Katalog.ini. FillVerzeichnis and ReadDirectories list only folders
-    ''' with that file and read its fifth field as "…=N" for the icon 9+N.
-    ''' </summary>
-    Friend Sub katalogAnlegen(ByVal ordner As String, ByVal name As String)
-        Dim nr As Integer = FreeFile()
-        IO.Directory.CreateDirectory(ordner & "\" & name)
-        FileOpen(nr, ordner & "\" & name & "\Katalog.ini", OpenMode.Output)
-        WriteLine(nr, name, CStr(Now), sf.ProgrammName, sf.ProgrammVersion, "Katalogtyp=" & foto.KatalogTyp)
-        FileClose(nr)
-    End Sub
-
-    ''' <summary>
-    ''' Asks for a name and creates a catalog below knoten (Nothing: at the top), then rereads that
-    ''' level of the tree.
-    ''' </summary>
-    Private Sub katalogErstellen(ByVal knoten As TreeNode)
-        knoten = katalogKnoten(knoten)
-        Dim name As String = MSG("Neuer Bilderkatalog", "Bitte geben Sie den Namen ein:", "input")
-        If Trim(name) = "" Then Exit Sub
-        katalogAnlegen(katalogPfad(knoten), Trim(name))
-        If knoten Is Nothing Then
-            treeKatalog.FillVerzeichnis(TreeViewKatalog, pathKatalog)
-        Else
-            treeKatalog.ReadDirectories(knoten, pathKatalog)
-            knoten.Expand()
-        End If
-    End Sub
-
-    Private Sub MenuItemNeuKatalog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNeuKatalog.Click, LinkLabelKatalog.LinkClicked, MenuItemKatalogErstellen.Click
-        katalogErstellen(Nothing)
-    End Sub
-
-    Private Sub MenuItemOrdnerErstellen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemOrdnerErstellen.Click
-        katalogErstellen(nodeKatalogSelect)
-    End Sub
-
-    Private Sub MenuItemNeuerOrdnerKatalog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNeuerOrdnerKatalog.Click, LinkLabelOrdner.LinkClicked
-        katalogErstellen(TreeViewKatalog.SelectedNode)
-    End Sub
-
-    ''' <summary>
-    ''' The node under the mouse, for the entries of ContextMenuKatalog.
-    ''' </summary>
-    Private Sub TreeViewKatalog_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TreeViewKatalog.MouseDown
-        nodeKatalogSelect = TreeViewKatalog.GetNodeAt(e.X, e.Y)
-    End Sub
-
-    Private Sub TreeViewKatalog_BeforeExpand(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs) Handles TreeViewKatalog.BeforeExpand
-        If e.Node.Nodes.Count > 0 AndAlso e.Node.Nodes(0).Text = "." Then treeKatalog.ReadDirectories(e.Node, pathKatalog)
-    End Sub
-
-    ''' <summary>
-    ''' Shows the catalog's pictures; SelectPath loads its show (ladenXML) for a folder type other
-    ''' than Arbeitsplatz.
-    ''' </summary>
-    Private Sub TreeViewKatalog_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeViewKatalog.AfterSelect
-        ClassTree.treeOrdnerartSelect = ClassThumbColl.MyOrdnertyp.Original
-        treeKatalog.SelectPath(katalogPfad(katalogKnoten(e.Node)))
-        tab.TabPageStatusÄndern(ClassTabPage.MyTabpage.Ordner)
-        MenuItemNeuerOrdnerKatalog.Enabled = True
-    End Sub
-
-    ''' <summary>
-    ''' Rebuilds the thumbnails when the catalog ordner is the one shown.
-    ''' </summary>
-    Private Sub katalogAnzeigeErneuern(ByVal ordner As String)
-        If ClassTree.PathSelect = ordner And ClassTree.treeOrdnerartSelect <> ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then Album(1).deleteAlleThumbVerzeichnis()
-    End Sub
-
-    ''' <summary>
-    ''' Deletes the right-clicked catalog or folder with its content, or one entry, after a yes/no
-    ''' question.
-    ''' </summary>
-    Private Sub MenuItemLöscheKatalog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemLöscheKatalog.Click
-        Dim knoten As TreeNode = nodeKatalogSelect
-        If knoten Is Nothing OrElse knoten.TreeView Is Nothing Then Exit Sub
-        If MSG("Löschen", """" & knoten.Text & """ wirklich löschen?", "ja") <> "ja" Then Exit Sub
-        Dim pfad As String = katalogPfad(knoten)
-        If knoten.SelectedImageIndex = 9 Then
-            IO.File.Delete(pfad)
-            pfad = katalogPfad(knoten.Parent)
-            ' check drops the entry whose file is gone and saves the show.
-            If diashow.Pfad = pfad Then diashow.check()
-            treeKatalog.ReadDirectories(knoten.Parent, pathKatalog)
-            katalogAnzeigeErneuern(pfad)
-        Else
-            ' The open show must not be saved into the deleted folder.
-            If diashow.Pfad = pfad Then diashow.Pfad = ""
-            IO.Directory.Delete(pfad, True)
-            If knoten.Parent Is Nothing Then treeKatalog.FillVerzeichnis(TreeViewKatalog, pathKatalog) Else treeKatalog.ReadDirectories(knoten.Parent, pathKatalog)
-            If ClassTree.PathSelect = pfad Then treeKatalog.SelectPath(pfad)
-        End If
-        nodeKatalogSelect = Nothing
-    End Sub
-
-#End Region
-
-#Region " Bilder in Katalog ziehen "
-
-    Private ziehStart As Point = New Point(-1, -1)
-
-    ''' <summary>
-    ''' Id of the shown thumbnail at the panel point p, 0 for none.
-    ''' </summary>
-    Private Function bildAnPunkt(ByVal p As Point) As Integer
-        Dim coll As ClassThumbColl = thumb(ClassThumbColl.SelectedIndex)
-        p.Offset(-PanelSeite.AutoScrollPosition.X, -PanelSeite.AutoScrollPosition.Y)
-        For i As Integer = 1 To coll.bildCount
-            With bild(coll(i))
-                If .anzuzeigen AndAlso (New Rectangle(.x, .y, .breite, .höhe)).Contains(p) Then Return .id
 #Region " Ordner und Bilder anzeigen "
 
     Private Sub TreeViewArbeitsplatz_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeViewArbeitsplatz.BeforeExpand
@@ -575,242 +448,6 @@ Partial Public Class FrmMain
         Return 0
     End Function
 
-    Private Sub PanelSeite_MouseDownZiehen(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PanelSeite.MouseDown
-        ziehStart = e.Location
-    End Sub
-
-    ''' <summary>
-    ''' With the left button held, leaving the selected thumbnail the press began on drags all
-    ''' selected pictures (as file names); inside it the mouse stays free for the region frame.
-    ''' </summary>
-    Private Sub PanelSeite_MouseMoveZiehen(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PanelSeite.MouseMove
-        If e.Button <> MouseButtons.Left Then Exit Sub
-        Dim id As Integer = bildAnPunkt(ziehStart)
-        If id = 0 OrElse Not bild(id).selektiert OrElse bildAnPunkt(e.Location) = id Then Exit Sub
-        ziehStart = New Point(-1, -1)
-        Dim dateien As New Collections.Specialized.StringCollection
-        For i As Integer = 1 To ClassThumbBild.count
-            If bild(i).selektiert And bild(i).anzuzeigen Then dateien.Add(bild(i).file)
-        Next
-        Dim daten As New DataObject
-        daten.SetFileDropList(dateien)
-        PanelSeite.DoDragDrop(daten, DragDropEffects.Link)
-    End Sub
-
-    Private Function katalogKnotenBeiZiehen(ByVal e As DragEventArgs) As TreeNode
-        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Return Nothing
-        Return katalogKnoten(TreeViewKatalog.GetNodeAt(TreeViewKatalog.PointToClient(New Point(e.X, e.Y))))
-    End Function
-
-    Private Sub TreeViewKatalog_DragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles TreeViewKatalog.DragOver, TreeViewKatalog.DragEnter
-        If katalogKnotenBeiZiehen(e) Is Nothing Then e.Effect = DragDropEffects.None Else e.Effect = DragDropEffects.Link
-    End Sub
-
-    ''' <summary>
-    ''' Writes one link file per picture into the catalog: "&lt;name&gt;.Verk" holding the full path,
-    ''' the form ClassThumbBild.verknüpfungLaden reads.
-    ''' </summary>
-    Friend Sub verknüpfungenAnlegen(ByVal dateien() As String, ByVal ordner As String)
-        Dim nr As Integer
-        For Each datei As String In dateien
-            nr = FreeFile()
-            FileOpen(nr, ordner & "\" & IO.Path.GetFileNameWithoutExtension(datei) & ".Verk", OpenMode.Output)
-            WriteLine(nr, datei)
-            FileClose(nr)
-        Next
-        ' check adds the new files to the open show and saves it.
-        If diashow.Pfad = ordner Then diashow.check()
-    End Sub
-
-    Private Sub TreeViewKatalog_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles TreeViewKatalog.DragDrop
-        Dim knoten As TreeNode = katalogKnotenBeiZiehen(e)
-        If knoten Is Nothing Then Exit Sub
-        verknüpfungenAnlegen(CType(e.Data.GetData(DataFormats.FileDrop), String()), katalogPfad(knoten))
-        treeKatalog.ReadDirectories(knoten, pathKatalog)
-        katalogAnzeigeErneuern(katalogPfad(knoten))
-    End Sub
-
-#End Region
-
-#Region " Diashow "
-
-    ''' <summary>
-    ''' Folder slideshow (FrmDiashow) for an Arbeitsplatz folder, the catalog's show otherwise.
-    ''' </summary>
-    Private Sub LinkLabelDiashow_LinkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles LinkLabelDiashow.LinkClicked, MenuItem5.Click
-        If thumb(ClassThumbColl.SelectedIndex).bildCount = 0 Then Exit Sub
-        If thumb(ClassThumbColl.SelectedIndex).ordnerTyp = ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then foto.diashow() Else diashow.play()
-    End Sub
-
-    Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        diashow.play()
-    End Sub
-
-    ''' <summary>
-    ''' Default duration of the folder slideshow; the pictures shown keep the value they got at neu,
-    ''' so it is copied onto them.
-    ''' </summary>
-    Private Sub NumericUpDownAnzeigedauerArbeitsplatz_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDownAnzeigedauerArbeitsplatz.ValueChanged
-        If formmain Is Nothing Then Exit Sub
-        foto.diashowLängeStandard = CInt(NumericUpDownAnzeigedauerArbeitsplatz.Value)
-        Dim coll As ClassThumbColl = thumb(ClassThumbColl.SelectedIndex)
-        For i As Integer = 1 To coll.bildCount
-            bild(coll(i)).DiashowLänge = foto.diashowLängeStandard
-        Next
-    End Sub
-
-    Private Sub ComboBoxÜbergangArbeitsplatz_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxÜbergangArbeitsplatz.SelectedIndexChanged
-        If formmain Is Nothing Then Exit Sub
-        foto.DiashowÜbergang = ComboBoxÜbergangArbeitsplatz.SelectedIndex
-    End Sub
-
-#End Region
-
-#Region " Diashow-Editor "
-
-    ''' <summary>
-    ''' Show-wide values, each from the control that changed (setParameter fills the controls one
-    ''' by one and so writes the same values back).
-    ''' </summary>
-    Private Sub Diashow_Geändert(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDownDiaAnzeigedauer.ValueChanged, ComboBoxÜbergangseffekt.SelectedIndexChanged, NumericUpDownÜberblendschritte.ValueChanged, CheckBoxEndlos.CheckedChanged, TextboxHintergrundmusik.TextChanged
-        If formmain Is Nothing Then Exit Sub
-        If sender Is NumericUpDownDiaAnzeigedauer Then diashow.Anzeigedauer = CInt(NumericUpDownDiaAnzeigedauer.Value)
-        If sender Is ComboBoxÜbergangseffekt Then diashow.Überblendeffekt = ComboBoxÜbergangseffekt.SelectedIndex
-        If sender Is NumericUpDownÜberblendschritte Then diashow.DiashowGeschwindigkeit = CInt(NumericUpDownÜberblendschritte.Value)
-        If sender Is CheckBoxEndlos Then diashow.Endlos = CheckBoxEndlos.Checked
-        If sender Is TextboxHintergrundmusik Then diashow.Sounddatei = TextboxHintergrundmusik.Text
-    End Sub
-
-    ''' <summary>
-    ''' OpenFileDialog1 for a sound file (sndPlaySound plays WAV); the name goes into the text box.
-    ''' </summary>
-    Private Sub soundWählen(ByVal box As TextBox)
-        OpenFileDialog1.Filter = "Sounddateien (*.wav)|*.wav|Alle Dateien (*.*)|*.*"
-        OpenFileDialog1.FileName = box.Text
-        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then box.Text = OpenFileDialog1.FileName
-    End Sub
-
-    Private Sub LinkLabelHintergrundmusik_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelHintergrundmusik.LinkClicked
-        soundWählen(TextboxHintergrundmusik)
-    End Sub
-
-    ''' <summary>
-    ''' FontDialog1 (with colour) for the header or footer font; the values are handed back ByRef.
-    ''' </summary>
-    Private Sub schriftWählen(ByRef name As String, ByRef größe As Integer, ByRef fett As Boolean, ByRef kursiv As Boolean, ByRef unterstrichen As Boolean, ByRef durchgestrichen As Boolean, ByRef farbe As System.Drawing.Color)
-        Dim stil As FontStyle = FontStyle.Regular
-        If fett Then stil = stil Or FontStyle.Bold
-        If kursiv Then stil = stil Or FontStyle.Italic
-        If unterstrichen Then stil = stil Or FontStyle.Underline
-        If durchgestrichen Then stil = stil Or FontStyle.Strikeout
-        FontDialog1.Font = New Font(name, größe, stil)
-        FontDialog1.Color = farbe
-        If FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        With FontDialog1.Font
-            name = .Name
-            größe = CInt(.Size)
-            fett = .Bold
-            kursiv = .Italic
-            unterstrichen = .Underline
-            durchgestrichen = .Strikeout
-        End With
-        farbe = FontDialog1.Color
-    End Sub
-
-    Private Sub LinkLabelFontKopfzeile_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelFontKopfzeile.LinkClicked
-        With diashow
-            schriftWählen(.KopfzeileFontname, .KopfzeileFontgröße, .KopfzeileFontBold, .KopfzeileFontKursiv, .KopfzeileFontUnderline, .KopfzeileFontStrike, .KopfzeileFarbe)
-        End With
-    End Sub
-
-    Private Sub LinkLabelFontFußzeile_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelFontFußzeile.LinkClicked
-        With diashow
-            schriftWählen(.FußzeileFontname, .FußzeileFontgröße, .FußzeileFontBold, .FußzeileFontKursiv, .FußzeileFontUnderline, .FußzeileFontStrike, .FußzeileFarbe)
-        End With
-    End Sub
-
-    ''' <summary>
-    ''' Values of the selected picture (tab 4), each from the control that changed. setParameterBild
-    ''' fills the controls for bild_select, so they write the same values back into that picture.
-    ''' </summary>
-    Private Sub DiashowBild_Geändert(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDownBildAnzeigedauer.ValueChanged, ComboBoxÜbergangEinzelbild.SelectedIndexChanged, TextBoxKopfzeile.TextChanged, TextBoxFußzeile.TextChanged, TextBoxSoundBild.TextChanged, TextBoxMenütext.TextChanged, TextBoxMenübild.TextChanged
-        If bild_select Is Nothing Then Exit Sub
-        Dim datei As String = bild_select.filename
-        If sender Is NumericUpDownBildAnzeigedauer Then diashow.setAnzeigedauer(datei, CInt(NumericUpDownBildAnzeigedauer.Value))
-        If sender Is ComboBoxÜbergangEinzelbild Then diashow.setÜbergang(datei, ComboBoxÜbergangEinzelbild.SelectedIndex)
-        If sender Is TextBoxKopfzeile Then diashow.setKopfzeile(datei, TextBoxKopfzeile.Text)
-        If sender Is TextBoxFußzeile Then diashow.setfußzeile(datei, TextBoxFußzeile.Text)
-        If sender Is TextBoxSoundBild Then diashow.setSounddatei(datei, TextBoxSoundBild.Text)
-        If sender Is TextBoxMenütext Then diashow.setMenütext(datei, TextBoxMenütext.Text, ComboBoxMenüpunkt.SelectedIndex + 1)
-        If sender Is TextBoxMenübild Then diashow.setBildSprung(datei, TextBoxMenübild.Text, ComboBoxMenüpunkt.SelectedIndex + 1)
-    End Sub
-
-    Private Sub LinklabelBildSounddatei_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinklabelBildSounddatei.LinkClicked
-        soundWählen(TextBoxSoundBild)
-    End Sub
-
-    ''' <summary>
-    ''' Loads the chosen menu item's text and jump of the selected picture (setParameterBild selects
-    ''' item 1 and then 0 so that this runs for every picture).
-    ''' </summary>
-    Private Sub ComboBoxMenüpunkt_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxMenüpunkt.SelectedIndexChanged
-        If bild_select Is Nothing Then Exit Sub
-        Dim index As Integer = diashow.getIndex(bild_select.filename)
-        If index < 1 Then Exit Sub
-        With diashowBild(index)
-            Select Case ComboBoxMenüpunkt.SelectedIndex
-                Case 0 : TextBoxMenütext.Text = .MenüText1 : TextBoxMenübild.Text = .MenüBildSprung1
-                Case 1 : TextBoxMenütext.Text = .MenüText2 : TextBoxMenübild.Text = .MenüBildSprung2
-                Case 2 : TextBoxMenütext.Text = .MenüText3 : TextBoxMenübild.Text = .MenüBildSprung3
-                Case 3 : TextBoxMenütext.Text = .MenüText4 : TextBoxMenübild.Text = .MenüBildSprung4
-                Case 4 : TextBoxMenütext.Text = .MenüText5 : TextBoxMenübild.Text = .MenüBildSprung5
-            End Select
-        End With
-    End Sub
-
-    ''' <summary>
-    ''' Picks the jump target among the show's files; it is stored under the name the export gives
-    ''' it ("a.Verk" as "a.JPG"), which getIndex also finds for the catalog's own entry.
-    ''' </summary>
-    Private Sub LinkLabelMenübild_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelMenübild.LinkClicked
-        OpenFileDialog1.Filter = "Bilder der Diashow|*.*"
-        OpenFileDialog1.InitialDirectory = diashow.Pfad
-        OpenFileDialog1.FileName = ""
-        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        Dim name As String = IO.Path.GetFileName(OpenFileDialog1.FileName)
-        TextBoxMenübild.Text = Microsoft.VisualBasic.Left(name, InStrRev(name, ".")) & "JPG"
-    End Sub
-
-#End Region
-
-#Region " Diashow exportieren "
-
-    ''' <summary>
-    ''' Writes SFDiashow.xml and the show's pictures as JPG (links resolved) under the names that
-    ''' speichernXML lists, so the player SFDiashow plays the folder.
-    ''' </summary>
-    Friend Sub diashowExportieren(ByVal ziel As String)
-        Dim codec As New RasterCodecs
-        Dim quelle As New ClassThumbBild
-        diashow.speichernXML(ziel, True)
-        For i As Integer = 1 To ClassDiashowBild.count
-            quelle.file = diashow.Pfad & "\" & diashowBild(i).Bilddatei
-            If quelle.extension = ".VERK" Then
-                quelle.art = ClassThumbBild.MyThumbBildart.Verknüpfung
-                quelle.verknüpfungLaden()
-                quelle.file = quelle.verknüpfung
-            End If
-            codec.Save(codec.Load(quelle.file), IO.Path.Combine(ziel, Microsoft.VisualBasic.Left(diashowBild(i).Bilddatei, InStrRev(diashowBild(i).Bilddatei, ".")) & "JPG"), RasterImageFormat.ExifJpeg, 24)
-        Next
-    End Sub
-
-    Private Sub LinkLabelDiashowExport_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelDiashowExport.LinkClicked, LinkLabelDiashowExport2.LinkClicked
-        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        diashowExportieren(FolderBrowserDialog1.SelectedPath)
-        MSG("Diashow exportieren", "Die Diashow wurde nach " & FolderBrowserDialog1.SelectedPath & " exportiert.", "ok")
-    End Sub
-
-#End Region
     Private Sub auswahlAufheben(ByVal außer As Integer)
         Dim i As Integer
         For i = 1 To ClassThumbBild.count
@@ -1284,5 +921,366 @@ Partial Public Class FrmMain
     End Sub
 
 #End Region
+
+#Region " Kataloge "
+
+    ''' <summary>
+    ''' Full path of a catalog node. An entry node (SelectedImageIndex 9) stands for its catalog, as
+    ''' in refreshKatalog; Nothing stands for the catalog root.
+    ''' </summary>
+    Private Function katalogKnoten(ByVal knoten As TreeNode) As TreeNode
+        If Not knoten Is Nothing AndAlso knoten.SelectedImageIndex = 9 Then knoten = knoten.Parent
+        Return knoten
+    End Function
+
+    Private Function katalogPfad(ByVal knoten As TreeNode) As String
+        If knoten Is Nothing Then Return pathKatalog
+        Return pathKatalog & "\" & knoten.FullPath
+    End Function
+
+    ''' <summary>
+    ''' Creates the folder and its Katalog.ini. FillVerzeichnis and ReadDirectories list only folders
+    ''' with that file and read its fifth field as "…=N" for the icon 9+N.
+    ''' </summary>
+    Friend Sub katalogAnlegen(ByVal ordner As String, ByVal name As String)
+        Dim nr As Integer = FreeFile()
+        IO.Directory.CreateDirectory(ordner & "\" & name)
+        FileOpen(nr, ordner & "\" & name & "\Katalog.ini", OpenMode.Output)
+        WriteLine(nr, name, CStr(Now), sf.ProgrammName, sf.ProgrammVersion, "Katalogtyp=" & foto.KatalogTyp)
+        FileClose(nr)
+    End Sub
+
+    ''' <summary>
+    ''' Asks for a name and creates a catalog below knoten (Nothing: at the top), then rereads that
+    ''' level of the tree.
+    ''' </summary>
+    Private Sub katalogErstellen(ByVal knoten As TreeNode)
+        knoten = katalogKnoten(knoten)
+        Dim name As String = MSG("Neuer Bilderkatalog", "Bitte geben Sie den Namen ein:", "input")
+        If Trim(name) = "" Then Exit Sub
+        katalogAnlegen(katalogPfad(knoten), Trim(name))
+        If knoten Is Nothing Then
+            treeKatalog.FillVerzeichnis(TreeViewKatalog, pathKatalog)
+        Else
+            treeKatalog.ReadDirectories(knoten, pathKatalog)
+            knoten.Expand()
+        End If
+    End Sub
+
+    Private Sub MenuItemNeuKatalog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNeuKatalog.Click, LinkLabelKatalog.LinkClicked, MenuItemKatalogErstellen.Click
+        katalogErstellen(Nothing)
+    End Sub
+
+    Private Sub MenuItemOrdnerErstellen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemOrdnerErstellen.Click
+        katalogErstellen(nodeKatalogSelect)
+    End Sub
+
+    Private Sub MenuItemNeuerOrdnerKatalog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNeuerOrdnerKatalog.Click, LinkLabelOrdner.LinkClicked
+        katalogErstellen(TreeViewKatalog.SelectedNode)
+    End Sub
+
+    ''' <summary>
+    ''' The node under the mouse, for the entries of ContextMenuKatalog.
+    ''' </summary>
+    Private Sub TreeViewKatalog_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TreeViewKatalog.MouseDown
+        nodeKatalogSelect = TreeViewKatalog.GetNodeAt(e.X, e.Y)
+    End Sub
+
+    Private Sub TreeViewKatalog_BeforeExpand(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs) Handles TreeViewKatalog.BeforeExpand
+        If e.Node.Nodes.Count > 0 AndAlso e.Node.Nodes(0).Text = "." Then treeKatalog.ReadDirectories(e.Node, pathKatalog)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the catalog's pictures; SelectPath loads its show (ladenXML) for a folder type other
+    ''' than Arbeitsplatz.
+    ''' </summary>
+    Private Sub TreeViewKatalog_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeViewKatalog.AfterSelect
+        ClassTree.treeOrdnerartSelect = ClassThumbColl.MyOrdnertyp.Original
+        treeKatalog.SelectPath(katalogPfad(katalogKnoten(e.Node)))
+        tab.TabPageStatusÄndern(ClassTabPage.MyTabpage.Ordner)
+        MenuItemNeuerOrdnerKatalog.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the thumbnails when the catalog ordner is the one shown.
+    ''' </summary>
+    Private Sub katalogAnzeigeErneuern(ByVal ordner As String)
+        If ClassTree.PathSelect = ordner And ClassTree.treeOrdnerartSelect <> ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then Album(1).deleteAlleThumbVerzeichnis()
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the right-clicked catalog or folder with its content, or one entry, after a yes/no
+    ''' question.
+    ''' </summary>
+    Private Sub MenuItemLöscheKatalog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemLöscheKatalog.Click
+        Dim knoten As TreeNode = nodeKatalogSelect
+        If knoten Is Nothing OrElse knoten.TreeView Is Nothing Then Exit Sub
+        If MSG("Löschen", """" & knoten.Text & """ wirklich löschen?", "ja") <> "ja" Then Exit Sub
+        Dim pfad As String = katalogPfad(knoten)
+        If knoten.SelectedImageIndex = 9 Then
+            IO.File.Delete(pfad)
+            pfad = katalogPfad(knoten.Parent)
+            ' check drops the entry whose file is gone and saves the show.
+            If diashow.Pfad = pfad Then diashow.check()
+            treeKatalog.ReadDirectories(knoten.Parent, pathKatalog)
+            katalogAnzeigeErneuern(pfad)
+        Else
+            ' The open show must not be saved into the deleted folder.
+            If diashow.Pfad = pfad Then diashow.Pfad = ""
+            IO.Directory.Delete(pfad, True)
+            If knoten.Parent Is Nothing Then treeKatalog.FillVerzeichnis(TreeViewKatalog, pathKatalog) Else treeKatalog.ReadDirectories(knoten.Parent, pathKatalog)
+            If ClassTree.PathSelect = pfad Then treeKatalog.SelectPath(pfad)
+        End If
+        nodeKatalogSelect = Nothing
+    End Sub
+
+#End Region ' Kataloge
+
+#Region " Bilder in Katalog ziehen "
+
+    ''' <summary>
+    ''' With the left button held, leaving the selected thumbnail the press began on (select_start)
+    ''' drags the selected pictures; inside it the mouse stays free for the region frame.
+    ''' </summary>
+    Private Sub PanelSeite_MouseMoveZiehen(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PanelSeite.MouseMove
+        If e.Button <> MouseButtons.Left OrElse select_start = 0 Then Exit Sub
+        If Not bild(select_start).selektiert OrElse bildAnPosition(e.Location) = select_start Then Exit Sub
+        ' The multi-selection stays for the drag; MouseUp would reduce it to select_start.
+        select_start = 0
+        mehrfachSelektionAufheben = False
+        ' Starts after the other MouseMove handlers of this move, so a region frame can give way.
+        BeginInvoke(New MethodInvoker(AddressOf bilderZiehen))
+    End Sub
+
+    ''' <summary>
+    ''' Drags the file names of the selected pictures; a region frame begun on the picture is erased.
+    ''' </summary>
+    Private Sub bilderZiehen()
+        If ausschnittZiehen Then
+            foto.rubber(recRubber, recClip)
+            ausschnittZiehen = False
+            foto.RecAuswahlLöschen()
+        End If
+        Dim dateien As New List(Of String)
+        For i As Integer = 1 To ClassThumbBild.count
+            If bild(i).selektiert And bild(i).anzuzeigen Then dateien.Add(bild(i).file)
+        Next
+        PanelSeite.DoDragDrop(New DataObject(DataFormats.FileDrop, dateien.ToArray()), DragDropEffects.Link)
+    End Sub
+
+    Private Function katalogKnotenBeiZiehen(ByVal e As DragEventArgs) As TreeNode
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Return Nothing
+        Return katalogKnoten(TreeViewKatalog.GetNodeAt(TreeViewKatalog.PointToClient(New Point(e.X, e.Y))))
+    End Function
+
+    Private Sub TreeViewKatalog_DragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles TreeViewKatalog.DragOver, TreeViewKatalog.DragEnter
+        If katalogKnotenBeiZiehen(e) Is Nothing Then e.Effect = DragDropEffects.None Else e.Effect = DragDropEffects.Link
+    End Sub
+
+    ''' <summary>
+    ''' Writes one link file per picture into the catalog: "&lt;name&gt;.Verk" holding the full path,
+    ''' the form ClassThumbBild.verknüpfungLaden reads.
+    ''' </summary>
+    Friend Sub verknüpfungenAnlegen(ByVal dateien() As String, ByVal ordner As String)
+        Dim nr As Integer
+        For Each datei As String In dateien
+            nr = FreeFile()
+            FileOpen(nr, ordner & "\" & IO.Path.GetFileNameWithoutExtension(datei) & ".Verk", OpenMode.Output)
+            WriteLine(nr, datei)
+            FileClose(nr)
+        Next
+        ' check adds the new files to the open show and saves it.
+        If diashow.Pfad = ordner Then diashow.check()
+    End Sub
+
+    Private Sub TreeViewKatalog_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles TreeViewKatalog.DragDrop
+        Dim knoten As TreeNode = katalogKnotenBeiZiehen(e)
+        If knoten Is Nothing Then Exit Sub
+        verknüpfungenAnlegen(CType(e.Data.GetData(DataFormats.FileDrop), String()), katalogPfad(knoten))
+        treeKatalog.ReadDirectories(knoten, pathKatalog)
+        katalogAnzeigeErneuern(katalogPfad(knoten))
+    End Sub
+
+#End Region ' Bilder in Katalog ziehen
+
+#Region " Diashow "
+
+    ''' <summary>
+    ''' Folder slideshow (FrmDiashow) for an Arbeitsplatz folder, the catalog's show otherwise.
+    ''' </summary>
+    Private Sub LinkLabelDiashow_LinkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles LinkLabelDiashow.LinkClicked, MenuItem5.Click
+        If thumb(ClassThumbColl.SelectedIndex).bildCount = 0 Then Exit Sub
+        If thumb(ClassThumbColl.SelectedIndex).ordnerTyp = ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then foto.diashow() Else diashow.play()
+    End Sub
+
+    Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+        diashow.play()
+    End Sub
+
+    ''' <summary>
+    ''' Default duration of the folder slideshow; the pictures shown keep the value they got at neu,
+    ''' so it is copied onto them.
+    ''' </summary>
+    Private Sub NumericUpDownAnzeigedauerArbeitsplatz_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDownAnzeigedauerArbeitsplatz.ValueChanged
+        If formmain Is Nothing Then Exit Sub
+        foto.diashowLängeStandard = CInt(NumericUpDownAnzeigedauerArbeitsplatz.Value)
+        Dim coll As ClassThumbColl = thumb(ClassThumbColl.SelectedIndex)
+        For i As Integer = 1 To coll.bildCount
+            bild(coll(i)).DiashowLänge = foto.diashowLängeStandard
+        Next
+    End Sub
+
+    Private Sub ComboBoxÜbergangArbeitsplatz_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxÜbergangArbeitsplatz.SelectedIndexChanged
+        If formmain Is Nothing Then Exit Sub
+        foto.DiashowÜbergang = ComboBoxÜbergangArbeitsplatz.SelectedIndex
+    End Sub
+
+#End Region ' Diashow
+
+#Region " Diashow-Editor "
+
+    ''' <summary>
+    ''' Show-wide values, each from the control that changed (setParameter fills the controls one
+    ''' by one and so writes the same values back).
+    ''' </summary>
+    Private Sub Diashow_Geändert(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDownDiaAnzeigedauer.ValueChanged, ComboBoxÜbergangseffekt.SelectedIndexChanged, NumericUpDownÜberblendschritte.ValueChanged, CheckBoxEndlos.CheckedChanged, TextboxHintergrundmusik.TextChanged
+        If formmain Is Nothing Then Exit Sub
+        If sender Is NumericUpDownDiaAnzeigedauer Then diashow.Anzeigedauer = CInt(NumericUpDownDiaAnzeigedauer.Value)
+        If sender Is ComboBoxÜbergangseffekt Then diashow.Überblendeffekt = ComboBoxÜbergangseffekt.SelectedIndex
+        If sender Is NumericUpDownÜberblendschritte Then diashow.DiashowGeschwindigkeit = CInt(NumericUpDownÜberblendschritte.Value)
+        If sender Is CheckBoxEndlos Then diashow.Endlos = CheckBoxEndlos.Checked
+        If sender Is TextboxHintergrundmusik Then diashow.Sounddatei = TextboxHintergrundmusik.Text
+    End Sub
+
+    ''' <summary>
+    ''' OpenFileDialog1 for a sound file (sndPlaySound plays WAV); the name goes into the text box.
+    ''' </summary>
+    Private Sub soundWählen(ByVal box As TextBox)
+        OpenFileDialog1.Filter = "Sounddateien (*.wav)|*.wav|Alle Dateien (*.*)|*.*"
+        OpenFileDialog1.FileName = box.Text
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then box.Text = OpenFileDialog1.FileName
+    End Sub
+
+    Private Sub LinkLabelHintergrundmusik_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelHintergrundmusik.LinkClicked
+        soundWählen(TextboxHintergrundmusik)
+    End Sub
+
+    ''' <summary>
+    ''' FontDialog1 (with colour) for the header or footer font; the values are handed back ByRef.
+    ''' </summary>
+    Private Sub schriftWählen(ByRef name As String, ByRef größe As Integer, ByRef fett As Boolean, ByRef kursiv As Boolean, ByRef unterstrichen As Boolean, ByRef durchgestrichen As Boolean, ByRef farbe As System.Drawing.Color)
+        Dim stil As FontStyle = FontStyle.Regular
+        If fett Then stil = stil Or FontStyle.Bold
+        If kursiv Then stil = stil Or FontStyle.Italic
+        If unterstrichen Then stil = stil Or FontStyle.Underline
+        If durchgestrichen Then stil = stil Or FontStyle.Strikeout
+        FontDialog1.Font = New Font(name, größe, stil)
+        FontDialog1.Color = farbe
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        With FontDialog1.Font
+            name = .Name
+            größe = CInt(.Size)
+            fett = .Bold
+            kursiv = .Italic
+            unterstrichen = .Underline
+            durchgestrichen = .Strikeout
+        End With
+        farbe = FontDialog1.Color
+    End Sub
+
+    Private Sub LinkLabelFontKopfzeile_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelFontKopfzeile.LinkClicked
+        With diashow
+            schriftWählen(.KopfzeileFontname, .KopfzeileFontgröße, .KopfzeileFontBold, .KopfzeileFontKursiv, .KopfzeileFontUnderline, .KopfzeileFontStrike, .KopfzeileFarbe)
+        End With
+    End Sub
+
+    Private Sub LinkLabelFontFußzeile_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelFontFußzeile.LinkClicked
+        With diashow
+            schriftWählen(.FußzeileFontname, .FußzeileFontgröße, .FußzeileFontBold, .FußzeileFontKursiv, .FußzeileFontUnderline, .FußzeileFontStrike, .FußzeileFarbe)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Values of the selected picture (tab 4), each from the control that changed. setParameterBild
+    ''' fills the controls for bild_select, so they write the same values back into that picture.
+    ''' </summary>
+    Private Sub DiashowBild_Geändert(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDownBildAnzeigedauer.ValueChanged, ComboBoxÜbergangEinzelbild.SelectedIndexChanged, TextBoxKopfzeile.TextChanged, TextBoxFußzeile.TextChanged, TextBoxSoundBild.TextChanged, TextBoxMenütext.TextChanged, TextBoxMenübild.TextChanged
+        If bild_select Is Nothing Then Exit Sub
+        Dim datei As String = bild_select.filename
+        If sender Is NumericUpDownBildAnzeigedauer Then diashow.setAnzeigedauer(datei, CInt(NumericUpDownBildAnzeigedauer.Value))
+        If sender Is ComboBoxÜbergangEinzelbild Then diashow.setÜbergang(datei, ComboBoxÜbergangEinzelbild.SelectedIndex)
+        If sender Is TextBoxKopfzeile Then diashow.setKopfzeile(datei, TextBoxKopfzeile.Text)
+        If sender Is TextBoxFußzeile Then diashow.setfußzeile(datei, TextBoxFußzeile.Text)
+        If sender Is TextBoxSoundBild Then diashow.setSounddatei(datei, TextBoxSoundBild.Text)
+        If sender Is TextBoxMenütext Then diashow.setMenütext(datei, TextBoxMenütext.Text, ComboBoxMenüpunkt.SelectedIndex + 1)
+        If sender Is TextBoxMenübild Then diashow.setBildSprung(datei, TextBoxMenübild.Text, ComboBoxMenüpunkt.SelectedIndex + 1)
+    End Sub
+
+    Private Sub LinklabelBildSounddatei_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinklabelBildSounddatei.LinkClicked
+        soundWählen(TextBoxSoundBild)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the chosen menu item's text and jump of the selected picture (setParameterBild selects
+    ''' item 1 and then 0 so that this runs for every picture).
+    ''' </summary>
+    Private Sub ComboBoxMenüpunkt_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBoxMenüpunkt.SelectedIndexChanged
+        If bild_select Is Nothing Then Exit Sub
+        Dim index As Integer = diashow.getIndex(bild_select.filename)
+        If index < 1 Then Exit Sub
+        With diashowBild(index)
+            Select Case ComboBoxMenüpunkt.SelectedIndex
+                Case 0 : TextBoxMenütext.Text = .MenüText1 : TextBoxMenübild.Text = .MenüBildSprung1
+                Case 1 : TextBoxMenütext.Text = .MenüText2 : TextBoxMenübild.Text = .MenüBildSprung2
+                Case 2 : TextBoxMenütext.Text = .MenüText3 : TextBoxMenübild.Text = .MenüBildSprung3
+                Case 3 : TextBoxMenütext.Text = .MenüText4 : TextBoxMenübild.Text = .MenüBildSprung4
+                Case 4 : TextBoxMenütext.Text = .MenüText5 : TextBoxMenübild.Text = .MenüBildSprung5
+            End Select
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Picks the jump target among the show's files; it is stored under the name the export gives
+    ''' it ("a.Verk" as "a.JPG"), which getIndex also finds for the catalog's own entry.
+    ''' </summary>
+    Private Sub LinkLabelMenübild_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelMenübild.LinkClicked
+        OpenFileDialog1.Filter = "Bilder der Diashow|*.*"
+        OpenFileDialog1.InitialDirectory = diashow.Pfad
+        OpenFileDialog1.FileName = ""
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim name As String = IO.Path.GetFileName(OpenFileDialog1.FileName)
+        TextBoxMenübild.Text = Microsoft.VisualBasic.Left(name, InStrRev(name, ".")) & "JPG"
+    End Sub
+
+#End Region ' Diashow-Editor
+
+#Region " Diashow exportieren "
+
+    ''' <summary>
+    ''' Writes SFDiashow.xml and the show's pictures as JPG (links resolved) under the names that
+    ''' speichernXML lists, so the player SFDiashow plays the folder.
+    ''' </summary>
+    Friend Sub diashowExportieren(ByVal ziel As String)
+        Dim codec As New RasterCodecs
+        Dim quelle As New ClassThumbBild
+        diashow.speichernXML(ziel, True)
+        For i As Integer = 1 To ClassDiashowBild.count
+            quelle.file = diashow.Pfad & "\" & diashowBild(i).Bilddatei
+            If quelle.extension = ".VERK" Then
+                quelle.art = ClassThumbBild.MyThumbBildart.Verknüpfung
+                quelle.verknüpfungLaden()
+                quelle.file = quelle.verknüpfung
+            End If
+            codec.Save(codec.Load(quelle.file), IO.Path.Combine(ziel, Microsoft.VisualBasic.Left(diashowBild(i).Bilddatei, InStrRev(diashowBild(i).Bilddatei, ".")) & "JPG"), RasterImageFormat.ExifJpeg, 24)
+        Next
+    End Sub
+
+    Private Sub LinkLabelDiashowExport_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabelDiashowExport.LinkClicked, LinkLabelDiashowExport2.LinkClicked
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        diashowExportieren(FolderBrowserDialog1.SelectedPath)
+        MSG("Diashow exportieren", "Die Diashow wurde nach " & FolderBrowserDialog1.SelectedPath & " exportiert.", "ok")
+    End Sub
+
+#End Region ' Diashow exportieren
 
 End Class
