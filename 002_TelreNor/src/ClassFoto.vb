@@ -621,6 +621,67 @@ Public Class ClassFoto
         Next
     End Function
 
+    ''' <summary>
+    ''' PrintPage handler: lays druckBildAnzahl selected pictures per page in a grid inside the
+    ''' margins. Margins, spacing and shadow are in mm; the page counts in 1/100 inch. The next
+    ''' picture is kept in druckNächstes, which returns to 0 after the last page, so the preview
+    ''' and the print from it both start at the first picture.
+    ''' </summary>
+    Private druckNächstes As Integer
+    Public Sub druckSeite(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        Dim font As New Font("Arial", druckSchriftgröße)
+        Dim rec, zelle, platz As RectangleF
+        Dim spalten, zeilen, n, i As Integer
+        Dim bildRaster As Leadtools.IRasterImage
+        Dim img As Image
+        Dim text As String
+        rec = RectangleF.FromLTRB(e.PageBounds.Left + sf.MMZoll(druckRandLinks) * 100, e.PageBounds.Top + sf.MMZoll(druckRandOben) * 100, _
+                                  e.PageBounds.Right - sf.MMZoll(druckRandRechts) * 100, e.PageBounds.Bottom - sf.MMZoll(druckRandUnten) * 100)
+        ' Header and footer take one line each off the picture area.
+        If druckKopfzeile > "" Then
+            e.Graphics.DrawString(druckKopfzeile, font, Brushes.Black, rec.X, rec.Y)
+            rec.Y += font.GetHeight(e.Graphics) * 2
+            rec.Height -= font.GetHeight(e.Graphics) * 2
+        End If
+        If druckFußzeile > "" Then
+            rec.Height -= font.GetHeight(e.Graphics) * 2
+            e.Graphics.DrawString(druckFußzeile, font, Brushes.Black, rec.X, rec.Bottom + font.GetHeight(e.Graphics))
+        End If
+        spalten = CInt(Math.Ceiling(Math.Sqrt(druckBildAnzahl)))
+        zeilen = CInt(Math.Ceiling(druckBildAnzahl / spalten))
+        zelle.Width = (rec.Width - (spalten - 1) * sf.MMZoll(druckBildAbstandX) * 100) / spalten
+        zelle.Height = (rec.Height - (zeilen - 1) * sf.MMZoll(druckBildAbstandY) * 100) / zeilen
+        For i = druckNächstes + 1 To ClassThumbBild.count
+            If bild(i).selektiert Then
+                If n = druckBildAnzahl Then Exit For
+                zelle.X = rec.X + (n Mod spalten) * (zelle.Width + sf.MMZoll(druckBildAbstandX) * 100)
+                zelle.Y = rec.Y + (n \ spalten) * (zelle.Height + sf.MMZoll(druckBildAbstandY) * 100)
+                text = ""
+                If druckBildtitel And bild(i).ExifTitel > "" Then text = bild(i).ExifTitel & vbNewLine
+                If druckDateiname Then text &= bild(i).filename
+                platz = zelle
+                platz.Height -= e.Graphics.MeasureString(text, font, CInt(zelle.Width)).Height
+                bildRaster = bild(i).load()
+                img = bildRaster.CreateGdiPlusGraphics.Image
+                platz = sf.recEinpassen(platz, img.Size)
+                If druckSchatten Then
+                    e.Graphics.FillRectangle(Brushes.Gray, platz.X + sf.MMZoll(druckSchattenStärke) * 100, platz.Y + sf.MMZoll(druckSchattenStärke) * 100, platz.Width, platz.Height)
+                End If
+                e.Graphics.DrawImage(img, platz)
+                If druckRahmenEinfach Then
+                    e.Graphics.DrawRectangle(New Pen(Color.Black, druckRahmenStärke), platz.X, platz.Y, platz.Width, platz.Height)
+                End If
+                e.Graphics.DrawString(text, font, Brushes.Black, New RectangleF(zelle.X, platz.Bottom, zelle.Width, zelle.Bottom - platz.Bottom))
+                img.Dispose()
+                bildRaster.Dispose()
+                druckNächstes = i
+                n += 1
+            End If
+        Next
+        e.HasMorePages = i <= ClassThumbBild.count
+        If Not e.HasMorePages Then druckNächstes = 0
+    End Sub
+
 #End Region
 #End Region
 

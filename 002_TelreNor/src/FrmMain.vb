@@ -326,4 +326,101 @@ Partial Public Class FrmMain
 
 #End Region
 
+#Region " Ausgabe: Drucken, Mailen "
+
+    ''' <summary>
+    ''' Shows the selected pictures as foto.druckSeite lays them out; the user prints from the
+    ''' preview.
+    ''' </summary>
+    Private Sub MenuItemDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemDrucken.Click
+        Dim dokument As New Printing.PrintDocument
+        Dim vorschau As New PrintPreviewDialog
+        dokument.DefaultPageSettings.Landscape = (foto.druckAusrichtung = 1)
+        AddHandler dokument.PrintPage, AddressOf foto.druckSeite
+        vorschau.Document = dokument
+        vorschau.WindowState = FormWindowState.Maximized
+        vorschau.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' FrmMailversand resizes, compresses and sends the files in anhang.
+    ''' </summary>
+    Private Sub MenuItemMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemMail.Click
+        Dim i, n As Integer
+        ReDim anhang(bild(0).getSelectedCount() - 1)
+        For i = 1 To ClassThumbBild.count
+            If bild(i).selektiert Then
+                anhang(n) = bild(i).file
+                n += 1
+            End If
+        Next
+        Dim frm As New FrmMailversand
+        frm.ShowDialog()
+    End Sub
+
+#End Region
+
+#Region " Ausgabe: Hilfe, Homepage, Support, Freischalten "
+
+    ''' <summary>
+    ''' Hands the address to the shell as ClassSFTool.MailSendenEasy does; without a shell opener
+    ''' nothing happens.
+    ''' </summary>
+    Private Sub adresseÖffnen(ByVal adresse As String)
+        Try
+            Process.Start(adresse)
+        Catch
+        End Try
+    End Sub
+
+    Private Sub MenuItemHilfe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemHilfe.Click, LinkLabelHilfe.LinkClicked
+        adresseÖffnen(ProgrammHilfe)
+    End Sub
+
+    Private Sub MenuItemHomepage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemHomepage.Click
+        adresseÖffnen(ProgrammHomepage)
+    End Sub
+
+    Private Sub MenuItemAktualisieren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemAktualisieren.Click, LinkLabelUpdate.LinkClicked
+        adresseÖffnen(ProgrammUpdate)
+    End Sub
+
+    Private Sub MenuItemBestellen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemBestellen.Click, LinkLabelVollversion.LinkClicked
+        adresseÖffnen(ProgrammBestellen)
+    End Sub
+
+    Private Sub MenuItemSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemSupport.Click, LinkLabelSupport.LinkClicked
+        ClassSFTool.MailSendenEasy(ProgrammSupport, sf.ProgrammName & " " & sf.ProgrammVersion & " Support", "")
+    End Sub
+
+    Private Sub MenuItemVerbesserungsvorschlag_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemVerbesserungsvorschlag.Click, LinkLabelVerbesserungsvorschläge.LinkClicked
+        ClassSFTool.MailSendenEasy(ProgrammVorschlag, sf.ProgrammName & " " & sf.ProgrammVersion & " Verbesserungsvorschlag", "")
+    End Sub
+
+    ''' <summary>
+    ''' Writes the typed name, serial number and password to sf.ein in the order parameter_laden
+    ''' reads, and lets parameter_laden's check decide.
+    ''' </summary>
+    Private Sub MenuItemFreischalten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemFreischalten.Click, LinkLabelFreischalten.LinkClicked
+        Dim benutzer, seriennummer, pwort As String
+        benutzer = MSG("Freischalten", "Bitte geben Sie Ihren Benutzernamen ein:", "input")
+        seriennummer = MSG("Freischalten", "Bitte geben Sie Ihre Seriennummer ein:", "input")
+        pwort = MSG("Freischalten", "Bitte geben Sie Ihr Passwort ein:", "input")
+        FileOpen(1, sf.PfadProgramm & "\sf.ein", OpenMode.Output)
+        WriteLine(1, "", "", seriennummer, pwort, benutzer, "", "", "", "", "", "")
+        FileClose(1)
+        parameter_laden()
+        If sf.vollversion Then
+            sf.trialVorbei = False
+            LabelTrial.Visible = False
+            LinkLabelVollversion.Visible = False
+            LinkLabelFreischalten.Visible = False
+            MSG("Freischalten", "Vielen Dank! " & sf.ProgrammName & " ist freigeschaltet.", "ok")
+        Else
+            MSG("Freischalten", "Die Freischaltdaten sind ungültig. " & sf.ProgrammName & " bleibt eine Testversion.", "ok")
+        End If
+    End Sub
+
+#End Region
+
 End Class
