@@ -299,18 +299,18 @@ Public Class ClassTree
                     formmain.MenuItemSortGröße.Checked = False
                     formmain.MenuItemSortName.Checked = False
                 Else
-                    If foto.Sortierung = 0 Then formmain.MenuItemSortName.Checked = True
-                    If foto.Sortierung = 1 Then formmain.MenuItemSortDatum.Checked = True
-                    If foto.Sortierung = 2 Then formmain.MenuItemSortGröße.Checked = True
+                    formmain.MenuItemSortName.Checked = (foto.Sortierung = 0)
+                    formmain.MenuItemSortDatum.Checked = (foto.Sortierung = 1)
+                    formmain.MenuItemSortGröße.Checked = (foto.Sortierung = 2)
                     foto.diashowOrdner = False
                 End If
                 If Album(0).thumbCount > 0 Then
                     For x = 1 To Album(1).thumbCount
-                        If thumb(Album(1).thumb(x)).verzeichnis = PathSelect Then
-                            thumb(Album(1).thumb(x)).selected = True
+                        If thumb(Album(1).thumbId(x)).verzeichnis = PathSelect Then
+                            thumb(Album(1).thumbId(x)).selected = True
                             Album(1).thumbSelect = x
                         Else
-                            thumb(Album(1).thumb(x)).selected = False
+                            thumb(Album(1).thumbId(x)).selected = False
                         End If
                     Next
                 End If
@@ -411,7 +411,7 @@ Public Class ClassTree
                     formmain.PanelSeite.AutoScrollMinSize = New Size(formmain.PanelSeite.AutoScrollMinSize.Width, thumbTMP.höheAnzeige)
 
                     For x = thumbTMP.bildCount To 1 Step -1
-                        bild(thumbTMP.bild(x)).anzuzeigen = True
+                        bild(thumbTMP.bildId(x)).anzuzeigen = True
                     Next
 
 
