@@ -3,15 +3,18 @@ Imports TelreNor
 Namespace Tests
 
     ' Für Tests, die TelreNor wie Sub Main starten (ModInit.starten): schließt jede Meldung (FrmMsg)
-    ' und merkt sich ihren Text, damit kein Dialog den Test anhält.
+    ' und merkt sich ihren Text, damit kein Dialog den Test anhält. Eine Eingabemeldung bekommt vorher
+    ' den nächsten Text aus Eingaben.
     Public Class Meldungen
         Public ReadOnly Texte As New List(Of String)
+        Public ReadOnly Eingaben As New Queue(Of String)
         Private WithEvents uhr As New Timer With {.Interval = 100}
 
         Private Sub uhr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles uhr.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                 If TypeOf f Is FrmMsg Then
                     Texte.Add(CType(f, FrmMsg).TextBox1.Text)
+                    If CType(f, FrmMsg).TextBoxEingabe.Visible AndAlso Eingaben.Count > 0 Then CType(f, FrmMsg).TextBoxEingabe.Text = Eingaben.Dequeue()
                     f.Close()
                 End If
             Next

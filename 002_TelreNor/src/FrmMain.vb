@@ -358,7 +358,7 @@ Partial Public Class FrmMain
         frm.ShowDialog()
     End Sub
 
-#End Region
+#End Region ' Ausgabe: Drucken, Mailen
 
 #Region " Ausgabe: Hilfe, Homepage, Support, Freischalten "
 
@@ -420,6 +420,8 @@ Partial Public Class FrmMain
             MSG("Freischalten", "Die Freischaltdaten sind ungültig. " & sf.ProgrammName & " bleibt eine Testversion.", "ok")
         End If
     End Sub
+
+#End Region ' Ausgabe: Hilfe, Homepage, Support, Freischalten
 
 #Region " Ordner und Bilder anzeigen "
 

@@ -126,6 +126,13 @@ Public parText As String
 
 ' Empfänger der Meinung aus FrmMeinung
 Public Const MeinungMailadresse As String = "meinung@example.com"
+' Adressen der Programmanleitung, der Homepage, der Updates, der Bestellung, des Supports und der Verbesserungsvorschläge
+Public Const ProgrammHilfe As String = "https://www.example.com/sydenor-foto/anleitung"
+Public Const ProgrammHomepage As String = "https://www.example.com/sydenor-foto/"
+Public Const ProgrammUpdate As String = "https://www.example.com/sydenor-foto/update"
+Public Const ProgrammBestellen As String = "https://www.example.com/sydenor-foto/bestellen"
+Public Const ProgrammSupport As String = "support@example.com"
+Public Const ProgrammVorschlag As String = "vorschlag@example.com"
 
     <STAThread()>
     Sub main()
@@ -181,6 +188,14 @@ Public Const MeinungMailadresse As String = "meinung@example.com"
         foto.bildrahmenStärke = 15
         foto.druckSchriftgröße = 10
         foto.druckRahmenStärke = 10
+        foto.druckBildAnzahl = 4
+        foto.druckRandLinks = 15
+        foto.druckRandRechts = 15
+        foto.druckRandOben = 15
+        foto.druckRandUnten = 15
+        foto.druckBildAbstandX = 10
+        foto.druckBildAbstandY = 10
+        foto.druckDateiname = True
         ' Leere Texte statt Nothing, damit die ini sie als "" schreibt
         foto.druckKopfzeile = "" : foto.druckFußzeile = "" : foto.druckDruckername = ""
         foto.mailAdresse = "" : foto.mailBenutzer = "" : foto.mailPasswort = "" : foto.mailServer = "" : foto.mailVon = ""

@@ -97,7 +97,10 @@ Namespace Leadtools.Codecs
                     parameter.Param(0) = New EncoderParameter(Encoder.Quality, qualität)
                     Dim jpeg = Array.Find(ImageCodecInfo.GetImageEncoders(), Function(c) c.FormatID = ImageFormat.Jpeg.Guid)
                     ' JPEG drops the alpha channel itself: always 24 bits.
-                    quelle.Save(fileName, jpeg, parameter)
+                    ' Through a FileStream, so that MONO_IOMAP maps backslashes in the path (GDI+ does not).
+                    Using strom = File.Create(fileName)
+                        quelle.Save(strom, jpeg, parameter)
+                    End Using
                     If format = RasterImageFormat.ExifJpeg Then ExifAnlegen(fileName, quelle.Size)
                 Case RasterImageFormat.Raw
                     File.WriteAllBytes(fileName, Tiefen.Rohdaten(quelle, bitsPerPixel))
@@ -107,7 +110,9 @@ Namespace Leadtools.Codecs
                     If format = RasterImageFormat.Tif AndAlso bitsPerPixel < 24 Then bitsPerPixel = 24
                     Dim art = If(format = RasterImageFormat.Gif, ImageFormat.Gif, If(format = RasterImageFormat.Tif, ImageFormat.Tiff, If(format = RasterImageFormat.Png, ImageFormat.Png, ImageFormat.Bmp)))
                     Using bild = Tiefen.MitTiefe(quelle, bitsPerPixel)
-                        bild.Save(fileName, art)
+                        Using strom = File.Create(fileName)
+                            bild.Save(strom, art)
+                        End Using
                     End Using
             End Select
         End Sub
