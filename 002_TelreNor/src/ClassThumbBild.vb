@@ -1533,7 +1533,7 @@ Public Class ClassThumbBild
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                 sf.fehlerLog("ClassBild-Übernehmen 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            filezoom.Dispose()
+            If Not IsNothing(filezoom) Then filezoom.Dispose()
 
         End SyncLock
     End Function
@@ -1733,6 +1733,8 @@ Public Class ClassThumbBild
         SyncLock Me
             ' rec is in original pixels. An empty rectangle skips the edit but still refreshes.
             If rec.IsEmpty = False Then
+                ' As in drehen, recZoom is cleared: it no longer fits the cropped picture.
+                Me.recZoom = Nothing
                 Dim codec As RasterCodecs
                 Dim image As IRasterImage
                 codec = New RasterCodecs
@@ -1746,7 +1748,7 @@ Public Class ClassThumbBild
                     MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                     sf.fehlerLog("ClassBild-Zuschneiden 001" & Chr(13) & Chr(10) & ex.Message)
                 End Try
-                image.Dispose()
+                If Not IsNothing(image) Then image.Dispose()
             End If
             refresh()
         End SyncLock
@@ -1770,7 +1772,7 @@ Public Class ClassThumbBild
                     MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                     sf.fehlerLog("ClassBild-Zuschneiden 001" & Chr(13) & Chr(10) & ex.Message)
                 End Try
-                image.Dispose()
+                If Not IsNothing(image) Then image.Dispose()
             End If
             refresh()
         End SyncLock
@@ -1912,7 +1914,7 @@ Public Class ClassThumbBild
             Catch ex As Exception
                 sf.fehlerLog("ClassBild-drehen 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            image.Dispose()
+            If Not IsNothing(image) Then image.Dispose()
         End SyncLock
     End Sub
     Public Sub spiegeln()
@@ -1936,7 +1938,7 @@ Public Class ClassThumbBild
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                 sf.fehlerLog("ClassBild-drehen 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            filelead.Dispose()
+            If Not IsNothing(filelead) Then filelead.Dispose()
         End SyncLock
     End Sub
     Public Sub größeÄndern(ByVal breite As Int32, ByVal höhe As Int32)
@@ -1962,7 +1964,7 @@ Public Class ClassThumbBild
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
                 sf.fehlerLog("ClassBild-größeändern 001" & Chr(13) & Chr(10) & ex.Message)
             End Try
-            filelead.Dispose()
+            If Not IsNothing(filelead) Then filelead.Dispose()
         End SyncLock
     End Sub
     ''' <summary>
@@ -2030,7 +2032,7 @@ Public Class ClassThumbBild
     '-------------------------------------Bildrahmen zufügen-----------------------------------------
     Public Sub bildrahmenSetzen()
         ' PenAlignment.Inset keeps the whole border of width foto.bildrahmenStärke inside the
-        ' image edges. The thumbnail is not rebuilt here.
+        ' image edges. The thumbnail is rebuilt afterwards, as in Beschriften.
         Dim codec As RasterCodecs
         Dim container As RasterImageGdiPlusGraphicsContainer
         Dim grafik As Graphics
@@ -2053,6 +2055,7 @@ Public Class ClassThumbBild
             container.Dispose()
             save(image)
             image.Dispose()
+            refresh()
         Catch ex As Exception
             sf.fehlerLog("Beschriften " & ex.Message)
         End Try
