@@ -15,6 +15,8 @@ Namespace Tests
         Public Sub Starten()
             ModInit.starten()
             ModInit.formmain.Show()
+            ' Die Vorschaugröße nach dem Zeigen wählt den Ordner neu (zoomset): erst abwarten
+            SFDiashowTest.warten(Function() Not ModInit.formmain.TimerZoomSet.Enabled, 3000)
         End Sub
 
         <OneTimeTearDown>

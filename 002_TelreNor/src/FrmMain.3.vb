@@ -1675,6 +1675,7 @@ Partial Public Class FrmMain
         '
         Me.NumericUpDownBildAnzeigedauer.Location = New System.Drawing.Point(112, 48)
         Me.NumericUpDownBildAnzeigedauer.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
+        Me.NumericUpDownBildAnzeigedauer.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NumericUpDownBildAnzeigedauer.Name = "NumericUpDownBildAnzeigedauer"
         Me.NumericUpDownBildAnzeigedauer.Size = New System.Drawing.Size(48, 20)
         Me.NumericUpDownBildAnzeigedauer.TabIndex = 4
@@ -1758,6 +1759,7 @@ Partial Public Class FrmMain
         '
         Me.NumericUpDownAnzeigedauerArbeitsplatz.Location = New System.Drawing.Point(112, 248)
         Me.NumericUpDownAnzeigedauerArbeitsplatz.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
+        Me.NumericUpDownAnzeigedauerArbeitsplatz.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NumericUpDownAnzeigedauerArbeitsplatz.Name = "NumericUpDownAnzeigedauerArbeitsplatz"
         Me.NumericUpDownAnzeigedauerArbeitsplatz.Size = New System.Drawing.Size(48, 20)
         Me.NumericUpDownAnzeigedauerArbeitsplatz.TabIndex = 23
@@ -1881,6 +1883,7 @@ Partial Public Class FrmMain
         '
         Me.NumericUpDownDiaAnzeigedauer.Location = New System.Drawing.Point(96, 24)
         Me.NumericUpDownDiaAnzeigedauer.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
+        Me.NumericUpDownDiaAnzeigedauer.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NumericUpDownDiaAnzeigedauer.Name = "NumericUpDownDiaAnzeigedauer"
         Me.NumericUpDownDiaAnzeigedauer.Size = New System.Drawing.Size(48, 20)
         Me.NumericUpDownDiaAnzeigedauer.TabIndex = 1
