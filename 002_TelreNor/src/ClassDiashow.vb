@@ -319,6 +319,14 @@ Public Class ClassDiashow
         speichernXML(Pfad, False)
     End Sub
 
+    ''' <summary>
+    ''' A picture's name in an export: the extension is replaced but the dot is kept, so
+    ''' "bild.Verk" is written as "bild.JPG". A name without a dot becomes just "JPG".
+    ''' </summary>
+    Public Shared Function exportName(ByVal bilddatei As String) As String
+        Return Microsoft.VisualBasic.Left(bilddatei, InStrRev(bilddatei, ".")) & "JPG"
+    End Function
+
     Public Sub speichernXML(ByVal pfadNeu As String)
         speichernXML(pfadNeu, False)
     End Sub
@@ -329,8 +337,8 @@ Public Class ClassDiashow
     ''' </summary>
     ''' <param name="export">False als Verk, True als JPG</param>
     Public Sub speichernXML(ByVal pfadNeu As String, ByVal export As Boolean)
-        ' Pfad takes the new folder before writing, so it changes even if the save fails. An
-        ' export leaves the open show in its own folder.
+        ' Unless exporting, Pfad takes the new folder before writing, so it changes even if the
+        ' save fails. An export leaves the open show in its own folder.
         If Not export Then Pfad = pfadNeu
         Dim writer As XmlTextWriter
         Dim wert As Integer
@@ -396,10 +404,7 @@ Public Class ClassDiashow
                     writer.WriteStartElement("Bild")
                     Dim bilddatei As String
                     If export = True Then
-                        bilddatei = diashowBild(wert).Bilddatei
-                        ' The extension is replaced but the dot is kept, so "bild.Verk" is written
-                        ' as "bild.JPG". A name without a dot becomes just "JPG".
-                        bilddatei = Microsoft.VisualBasic.Left(bilddatei, InStrRev(bilddatei, ".")) & "JPG"
+                        bilddatei = exportName(diashowBild(wert).Bilddatei)
                         writer.WriteElementString("Bilddatei", bilddatei)
                     Else
                         writer.WriteElementString("Bilddatei", diashowBild(wert).Bilddatei)

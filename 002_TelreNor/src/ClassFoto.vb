@@ -620,13 +620,13 @@ Public Class ClassFoto
         Next
     End Function
 
+    Private druckNächstes As Integer
     ''' <summary>
     ''' PrintPage handler: lays druckBildAnzahl selected pictures per page in a grid inside the
     ''' margins. Margins, spacing and shadow are in mm; the page counts in 1/100 inch. The next
     ''' picture is kept in druckNächstes, which returns to 0 after the last page, so the preview
     ''' and the print from it both start at the first picture.
     ''' </summary>
-    Private druckNächstes As Integer
     Public Sub druckSeite(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim font As New Font("Arial", druckSchriftgröße)
         Dim rec, zelle, platz As RectangleF

@@ -399,16 +399,19 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' Writes the typed name, serial number and password to sf.ein in the order parameter_laden
-    ''' reads, and lets parameter_laden's check decide.
+    ''' reads, and lets parameter_laden's check decide. Without a name sf.ein stays as it is.
     ''' </summary>
     Private Sub MenuItemFreischalten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemFreischalten.Click, LinkLabelFreischalten.LinkClicked
         Dim benutzer, seriennummer, pwort As String
         benutzer = MSG("Freischalten", "Bitte geben Sie Ihren Benutzernamen ein:", "input")
+        If benutzer = "" Then Exit Sub
         seriennummer = MSG("Freischalten", "Bitte geben Sie Ihre Seriennummer ein:", "input")
         pwort = MSG("Freischalten", "Bitte geben Sie Ihr Passwort ein:", "input")
         FileOpen(1, sf.PfadProgramm & "\sf.ein", OpenMode.Output)
         WriteLine(1, "", "", seriennummer, pwort, benutzer, "", "", "", "", "", "")
         FileClose(1)
+        ' parameter_laden reads sff.ini too: the session's settings are written first.
+        parameter_speichern()
         parameter_laden()
         If sf.vollversion Then
             sf.trialVorbei = False
@@ -606,9 +609,6 @@ Partial Public Class FrmMain
             bildwahl_von = id
         End If
         auswahlAnzeigen()
-
-        ' Ab hier beginnt das Ziehen auf PanelSeite (Ausschnitt, Bilder auf den Katalog):
-        ' select_start ist das angeklickte Bild (0 = leerer Platz).
     End Sub
 
     Private Sub PanelSeite_MouseUpAuswahl(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseUp
@@ -999,7 +999,6 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub MenuItemVollbild_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemVollbild.Click, LinkLabelVollbild.LinkClicked
-        If formVollbildObjekt Is Nothing Then formVollbildObjekt = New FormVollbild
         formVollbildObjekt.zeigen(bild_select.file)
     End Sub
 
@@ -1209,7 +1208,6 @@ Partial Public Class FrmMain
     ''' Folder slideshow (FrmDiashow) for an Arbeitsplatz folder, the catalog's show otherwise.
     ''' </summary>
     Private Sub LinkLabelDiashow_LinkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles LinkLabelDiashow.LinkClicked, MenuItem5.Click
-        If thumb(ClassThumbColl.SelectedIndex).bildCount = 0 Then Exit Sub
         If thumb(ClassThumbColl.SelectedIndex).ordnerTyp = ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then foto.diashow() Else diashow.play()
     End Sub
 
@@ -1349,7 +1347,7 @@ Partial Public Class FrmMain
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim name As String = IO.Path.GetFileName(OpenFileDialog1.FileName)
-        TextBoxMenübild.Text = Microsoft.VisualBasic.Left(name, InStrRev(name, ".")) & "JPG"
+        TextBoxMenübild.Text = ClassDiashow.exportName(name)
     End Sub
 
 #End Region ' Diashow-Editor
@@ -1371,7 +1369,7 @@ Partial Public Class FrmMain
                 quelle.verknüpfungLaden()
                 quelle.file = quelle.verknüpfung
             End If
-            codec.Save(codec.Load(quelle.file), IO.Path.Combine(ziel, Microsoft.VisualBasic.Left(diashowBild(i).Bilddatei, InStrRev(diashowBild(i).Bilddatei, ".")) & "JPG"), RasterImageFormat.ExifJpeg, 24)
+            codec.Save(codec.Load(quelle.file), IO.Path.Combine(ziel, ClassDiashow.exportName(diashowBild(i).Bilddatei)), RasterImageFormat.ExifJpeg, 24)
         Next
     End Sub
 

@@ -253,6 +253,7 @@ Public Const ProgrammVorschlag As String = "vorschlag@example.com"
         treeKatalog = New ClassTree
 
         formmain = New FrmMain()
+        formVollbildObjekt = formbild
         treeArbeitsplatz.FillArbeitsplatz(formmain.TreeViewArbeitsplatz)
         treeKatalog.FillVerzeichnis(formmain.TreeViewKatalog, pathKatalog)
         parameter_laden()

@@ -1,7 +1,7 @@
 ' Replacement of the imaging library that the program imports as the Leadtools namespaces; that
 ' library cannot be had. This file holds the codecs: loading any picture System.Drawing decodes
 ' (format told by the file's first bytes, depth kept), saving JPEG with a quality factor, BMP,
-' GIF, TIFF, PNG at the requested depth and a headerless raw pixel dump, and the Exif comments,
+' GIF, TIFF at the requested depth and a headerless raw pixel dump, and the Exif comments,
 ' read and written in place through TagLibSharp.
 Imports System.Drawing
 Imports System.Drawing.Imaging
@@ -48,7 +48,6 @@ Namespace Leadtools.Codecs
             If kopf(0) = AscW("B"c) AndAlso kopf(1) = AscW("M"c) Then Return RasterImageFormat.Bmp
             If kopf(0) = AscW("G"c) AndAlso kopf(1) = AscW("I"c) AndAlso kopf(2) = AscW("F"c) Then Return RasterImageFormat.Gif
             If (kopf(0) = &H49 AndAlso kopf(1) = &H49 AndAlso kopf(2) = 42) OrElse (kopf(0) = &H4D AndAlso kopf(1) = &H4D AndAlso kopf(3) = 42) Then Return RasterImageFormat.Tif
-            If kopf(0) = &H89 AndAlso kopf(1) = AscW("P"c) Then Return RasterImageFormat.Png
             Return Nothing
         End Function
 
@@ -108,7 +107,7 @@ Namespace Leadtools.Codecs
                     ' GIF holds at most 8 bits; libgdiplus writes TIFF only at 24 or 32.
                     If format = RasterImageFormat.Gif Then bitsPerPixel = Math.Min(bitsPerPixel, 8)
                     If format = RasterImageFormat.Tif AndAlso bitsPerPixel < 24 Then bitsPerPixel = 24
-                    Dim art = If(format = RasterImageFormat.Gif, ImageFormat.Gif, If(format = RasterImageFormat.Tif, ImageFormat.Tiff, If(format = RasterImageFormat.Png, ImageFormat.Png, ImageFormat.Bmp)))
+                    Dim art = If(format = RasterImageFormat.Gif, ImageFormat.Gif, If(format = RasterImageFormat.Tif, ImageFormat.Tiff, ImageFormat.Bmp))
                     Using bild = Tiefen.MitTiefe(quelle, bitsPerPixel)
                         Using strom = File.Create(fileName)
                             bild.Save(strom, art)

@@ -14,7 +14,6 @@ Namespace Leadtools
         Tif = 3
         Bmp = 6
         Jpeg = 10
-        Png = 75
         ExifJpeg = 98
         Raw = 153
     End Enum
