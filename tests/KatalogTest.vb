@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports TelreNor
 
 Namespace Tests
@@ -10,17 +9,20 @@ Namespace Tests
 
         Private bilder As String
         Private katalog As String
+        Private meldungen As New Meldungen
 
         <OneTimeSetUp>
         Public Sub Starten()
             ModInit.starten()
             ModInit.formmain.Show()
             ' Die Vorschaugröße nach dem Zeigen wählt den Ordner neu (zoomset): erst abwarten
-            SFDiashowTest.warten(Function() Not ModInit.formmain.TimerZoomSet.Enabled, 3000)
+            warten(Function() Not ModInit.formmain.TimerZoomSet.Enabled, 3000)
+            meldungen.Start()
         End Sub
 
         <OneTimeTearDown>
         Public Sub Beenden()
+            meldungen.Halt()
             ladethreadBeenden()
             ModInit.formmain.Dispose()
         End Sub
@@ -49,26 +51,6 @@ Namespace Tests
             Return ModInit.pathKatalog & "\" & katalog
         End Function
 
-        ' Beantwortet den nächsten MSG-Dialog: "ja" mit dem Ja-Knopf, sonst als Eingabe mit Ok.
-        Private Sub antworten(ByVal antwort As String)
-            Dim uhr As New Timer With {.Interval = 50}
-            AddHandler uhr.Tick, Sub()
-                                     For Each f As Form In Application.OpenForms
-                                         Dim msg As TelreNor.FrmMsg = TryCast(f, TelreNor.FrmMsg)
-                                         If msg Is Nothing Then Continue For
-                                         uhr.Stop()
-                                         If antwort = "ja" Then
-                                             msg.ButtonJa.PerformClick()
-                                         Else
-                                             msg.TextBoxEingabe.Text = antwort
-                                             msg.ButtonOk.PerformClick()
-                                         End If
-                                         Exit For
-                                     Next
-                                 End Sub
-            uhr.Start()
-        End Sub
-
         Private Function knoten(ByVal name As String) As TreeNode
             For Each n As TreeNode In ModInit.formmain.TreeViewKatalog.Nodes
                 If n.Text = name Then Return n
@@ -76,12 +58,37 @@ Namespace Tests
             Return Nothing
         End Function
 
-        ' Legt den Katalog mit Verknüpfungen auf die vier Bilder an und zeigt ihn.
+        ' Bildschirmpunkt in der Mitte der Zeile des Knotens.
+        Private Function knotenPunkt(ByVal n As TreeNode) As Point
+            Return ModInit.formmain.TreeViewKatalog.PointToScreen(New Point(n.Bounds.X + n.Bounds.Width \ 2, n.Bounds.Y + n.Bounds.Height \ 2))
+        End Function
+
+        ' Legt den Katalog über das Menü an, zieht die vier Bilder darauf und zeigt ihn.
         Private Sub katalogMitBildern()
-            ModInit.formmain.katalogAnlegen(ModInit.pathKatalog, katalog)
-            ModInit.formmain.verknüpfungenAnlegen(IO.Directory.GetFiles(bilder, "*.jpg"), katalogPfad())
-            ModInit.treeKatalog.FillVerzeichnis(ModInit.formmain.TreeViewKatalog, ModInit.pathKatalog)
+            meldungen.Eingaben.Enqueue(katalog)
+            ModInit.formmain.MenuItemNeuKatalog.PerformClick()
+            ' Die Daten, die bilderZiehen beim Ziehen von PanelSeite mitgibt: die Dateinamen
+            Dim daten As New DataObject(DataFormats.FileDrop, IO.Directory.GetFiles(bilder, "*.jpg"))
+            Dim p As Point = knotenPunkt(knoten(katalog))
+            auslösen(ModInit.formmain.TreeViewKatalog, "OnDragDrop", New DragEventArgs(daten, 0, p.X, p.Y, DragDropEffects.Link, DragDropEffects.Link))
             ModInit.formmain.TreeViewKatalog.SelectedNode = knoten(katalog)
+        End Sub
+
+        ' Wenn ein Fenster T offen ist und bereit(f) gilt (höchstens 5 s), drückt Esc über taste(f).
+        Private Sub escWenn(Of T As Form)(ByVal bereit As Func(Of T, Boolean), ByVal taste As Func(Of T, Control))
+            Dim ende As DateTime = Now.AddSeconds(5)
+            Dim uhr As New Timer With {.Interval = 50}
+            AddHandler uhr.Tick, Sub()
+                                     Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                     If f Is Nothing OrElse Not (bereit(f) OrElse Now > ende) Then Return
+                                     uhr.Stop()
+                                     auslösen(taste(f), "OnKeyDown", New KeyEventArgs(Keys.Escape))
+                                 End Sub
+            uhr.Start()
+        End Sub
+
+        Private Sub klicken(ByVal link As LinkLabel)
+            auslösen(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
         End Sub
 
         ' Wählt Bild nr wie ein Klick: erst gezeichnet (Lage der Vorschau), dann selektiert.
@@ -100,7 +107,7 @@ Namespace Tests
 
         <Test>
         Public Sub KatalogErstellenZeigenLöschen()
-            antworten(katalog)
+            meldungen.Eingaben.Enqueue(katalog)
             ModInit.formmain.MenuItemNeuKatalog.PerformClick()
             Assert.IsTrue(IO.File.Exists(katalogPfad() & "\Katalog.ini"))
             Dim n As TreeNode = knoten(katalog)
@@ -113,8 +120,10 @@ Namespace Tests
             Assert.AreEqual(1, ModInit.thumb(ClassThumbColl.SelectedIndex).bildCount)
             Assert.AreEqual("a.jpg", bildNr(1).filename)
 
-            GetType(FrmMain).GetField("nodeKatalogSelect", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(ModInit.formmain, knoten(katalog))
-            antworten("ja")
+            ' Rechte Taste auf den Knoten, dann "Löschen" im Kontextmenü und "ja"
+            Dim p As Point = ModInit.formmain.TreeViewKatalog.PointToClient(knotenPunkt(n))
+            auslösen(ModInit.formmain.TreeViewKatalog, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0))
+            meldungen.Eingaben.Enqueue("ja")
             ModInit.formmain.MenuItemLöscheKatalog.PerformClick()
             Assert.IsFalse(IO.Directory.Exists(katalogPfad()))
             Assert.IsNull(knoten(katalog))
@@ -140,14 +149,15 @@ Namespace Tests
             ClassTree.treeOrdnerartSelect = ClassThumbColl.MyOrdnertyp.Arbeitsplatz
             ModInit.treeArbeitsplatz.SelectPath(bilder)
             ModInit.formmain.NumericUpDownAnzeigedauerArbeitsplatz.Value = 7
-            Assert.AreEqual(7, ModInit.foto.diashowLängeStandard)
-            Assert.AreEqual(7, bildNr(4).DiashowLänge)
 
-            Dim form As New FrmDiashow()
-            form.Show()
-            Assert.IsTrue(SFDiashowTest.warten(Function() form.RasterImageViewer1.Image IsNot Nothing, 3000), "erstes Bild")
-            Assert.AreEqual(7000, form.Timer1.Interval)
-            form.Close()
+            Dim takt As Integer
+            escWenn(Of FrmDiashow)(Function(f)
+                                       takt = f.Timer1.Interval
+                                       Return f.RasterImageViewer1.Image IsNot Nothing
+                                   End Function, Function(f) f.RasterImageViewer1)
+            klicken(ModInit.formmain.LinkLabelDiashow)
+            Assert.AreEqual(7000, takt, "erstes Bild mit der Dauer aus dem Arbeitsplatz")
+            Assert.IsFalse(Application.OpenForms.OfType(Of FrmDiashow)().Any(), "Esc schließt die Diashow")
         End Sub
 
         <Test>
@@ -184,12 +194,15 @@ Namespace Tests
         <Test>
         Public Sub KatalogShowSpieltVerknüpfteBilder()
             katalogMitBildern()
-            Dim form As New FrmDiashow2()
-            form.Show()
-            Assert.IsTrue(SFDiashowTest.warten(Function() ClassDiashowBild.index = 1, 3000), "erstes Bild")
-            form.zeigeBild(2)
-            Assert.AreEqual(2, ClassDiashowBild.index)
-            form.Close()
+            Dim gezeigt As Boolean
+            escWenn(Of FrmDiashow2)(Function(f)
+                                        ' Der Takt läuft erst wieder, wenn zeigeBild das Bild gezeichnet hat.
+                                        gezeigt = ClassDiashowBild.index = 1 AndAlso f.Timer1.Enabled
+                                        Return gezeigt
+                                    End Function, Function(f) f)
+            klicken(ModInit.formmain.LinkLabel2)
+            Assert.IsTrue(gezeigt, "erstes Bild aus der Verknüpfung")
+            Assert.IsFalse(Application.OpenForms.OfType(Of FrmDiashow2)().Any(), "Esc schließt die Diashow")
         End Sub
 
         <Test>
