@@ -91,14 +91,12 @@ Namespace Tests
             auslösen(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
         End Sub
 
-        ' Wählt Bild nr wie ein Klick: erst gezeichnet (Lage der Vorschau), dann selektiert.
+        ' Linke Taste auf die Mitte von Bild nr.
         Private Sub wählen(ByVal nr As Integer)
-            For Each b As ClassThumbBild In ModInit.bild
-                If b IsNot Nothing AndAlso b.selektiert Then b.selektieren(False)
-            Next
-            ModInit.Album(1).paint(ModInit.formmain.PanelSeite.CreateGraphics())
-            bildNr(nr).selektieren(True)
-            ModInit.bild_select.Bildoptionen(True)
+            Dim b As ClassThumbBild = bildNr(nr)
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, b.x + b.breite \ 2, b.y + b.höhe \ 2, 0)
+            auslösen(ModInit.formmain.PanelSeite, "OnMouseDown", e)
+            auslösen(ModInit.formmain.PanelSeite, "OnMouseUp", e)
         End Sub
 
         Private Function bildNr(ByVal nr As Integer) As ClassThumbBild
