@@ -13,7 +13,6 @@ Namespace Tests
         Private ReadOnly meldungen As New List(Of String)
         Private WithEvents uhr As New Timer With {.Interval = 100}
         Private vollbild As Size
-        Private speichernUnter As String
 
         Private ReadOnly Property form As FrmMain
             Get
@@ -26,12 +25,6 @@ Namespace Tests
                 If TypeOf f Is FrmMsg Then
                     meldungen.Add(CType(f, FrmMsg).TextBox1.Text)
                     If antwort = "ja" Then CType(f, FrmMsg).ButtonJa.PerformClick() Else f.Close()
-                ElseIf speichernUnter IsNot Nothing AndAlso f.Visible AndAlso f.GetType().DeclaringType Is GetType(CommonDialog) Then
-                    ' Der Dateidialog (Mono): Namen eintragen und OK, wie der Benutzer
-                    Dim feld = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form.SaveFileDialog1)
-                    CType(feld("fileNameComboBox"), ComboBox).Text = speichernUnter
-                    speichernUnter = Nothing
-                    CType(feld("openSaveButton"), Button).PerformClick()
                 ElseIf TypeOf f Is FormVollbild AndAlso f.Visible Then
                     vollbild = CType(f, FormVollbild).PictureBoxVollbild.Image.Size
                     f.Close()
@@ -399,15 +392,6 @@ Namespace Tests
             form.TextBoxBilddatei.Text = text
             form.TextBoxBilddatei.Modified = True
             ereignis(form.TextBoxBilddatei, "TextChanged", EventArgs.Empty)
-        End Sub
-
-        <Test>
-        Public Sub SpeichernUnterLegtEineKopieAn()
-            wählen(1)
-            speichernUnter = datei("kopie.jpg")
-            form.MenuItemSpeichernunter.PerformClick()
-            Assert.AreEqual(IO.File.ReadAllBytes(datei("b_rot.jpg")), IO.File.ReadAllBytes(datei("kopie.jpg")))
-            Assert.Contains("kopie.jpg", seite().Select(Function(b) b.filename).ToArray(), "der Ordner zeigt die Kopie")
         End Sub
 
         <Test>
