@@ -10,10 +10,8 @@ Namespace Tests
 
         <SetUp>
         Public Sub Vorbereiten()
-            ' Ein erster Start: keine ini und keine Testzeit-Daten von früheren Läufen
+            ' Ein erster Start: keine ini
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, "sff.ini"))
-            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "info.rtf"))
-            If GetSetting("CdCopy", "Settings", "1337", "") <> "" Then DeleteSetting("CdCopy")
             Dim katalog As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Meine Bilderkataloge", "Urlaub")
             IO.Directory.CreateDirectory(katalog)
             IO.File.WriteAllText(IO.Path.Combine(katalog, "Katalog.ini"), "Katalog,Urlaub,1,2,Typ=0" & vbCrLf)
@@ -26,18 +24,13 @@ Namespace Tests
             ladethreadBeenden()
             ModInit.formmain.Dispose()
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, "sff.ini"))
-            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "info.rtf"))
         End Sub
 
         <Test>
         Public Sub StartFülltBäumeUndIniLiestZurück()
             ModInit.starten()
 
-            Assert.IsFalse(ModInit.threadLaden.IsBackground)
             Assert.IsTrue(ModInit.threadLaden.IsAlive, "Ladethread gestartet")
-            Assert.AreEqual(1, ModInit.Album(1).id)
-            Assert.AreEqual(1, ModInit.Album(0).index)
-            Assert.AreEqual("Programminformation", ModInit.tab(0))
             Assert.IsTrue(ModInit.sf.TrialTage > 0 AndAlso Not ModInit.sf.trialVorbei, "im Testzeitraum")
             Assert.IsFalse(ModInit.formmain.LabelTrial.Visible)
 

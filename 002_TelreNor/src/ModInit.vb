@@ -127,10 +127,10 @@ Public parText As String
 ' Empfänger der Meinung aus FrmMeinung
 Public Const MeinungMailadresse As String = "meinung@example.com"
 ' Adressen der Programmanleitung, der Homepage, der Updates, der Bestellung, des Supports und der Verbesserungsvorschläge
-Public Const ProgrammHilfe As String = "https://www.example.com/sydenor-foto/anleitung"
-Public Const ProgrammHomepage As String = "https://www.example.com/sydenor-foto/"
-Public Const ProgrammUpdate As String = "https://www.example.com/sydenor-foto/update"
-Public Const ProgrammBestellen As String = "https://www.example.com/sydenor-foto/bestellen"
+Public Const ProgrammHilfe As String = "https://www.example.com/anleitung"
+Public Const ProgrammHomepage As String = "https://www.example.com/"
+Public Const ProgrammUpdate As String = "https://www.example.com/update"
+Public Const ProgrammBestellen As String = "https://www.example.com/bestellen"
 Public Const ProgrammSupport As String = "support@example.com"
 Public Const ProgrammVorschlag As String = "vorschlag@example.com"
 

@@ -1,4 +1,4 @@
-' Replacement for the COM "Microsoft Scripting Runtime" (Interop.Scripting) that ClassTree.FillArbeitsplatz
+' Replacement for the COM scripting runtime (Interop.Scripting) that ClassTree.FillArbeitsplatz
 ' uses: FileSystemObject.GetDrive and Drive.DriveType, built on System.IO.DriveInfo. Only the members
 ' the program calls.
 
