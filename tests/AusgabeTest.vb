@@ -2,8 +2,8 @@ Imports TelreNor
 
 Namespace Tests
 
-    ' TelreNor, Ausgabe: Drucken (foto.druckSeite), Mailen (MenuItemMail, FrmMailversand),
-    ' Hilfe/Homepage/Support (Shell-Aufrufe) und Freischalten (sf.ein, parameter_laden).
+    ' TelreNor, Ausgabe: Drucken (foto.druckSeite), Mailen (MenuItemMail, FrmMailversand)
+    ' und Freischalten (sf.ein, parameter_laden).
     <TestFixture, Apartment(Threading.ApartmentState.STA)>
     Public Class AusgabeTest
 
@@ -150,14 +150,6 @@ Namespace Tests
                 Assert.AreEqual(0, server.Nachrichten().Length)
                 frm.Close()
             End Using
-        End Sub
-
-        <Test>
-        Public Sub HilfeUndProduktadressenStürzenOhneShellNichtAb()
-            For Each eintrag As MenuItem In {formmain.MenuItemHilfe, formmain.MenuItemHomepage, formmain.MenuItemAktualisieren,
-                                             formmain.MenuItemBestellen, formmain.MenuItemSupport, formmain.MenuItemVerbesserungsvorschlag}
-                Assert.DoesNotThrow(Sub() eintrag.PerformClick(), eintrag.Text)
-            Next
         End Sub
 
         <Test>

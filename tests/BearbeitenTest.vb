@@ -8,9 +8,8 @@ Namespace Tests
     Public Class BearbeitenTest
 
         Private ordner As String
-        ' Antwort auf Ja/Nein-Fragen (FrmMsg); jede Meldung wird gemerkt und geschlossen.
-        Private antwort As String
-        Private ReadOnly meldungen As New List(Of String)
+        Private meldungen As New Meldungen
+        ' Schließt das Vollbild und merkt sich die Größe des gezeigten Bilds
         Private WithEvents uhr As New Timer With {.Interval = 100}
         Private vollbild As Size
 
@@ -22,10 +21,7 @@ Namespace Tests
 
         Private Sub uhr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles uhr.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                If TypeOf f Is FrmMsg Then
-                    meldungen.Add(CType(f, FrmMsg).TextBox1.Text)
-                    If antwort = "ja" Then CType(f, FrmMsg).ButtonJa.PerformClick() Else f.Close()
-                ElseIf TypeOf f Is FormVollbild AndAlso f.Visible Then
+                If TypeOf f Is FormVollbild AndAlso f.Visible Then
                     vollbild = CType(f, FormVollbild).PictureBoxVollbild.Image.Size
                     f.Close()
                 End If
@@ -36,6 +32,7 @@ Namespace Tests
         Public Sub Starten()
             ordner = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Bearbeiten")
             uhr.Start()
+            meldungen.Start()
             ModInit.starten()
             form.Show()
             form.SetBounds(0, 0, 1200, 760)
@@ -50,6 +47,7 @@ Namespace Tests
         <OneTimeTearDown>
         Public Sub Beenden()
             uhr.Stop()
+            meldungen.Halt()
             ladethreadBeenden()
             form.Dispose()
             IO.Directory.Delete(ordner, True)
@@ -75,8 +73,8 @@ Namespace Tests
                 End Using
                 bmp.Save(datei("b_rot.jpg"), Imaging.ImageFormat.Jpeg)
             End Using
-            meldungen.Clear()
-            antwort = ""
+            meldungen.Texte.Clear()
+            meldungen.Eingaben.Clear()
             Dim eigene As TreeNode = form.TreeViewArbeitsplatz.Nodes(1)
             form.TreeViewArbeitsplatz.SelectedNode = eigene
             eigene.Expand()
@@ -93,24 +91,12 @@ Namespace Tests
             Return IO.Path.Combine(ordner, name)
         End Function
 
-        Private Function seite() As ClassThumbBild()
-            Dim coll As ClassThumbColl = ModInit.thumb(ModInit.Album(1).thumbSelect)
-            Return Enumerable.Range(1, coll.bildCount).Select(Function(i) ModInit.bild(coll(i))).ToArray()
-        End Function
-
-        ' Ruft die geschützte Methode On<Ereignis> des Steuerelements auf, wie Windows es täte.
-        Private Sub ereignis(ByVal ziel As Control, ByVal name As String, ByVal e As EventArgs)
-            Dim m = ziel.GetType().GetMethod("On" & name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing)
-            m.Invoke(ziel, {e})
-            Application.DoEvents()
-        End Sub
-
         Private Sub link(ByVal l As LinkLabel)
-            ereignis(l, "LinkClicked", New LinkLabelLinkClickedEventArgs(l.Links(0)))
+            auslösen(l, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(l.Links(0)))
         End Sub
 
         Private Sub maus(ByVal art As String, ByVal p As Point, Optional ByVal taste As MouseButtons = MouseButtons.Left)
-            ereignis(form.PanelSeite, art, New MouseEventArgs(taste, 1, p.X, p.Y, 0))
+            auslösen(form.PanelSeite, "On" & art, New MouseEventArgs(taste, 1, p.X, p.Y, 0))
         End Sub
 
         ' Ein Klick auf die Mitte des Vorschaubilds wählt es allein.
@@ -178,10 +164,10 @@ Namespace Tests
         <Test>
         Public Sub ReglerZeigtVorschauUndÜbernehmenSchreibtDasBild()
             Dim b = wählen(1)
-            ereignis(form.PictureBoxTabpage2, "Click", EventArgs.Empty)
+            auslösen(form.PictureBoxTabpage2, "OnClick", EventArgs.Empty)
             Dim vorher = IO.File.ReadAllBytes(datei("b_rot.jpg"))
             form.TrackBarHelligkeit.Value = -40
-            ereignis(form.TrackBarHelligkeit, "Scroll", EventArgs.Empty)
+            auslösen(form.TrackBarHelligkeit, "OnScroll", EventArgs.Empty)
             Assert.AreEqual(-40, b.helligkeit)
             Assert.IsTrue(form.ButtonÜbernehmen.Enabled)
             Assert.IsTrue(form.ButtonEchtvorschau.Enabled)
@@ -249,7 +235,7 @@ Namespace Tests
         <Test>
         Public Sub ZoomenZeigtDenAusschnittUndZoomAusDasGanzeBild()
             Dim b = wählen(0)
-            ereignis(form.PictureBoxTabpage2, "Click", EventArgs.Empty)
+            auslösen(form.PictureBoxTabpage2, "OnClick", EventArgs.Empty)
             ausschnitt(b, 0, 0, 0.25, 0.5)
             Dim rec = ClassThumbBild.recAuswahl
             link(form.LinkLabelZoomen)
@@ -270,12 +256,12 @@ Namespace Tests
         <Test>
         Public Sub GrößeÄndernMitBreiteUndHöhe()
             wählen(0)
-            ereignis(form.TextBoxBildBreite, "Click", EventArgs.Empty)
+            auslösen(form.TextBoxBildBreite, "OnClick", EventArgs.Empty)
             Assert.IsFalse(form.TextBoxBildBreite.ReadOnly)
             form.TextBoxBildBreite.Text = "200"
             form.TextBoxBildHöhe.Text = "150"
             form.CheckBoxVerhältnisGleich.Checked = False
-            ereignis(form.TextBoxBildBreite, "KeyPress", New KeyPressEventArgs("0"c))
+            auslösen(form.TextBoxBildBreite, "OnKeyPress", New KeyPressEventArgs("0"c))
             Assert.IsTrue(form.LinkLabelGrößeÄndern.Visible And form.ComboBoxEinheit.Visible And form.CheckBoxVerhältnisGleich.Visible)
             link(form.LinkLabelGrößeÄndern)
             Assert.AreEqual(New Size(200, 150), größe("a_quer.jpg"))
@@ -286,7 +272,7 @@ Namespace Tests
         Public Sub BildtypUndFarbtiefeÄndern()
             wählen(0)
             form.ComboBoxBildtyp.SelectedIndex = ClassThumbBild.MyBildTyp.BMP
-            ereignis(form.ComboBoxBildtyp, "SelectionChangeCommitted", EventArgs.Empty)
+            auslösen(form.ComboBoxBildtyp, "OnSelectionChangeCommitted", EventArgs.Empty)
             Assert.AreEqual({"1 Bits/Pixel", "4 Bits/Pixel", "8 Bits/Pixel", "24 Bits/Pixel"}, form.ComboBoxFarbenanzahl.Items.Cast(Of String).ToArray())
             Assert.AreEqual(3, form.ComboBoxFarbenanzahl.SelectedIndex, "die Tiefe des Bilds")
             Assert.IsTrue(form.LinkLabelBildtypÄndern.Visible)
@@ -303,14 +289,14 @@ Namespace Tests
         Public Sub BeschriftenUndBildrahmen()
             Dim b = wählen(1)
             form.TextBoxBeschriften.Text = "Gruss"
-            ereignis(form.TextBoxBeschriften, "KeyDown", New KeyEventArgs(Keys.Enter))
+            auslösen(form.TextBoxBeschriften, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Dim unten As New Rectangle(300, 250, 75, 30)
             Using bmp As New Bitmap(datei("b_rot.jpg"))
                 Assert.That(Enumerable.Range(unten.Left, unten.Width).Any(Function(x) Enumerable.Range(unten.Top, unten.Height).Any(Function(y) bmp.GetPixel(x, y).R < 100)), "Schrift unten rechts")
             End Using
 
             form.ComboBoxBildrahmen.SelectedItem = "20"
-            ereignis(form.ComboBoxBildrahmen, "SelectionChangeCommitted", EventArgs.Empty)
+            auslösen(form.ComboBoxBildrahmen, "OnSelectionChangeCommitted", EventArgs.Empty)
             Assert.AreEqual(20, ModInit.foto.bildrahmenStärke)
             link(form.LinkLabelRahmenSetzen)
             Assert.Less(pixel("b_rot.jpg", 2, 150).R, 60, "schwarzer Rand")
@@ -324,14 +310,14 @@ Namespace Tests
         Public Sub ExifTextWerdenGeschriebenUndBeimNächstenLadenGezeigt()
             wählen(0)
             form.TextBoxExifTitel.Text = "Sonne am Meer"
-            ereignis(form.TextBoxExifTitel, "Leave", EventArgs.Empty)
+            auslösen(form.TextBoxExifTitel, "OnLeave", EventArgs.Empty)
             form.TextBoxExifStichwörter.Text = "Urlaub"
-            ereignis(form.TextBoxExifStichwörter, "KeyDown", New KeyEventArgs(Keys.Enter))
+            auslösen(form.TextBoxExifStichwörter, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             form.TextBoxExifAutor.Text = "Anna"
-            ereignis(form.TextBoxExifAutor, "Leave", EventArgs.Empty)
+            auslösen(form.TextBoxExifAutor, "OnLeave", EventArgs.Empty)
             ' Den Titel noch einmal ändern: die Stichworte bleiben
             form.TextBoxExifTitel.Text = "Sonne"
-            ereignis(form.TextBoxExifTitel, "Leave", EventArgs.Empty)
+            auslösen(form.TextBoxExifTitel, "OnLeave", EventArgs.Empty)
 
             ' Ein neues Programm liest die Datei wieder
             Dim neu As New ClassThumbBild
@@ -342,12 +328,12 @@ Namespace Tests
         <Test>
         Public Sub LöschenNachJaUndUndoHoltDasBildZurück()
             wählen(0)
-            antwort = "nein"
+            ' Ohne "ja" wird die Frage geschlossen: nein
             form.MenuItemLöschen.PerformClick()
             Assert.IsTrue(IO.File.Exists(datei("a_quer.jpg")))
-            antwort = "ja"
+            meldungen.Eingaben.Enqueue("ja")
             form.MenuItemLöschen.PerformClick()
-            Assert.AreEqual({"Sollen die markierten Bilder gelöscht werden?", "Sollen die markierten Bilder gelöscht werden?"}, meldungen)
+            Assert.AreEqual({"Sollen die markierten Bilder gelöscht werden?", "Sollen die markierten Bilder gelöscht werden?"}, meldungen.Texte)
             Assert.IsFalse(IO.File.Exists(datei("a_quer.jpg")))
             Assert.AreEqual({"b_rot.jpg"}, seite().Where(Function(x) x.anzuzeigen).Select(Function(x) x.filename).ToArray())
 
@@ -363,13 +349,13 @@ Namespace Tests
         Public Sub UmbenennenMitEnterUndNichtAufEinenVorhandenenNamen()
             Dim b = wählen(0)
             tippen("b_rot")
-            ereignis(form.TextBoxBilddatei, "KeyDown", New KeyEventArgs(Keys.Enter))
-            Assert.AreEqual(1, meldungen.Count, "Meldung: Name schon vergeben")
+            auslösen(form.TextBoxBilddatei, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.AreEqual(1, meldungen.Texte.Count, "Meldung: Name schon vergeben")
             Assert.IsTrue(IO.File.Exists(datei("a_quer.jpg")))
             Assert.AreEqual("a_quer", form.TextBoxBilddatei.Text)
 
             tippen("sonne")
-            ereignis(form.TextBoxBilddatei, "Leave", EventArgs.Empty)
+            auslösen(form.TextBoxBilddatei, "OnLeave", EventArgs.Empty)
             Assert.IsTrue(IO.File.Exists(datei("sonne.jpg")))
             Assert.IsFalse(IO.File.Exists(datei("a_quer.jpg")))
             Assert.AreEqual(datei("sonne.jpg"), b.file)
@@ -378,12 +364,12 @@ Namespace Tests
             ' Bild, dessen Name getippt wurde
             tippen("meer")
             ModInit.bild_select = seite()(1)
-            ereignis(form.TextBoxBilddatei, "Leave", EventArgs.Empty)
+            auslösen(form.TextBoxBilddatei, "OnLeave", EventArgs.Empty)
             Assert.AreEqual({"b_rot.jpg", "meer.jpg"}, New IO.DirectoryInfo(ordner).GetFiles().Select(Function(f) f.Name).OrderBy(Function(n) n).ToArray())
 
             ' Der Name, den die Auswahl eines Bilds einträgt, benennt nichts um
             wählen(1)
-            ereignis(form.TextBoxBilddatei, "Leave", EventArgs.Empty)
+            auslösen(form.TextBoxBilddatei, "OnLeave", EventArgs.Empty)
             Assert.AreEqual({"b_rot.jpg", "meer.jpg"}, New IO.DirectoryInfo(ordner).GetFiles().Select(Function(f) f.Name).OrderBy(Function(n) n).ToArray())
         End Sub
 
@@ -391,7 +377,7 @@ Namespace Tests
         Private Sub tippen(ByVal text As String)
             form.TextBoxBilddatei.Text = text
             form.TextBoxBilddatei.Modified = True
-            ereignis(form.TextBoxBilddatei, "TextChanged", EventArgs.Empty)
+            auslösen(form.TextBoxBilddatei, "OnTextChanged", EventArgs.Empty)
         End Sub
 
         <Test>

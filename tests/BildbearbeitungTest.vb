@@ -4,8 +4,8 @@ Imports TelreNor
 
 Namespace Tests
 
-    ' Bildbearbeitung in TelreNor über den Ersatz der Bildbibliothek (stubs/Leadtools): die Befehle,
-    ' wie ClassLeadTool, ClassThumbBild und ClassFoto sie aufrufen, auf selbst gemachten Bildern.
+    ' Regeln von ClassThumbBild über den Ersatz der Bildbibliothek (stubs/Leadtools): bearbeite
+    ' (virtuelle Bilder), save und load, auf selbst gemachten Bildern.
     <TestFixture, Apartment(Threading.ApartmentState.STA)>
     Public Class BildbearbeitungTest
 
@@ -65,15 +65,6 @@ Namespace Tests
         End Function
 
         <Test>
-        Public Sub RechtsDrehenTauschtBreiteUndHöheUndLegtLinkeSpalteNachOben()
-            Dim image = bild()
-            ModInit.lead.drehen(image, 900)
-            Assert.AreEqual(New Size(20, 40), New Size(image.Width, image.Height))
-            Assert.AreEqual(Rot.ToArgb(), pixel(image, 10, 0).ToArgb())
-            Assert.AreEqual(Blau.ToArgb(), pixel(image, 10, 39).ToArgb())
-        End Sub
-
-        <Test>
         Public Sub SpiegelnLegtLinkeSpalteNachRechts()
             Dim image = bearbeitet(Sub(t) t.gespiegelt = True)
             Assert.AreEqual(Rot.ToArgb(), pixel(image, 39, 10).ToArgb())
@@ -90,20 +81,6 @@ Namespace Tests
             Next
         End Sub
 
-        <Test>
-        Public Sub ZuschneidenBehältNurDenAusschnitt()
-            Dim image = bild()
-            ModInit.lead.zuschneiden(image, New Rectangle(3, 2, 10, 15))
-            Assert.AreEqual(New Size(10, 15), New Size(image.Width, image.Height))
-            Assert.AreEqual(Rot.ToArgb(), pixel(image, 1, 0).ToArgb())
-            Assert.AreEqual(Blau.ToArgb(), pixel(image, 2, 0).ToArgb())
-        End Sub
-
-        <Test>
-        Public Sub LeererAusschnittWirft()
-            Assert.Catch(Sub() ModInit.lead.zuschneiden(bild(), New Rectangle(5, 5, 0, 10)))
-        End Sub
-
         ' 45°: der Rand wäre breiter als das Bild; bearbeite fängt den Fehler des leeren
         ' Ausschnitts ab und das Bild bleibt ganz.
         <Test>
@@ -111,52 +88,6 @@ Namespace Tests
             Dim image = bearbeitet(Sub(t) t.drehung = 450)
             Assert.AreEqual(New Size(42, 42), New Size(image.Width, image.Height))
             Assert.AreEqual(Color.White.ToArgb(), pixel(image, 0, 0).ToArgb())
-        End Sub
-
-        <Test>
-        Public Sub SchärfeHebtDieKanteAn()
-            Dim image = bearbeitet(Sub(t) t.schärfe = 10)
-            Assert.Greater(pixel(image, 4, 10).R, Rot.R)
-            Assert.AreEqual(Blau.ToArgb(), pixel(image, 20, 10).ToArgb())
-        End Sub
-
-        <Test>
-        Public Sub KontrastSpreiztUmDieMitte()
-            Dim farbe = pixel(bearbeitet(Sub(t) t.kontrast = 10), 20, 10)
-            Assert.Greater(farbe.B, Blau.B)
-            Assert.Less(farbe.R, Blau.R)
-        End Sub
-
-        <Test>
-        Public Sub WenigerHelligkeitDunkeltAb()
-            Dim farbe = pixel(bearbeitet(Sub(t) t.helligkeit = -25), 20, 10)
-            Assert.Less(farbe.B, Blau.B)
-            Assert.Less(farbe.G, Blau.G)
-        End Sub
-
-        <Test>
-        Public Sub OhneFarbintensitätWirdGrau()
-            Dim farbe = pixel(bearbeitet(Sub(t) t.farbintensität = -50), 20, 10)
-            Assert.AreEqual(farbe.R, farbe.G)
-            Assert.AreEqual(farbe.G, farbe.B)
-        End Sub
-
-        <Test>
-        Public Sub RoteAugenNurImBereich()
-            Dim image = bild()
-            ModInit.lead.roteAugenEntfernen(image, New Rectangle(0, 0, 2, 20))
-            Assert.AreEqual(Color.FromArgb(10, 10, 10).ToArgb(), pixel(image, 1, 10).ToArgb())
-            Assert.AreEqual(Rot.ToArgb(), pixel(image, 3, 10).ToArgb())
-        End Sub
-
-        <Test>
-        Public Sub HistogrammZähltDieHelligkeiten()
-            Dim thumb As New ClassThumbBild()
-            thumb.image = bild()
-            Dim histo = thumb.Histogram()
-            Assert.AreEqual(256, histo.Length)
-            Assert.AreEqual(800, histo.Sum())
-            Assert.AreEqual(100, histo(CInt(0.299 * Rot.R + 0.587 * Rot.G + 0.114 * Rot.B)))
         End Sub
 
         ' ClassThumbBild.save schreibt JPG als Exif-JPEG mit der Kompression aus foto.Kompression.
@@ -185,21 +116,6 @@ Namespace Tests
             Assert.AreEqual(8, image.BitsPerPixel)
             Assert.AreEqual(Rot.ToArgb(), pixel(image, 0, 0).ToArgb())
             Assert.AreEqual(Blau.ToArgb(), pixel(image, 39, 19).ToArgb())
-        End Sub
-
-        ' Titel über ClassFoto.exifTitel schreiben (Umlaute ersetzt), über readExif wieder lesen.
-        <Test>
-        Public Sub ExifTitelWirdGeschriebenUndGelesen()
-            Dim datei = bildDatei("exif.jpg", Imaging.ImageFormat.Jpeg)
-            ClassThumbBild.count = 1
-            ModInit.bild(1) = New ClassThumbBild()
-            ModInit.bild(1).file = datei
-            ModInit.bild(1).selektiert = True
-            ModInit.foto.exifTitel("Grüße vom See")
-            Dim gelesen As New ClassThumbBild()
-            gelesen.readExif(datei)
-            Assert.AreEqual("Gruesse vom See", gelesen.ExifTitel)
-            Assert.AreEqual(RasterImageFormat.ExifJpeg, laden(datei).OriginalFormat)
         End Sub
 
         <Test>

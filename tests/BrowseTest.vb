@@ -69,16 +69,6 @@ Namespace Tests
             Application.DoEvents()
         End Sub
 
-        Private Sub auslösen(ByVal ziel As Object, ByVal methode As String, ByVal e As EventArgs)
-            ziel.GetType().GetMethod(methode, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ziel, {e})
-            Application.DoEvents()
-        End Sub
-
-        Private Function seite() As ClassThumbBild()
-            Dim coll As ClassThumbColl = ModInit.thumb(ModInit.Album(1).thumbSelect)
-            Return Enumerable.Range(1, coll.bildCount).Select(Function(i) ModInit.bild(coll(i))).ToArray()
-        End Function
-
         Private Function namen() As String()
             Return seite().Select(Function(b) IO.Path.GetFileName(b.file)).ToArray()
         End Function

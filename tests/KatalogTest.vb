@@ -16,7 +16,7 @@ Namespace Tests
             ModInit.starten()
             ModInit.formmain.Show()
             ' Die Vorschaugröße nach dem Zeigen wählt den Ordner neu (zoomset): erst abwarten
-            SFDiashowTest.warten(Function() Not ModInit.formmain.TimerZoomSet.Enabled, 3000)
+            warten(Function() Not ModInit.formmain.TimerZoomSet.Enabled, 3000)
         End Sub
 
         <OneTimeTearDown>
@@ -145,7 +145,7 @@ Namespace Tests
 
             Dim form As New FrmDiashow()
             form.Show()
-            Assert.IsTrue(SFDiashowTest.warten(Function() form.RasterImageViewer1.Image IsNot Nothing, 3000), "erstes Bild")
+            Assert.IsTrue(warten(Function() form.RasterImageViewer1.Image IsNot Nothing, 3000), "erstes Bild")
             Assert.AreEqual(7000, form.Timer1.Interval)
             form.Close()
         End Sub
@@ -186,7 +186,7 @@ Namespace Tests
             katalogMitBildern()
             Dim form As New FrmDiashow2()
             form.Show()
-            Assert.IsTrue(SFDiashowTest.warten(Function() ClassDiashowBild.index = 1, 3000), "erstes Bild")
+            Assert.IsTrue(warten(Function() ClassDiashowBild.index = 1, 3000), "erstes Bild")
             form.zeigeBild(2)
             Assert.AreEqual(2, ClassDiashowBild.index)
             form.Close()

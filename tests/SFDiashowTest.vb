@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports SF_Diashow
 
 Namespace Tests
@@ -50,19 +49,6 @@ Namespace Tests
             Assert.IsTrue(warten(Function() ClassDiashowBild.index = 1, 3000), "erstes Bild")
             Return form
         End Function
-
-        Friend Shared Function warten(ByVal bedingung As Func(Of Boolean), ByVal ms As Integer) As Boolean
-            Dim ende As DateTime = Now.AddMilliseconds(ms)
-            Do Until bedingung() OrElse Now > ende
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
-            Return bedingung()
-        End Function
-
-        Private Shared Sub auslösen(ByVal ziel As Control, ByVal ereignis As String, ByVal args As EventArgs)
-            GetType(Control).GetMethod(ereignis, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ziel, New Object() {args})
-        End Sub
 
         <Test>
         Public Sub SpieltBilderNacheinanderUndEndet()
