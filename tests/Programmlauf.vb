@@ -59,6 +59,12 @@ Namespace Tests
             Loop
             Return bedingung()
         End Function
+
+        ' Die Vorschaubilder der gezeigten Seite, in ihrer Reihenfolge.
+        Public Function seite() As ClassThumbBild()
+            Dim coll As ClassThumbColl = ModInit.thumb(ModInit.Album(1).thumbSelect)
+            Return Enumerable.Range(1, coll.bildCount).Select(Function(i) ModInit.bild(coll(i))).ToArray()
+        End Function
     End Module
 
 End Namespace
