@@ -965,7 +965,7 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' Renames the picture's file to the typed name with its old extension. When a catalog is
-    ''' shown, its slideshow entry follows the new name.
+    ''' shown, its slideshow entry follows the new name; a link (.Verk) is written anew under it.
     ''' </summary>
     Private Sub TextBoxBilddatei_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBilddatei.Leave
         Dim b As ClassThumbBild = bildUmbenennen
@@ -974,7 +974,14 @@ Partial Public Class FrmMain
         Dim nameNeu As String = TextBoxBilddatei.Text & Mid(b.filename, Len(b.fileNameOhneExt) + 1)
         Try
             IO.File.Move(b.file, IO.Path.Combine(b.path, nameNeu))
-            If foto.diashowOrdner And diashow.getIndex(b.filename) > 0 Then diashowBild(diashow.getIndex(b.filename)).Bilddatei = nameNeu
+            Dim eintrag As String = If(b.art = ClassThumbBild.MyThumbBildart.Verknüpfung, TextBoxBilddatei.Text & ".Verk", nameNeu)
+            If foto.diashowOrdner And diashow.getIndex(b.filename) > 0 Then diashowBild(diashow.getIndex(b.filename)).Bilddatei = eintrag
+            If b.art = ClassThumbBild.MyThumbBildart.Verknüpfung Then
+                ' b.file is the link's target: the link, named after it, follows it.
+                IO.File.Delete(b.fileKatalog)
+                verknüpfungenAnlegen({IO.Path.Combine(b.path, nameNeu)}, ClassTree.PathSelect)
+                b.fileKatalog = ClassTree.PathSelect & "\" & eintrag
+            End If
             b.file = IO.Path.Combine(b.path, nameNeu)
             TextBoxVerzeichnisDatei.Text = b.file
         Catch ex As Exception
