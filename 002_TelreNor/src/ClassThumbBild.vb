@@ -2032,7 +2032,7 @@ Public Class ClassThumbBild
     '-------------------------------------Bildrahmen zufügen-----------------------------------------
     Public Sub bildrahmenSetzen()
         ' PenAlignment.Inset keeps the whole border of width foto.bildrahmenStärke inside the
-        ' image edges. The thumbnail is rebuilt afterwards, as in Beschriften.
+        ' image edges. The thumbnail is not rebuilt here.
         Dim codec As RasterCodecs
         Dim container As RasterImageGdiPlusGraphicsContainer
         Dim grafik As Graphics
@@ -2055,7 +2055,6 @@ Public Class ClassThumbBild
             container.Dispose()
             save(image)
             image.Dispose()
-            refresh()
         Catch ex As Exception
             sf.fehlerLog("Beschriften " & ex.Message)
         End Try
