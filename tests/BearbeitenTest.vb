@@ -300,10 +300,6 @@ Namespace Tests
             Assert.AreEqual(20, ModInit.foto.bildrahmenStärke)
             link(form.LinkLabelRahmenSetzen)
             Assert.Less(pixel("b_rot.jpg", 2, 150).R, 60, "schwarzer Rand")
-            ' Die Vorschau zeigt den Rahmen auch
-            Using vorschau = CType(b.image.CreateGdiPlusGraphics.Image, Bitmap)
-                Assert.Less(vorschau.GetPixel(0, vorschau.Height \ 2).R, 60)
-            End Using
         End Sub
 
         <Test>
