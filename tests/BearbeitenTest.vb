@@ -210,6 +210,20 @@ Namespace Tests
             Assert.AreEqual(New Size(400, 300), größe("a_quer.jpg"))
         End Sub
 
+        ' Nach der Testzeit erreicht die Seite nie den Bildzustand: Ziehen gibt keinen Ausschnitt.
+        <Test>
+        Public Sub NachDerTestzeitGibtZiehenKeinenAusschnitt()
+            ModInit.sf.trialVorbei = True
+            Try
+                ziehen(wählen(0), 0.1, 0.2, 0.6, 0.5)
+                Assert.IsTrue(ClassThumbBild.recAuswahl.IsEmpty)
+                Assert.IsFalse(form.LinkLabelZuschneiden.Enabled Or form.LinkLabelZuschnitt14.Enabled Or form.LinkLabelRoteAugen.Enabled Or form.LinkLabelZoomen.Enabled)
+                Assert.IsFalse(form.MenuItemZuschneiden.Enabled Or form.MenuItemZuschneiden14.Enabled Or form.MenuItemRoteAugen.Enabled Or form.MenuItemZoomen.Enabled)
+            Finally
+                ModInit.sf.trialVorbei = False
+            End Try
+        End Sub
+
         <Test>
         Public Sub ZuschnittFürAbzügeHatDasSeitenverhältnis()
             Dim b = wählen(0)
@@ -348,6 +362,12 @@ Namespace Tests
             auslösen(form.TextBoxBilddatei, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Assert.AreEqual(1, meldungen.Texte.Count, "Meldung: Name schon vergeben")
             Assert.IsTrue(IO.File.Exists(datei("a_quer.jpg")))
+            Assert.AreEqual("a_quer", form.TextBoxBilddatei.Text)
+            ' Ein leerer Name wird ebenso abgelehnt
+            tippen("")
+            auslösen(form.TextBoxBilddatei, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.AreEqual(2, meldungen.Texte.Count, "Meldung: Name leer")
+            Assert.AreEqual({"a_quer.jpg", "b_rot.jpg"}, New IO.DirectoryInfo(ordner).GetFiles().Select(Function(f) f.Name).OrderBy(Function(n) n).ToArray())
             Assert.AreEqual("a_quer", form.TextBoxBilddatei.Text)
 
             tippen("sonne")

@@ -73,13 +73,19 @@ Namespace Tests
             Return seite().Select(Function(b) IO.Path.GetFileName(b.file)).ToArray()
         End Function
 
-        ' Linke Taste auf die Mitte des Bilds (Nothing: auf leeren Platz), mit Strg oder Umschalt.
-        Private Sub klick(ByVal b As ClassThumbBild, Optional ByVal taste As Keys = Keys.None)
-            If taste <> Keys.None Then auslösen(form, "OnKeyDown", New KeyEventArgs(taste Or If(taste = Keys.ControlKey, Keys.Control, Keys.Shift)))
+        ' Linke Taste auf die Mitte des Bilds (Nothing: auf leeren Platz), mit Strg oder Umschalt
+        ' ("ctrl", "shift") wirklich gedrückt: xdotool schickt die Taste an das Fenster.
+        Private Sub klick(ByVal b As ClassThumbBild, Optional ByVal taste As String = Nothing)
+            If taste IsNot Nothing Then xdotool("keydown", taste)
             Dim p = If(b Is Nothing, New Point(2, form.PanelSeite.ClientSize.Height - 2), New Point(b.x + b.breite \ 2, b.y + b.höhe \ 2))
             auslösen(form.PanelSeite, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
             auslösen(form.PanelSeite, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
-            If taste <> Keys.None Then auslösen(form, "OnKeyUp", New KeyEventArgs(taste))
+            If taste IsNot Nothing Then xdotool("keyup", taste)
+        End Sub
+
+        Private Sub xdotool(ByVal art As String, ByVal taste As String)
+            Process.Start("xdotool", art & " --window " & form.Handle.ToInt64() & " " & taste).WaitForExit()
+            Assert.IsTrue(warten(Function() (Control.ModifierKeys = Keys.None) = (art = "keyup"), 3000), "xdotool " & art & " " & taste)
         End Sub
 
         Private Function gewählt() As String()
@@ -113,18 +119,18 @@ Namespace Tests
             Assert.AreEqual("200", form.TextBoxBildBreite.Text)
             Assert.AreEqual("150", form.TextBoxBildHöhe.Text)
 
-            klick(b(3), Keys.ControlKey)
+            klick(b(3), "ctrl")
             Assert.AreEqual({"b_wald.bmp", "d_haus.jpg"}, gewählt())
             Assert.AreEqual("d_haus", form.TextBoxBilddatei.Text)
             ' Strg auf ein gewähltes Bild nimmt es heraus; die Seite zeigt das verbliebene
-            klick(b(3), Keys.ControlKey)
+            klick(b(3), "ctrl")
             Assert.AreEqual({"b_wald.bmp"}, gewählt())
             Assert.AreEqual("b_wald", form.TextBoxBilddatei.Text)
             Assert.AreEqual(ClassTabPage.MyTabpage.Bild, ModInit.tab.TabpageRechtsStatus)
 
             ' Umschalt wählt vom zuletzt mit Strg oder allein geklickten Bild bis hier
             klick(b(0))
-            klick(b(2), Keys.ShiftKey)
+            klick(b(2), "shift")
             Assert.AreEqual({"a_see.jpg", "b_wald.bmp", "c_berg.gif"}, gewählt())
             Assert.AreEqual("c_berg", form.TextBoxBilddatei.Text)
 
@@ -139,6 +145,18 @@ Namespace Tests
             form.MenuItemAlleMarkieren.PerformClick()
             Assert.AreEqual(5, gewählt().Length)
             Assert.AreEqual("a_see", form.TextBoxBilddatei.Text)
+        End Sub
+
+        ' Strg wird losgelassen, während ein Dialog offen ist: der nächste Klick ohne Taste wählt
+        ' nur sein Bild.
+        <Test>
+        Public Sub KlickNachEinemDialogNimmtDieTastenWieSieSind()
+            Dim b = seite()
+            klick(b(0))
+            auslösen(form, "OnKeyDown", New KeyEventArgs(Keys.ControlKey Or Keys.Control))
+            form.MenuItemInfo.PerformClick()
+            klick(b(1))
+            Assert.AreEqual({"b_wald.bmp"}, gewählt())
         End Sub
 
         ' Vorschaubilder nebeneinander in der ersten Zeile

@@ -127,6 +127,28 @@ Namespace Tests
             Assert.IsNull(knoten(katalog))
         End Sub
 
+        ' Ein Klick auf den Knoten, der in seinem Baum schon gewählt ist, zeigt ihn wieder.
+        <Test>
+        Public Sub KlickAufGewähltenKnotenZeigtIhnWieder()
+            Dim ordnerKnoten As TreeNode = ModInit.formmain.TreeViewArbeitsplatz.Nodes(1)
+            ModInit.formmain.TreeViewArbeitsplatz.SelectedNode = Nothing
+            ModInit.formmain.TreeViewArbeitsplatz.SelectedNode = ordnerKnoten
+            Dim ordner As String = ClassTree.PathSelect
+            katalogMitBildern()
+            Assert.AreEqual(katalogPfad(), ClassTree.PathSelect)
+
+            knotenKlick(ModInit.formmain.TreeViewArbeitsplatz, ordnerKnoten)
+            Assert.AreEqual(ordner, ClassTree.PathSelect)
+            Assert.AreEqual(ClassThumbColl.MyOrdnertyp.Arbeitsplatz, ClassTree.treeOrdnerartSelect)
+            knotenKlick(ModInit.formmain.TreeViewKatalog, knoten(katalog))
+            Assert.AreEqual(katalogPfad(), ClassTree.PathSelect)
+            Assert.AreEqual(4, ModInit.thumb(ClassThumbColl.SelectedIndex).bildCount)
+        End Sub
+
+        Private Sub knotenKlick(ByVal baum As TreeView, ByVal n As TreeNode)
+            auslösen(baum, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 1, n.Bounds.X + 2, n.Bounds.Y + 2))
+        End Sub
+
         <Test>
         Public Sub GezogeneBilderWerdenVerknüpfungen()
             katalogMitBildern()

@@ -102,12 +102,9 @@ Namespace Tests
         End Sub
 
         <Test>
-        Public Sub CheckNimmtUngelisteteJpegsAuf()
-            IO.File.Delete(IO.Path.Combine(ordner, "b.jpg"))
-            laden("", "<Bilddatei>a.jpg</Bilddatei>", "<Bilddatei>b.jpg</Bilddatei>")
-            Assert.AreEqual(2, ClassDiashowBild.count)
-            Assert.AreEqual("a.jpg", ModInit.diashowBild(1).Bilddatei)
-            Assert.AreEqual("c.jpg", ModInit.diashowBild(2).Bilddatei)
+        Public Sub CheckNimmtFehlendeHerausUndUngelisteteJpegsAuf()
+            laden("", "<Bilddatei>a.jpg</Bilddatei>", "<Bilddatei>fehlt.jpg</Bilddatei>", "<Bilddatei>b.jpg</Bilddatei>")
+            Assert.AreEqual({"a.jpg", "b.jpg", "c.jpg"}, Enumerable.Range(1, ClassDiashowBild.count).Select(Function(i) ModInit.diashowBild(i).Bilddatei).ToArray())
         End Sub
 
     End Class

@@ -921,7 +921,7 @@ Public Class ClassDiashow
     '--------------------------------------------------------------------------------
     Public Sub check()
         ' Entries whose file no longer exists under Pfad are removed by file name.
-        For i As Integer = 1 To ClassDiashowBild.count
+        For i As Integer = ClassDiashowBild.count To 1 Step -1
             If System.IO.File.Exists(Pfad & "\" & diashowBild(i).Bilddatei) = False Then
                 diashowBild(0).remove(diashowBild(i).Bilddatei)
             End If

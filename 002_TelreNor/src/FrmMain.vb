@@ -440,6 +440,19 @@ Partial Public Class FrmMain
         tab.TabPageStatusÄndern(ClassTabPage.MyTabpage.Ordner)
     End Sub
 
+    ''' <summary>
+    ''' A click on the node that is already selected raises no AfterSelect: it shows that folder or
+    ''' catalog again, as the selection would.
+    ''' </summary>
+    Private Sub TreeView_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeViewArbeitsplatz.NodeMouseClick, TreeViewKatalog.NodeMouseClick
+        If e.Button <> MouseButtons.Left OrElse Not e.Node Is CType(sender, TreeView).SelectedNode Then Exit Sub
+        If sender Is TreeViewArbeitsplatz Then
+            TreeViewArbeitsplatz_AfterSelect(sender, New TreeViewEventArgs(e.Node, TreeViewAction.ByMouse))
+        Else
+            TreeViewKatalog_AfterSelect(sender, New TreeViewEventArgs(e.Node, TreeViewAction.ByMouse))
+        End If
+    End Sub
+
     Private Sub PanelSeite_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelSeite.Paint
         ' Die Kacheln liegen in Koordinaten des gescrollten Inhalts.
         e.Graphics.TranslateTransform(PanelSeite.AutoScrollPosition.X, PanelSeite.AutoScrollPosition.Y)
@@ -525,15 +538,6 @@ Partial Public Class FrmMain
 #Region " Bilder auswählen "
 
     ''' <summary>
-    ''' Die Form sieht jede Taste zuerst (KeyPreview), so merken strg und shift die Umschalttasten
-    ''' für den nächsten Klick auf PanelSeite.
-    ''' </summary>
-    Private Sub FrmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown, Me.KeyUp
-        strg = e.Control
-        shift = e.Shift
-    End Sub
-
-    ''' <summary>
     ''' Id des Vorschaubilds unter dem Punkt p (Koordinaten von PanelSeite), 0 für leeren Platz.
     ''' </summary>
     Friend Function bildAnPosition(ByVal p As Point) As Integer
@@ -589,6 +593,9 @@ Partial Public Class FrmMain
     Private Sub PanelSeite_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseDown
         ' Die rechte Taste öffnet nur ContextMenuAnzahlBilder.
         If e.Button <> MouseButtons.Left Then Exit Sub
+        ' Strg und Umschalt, wie sie beim Klick stehen (ihr Loslassen kann ein Dialog bekommen haben).
+        strg = (ModifierKeys And Keys.Control) = Keys.Control
+        shift = (ModifierKeys And Keys.Shift) = Keys.Shift
         Dim id As Integer = bildAnPosition(e.Location)
         select_start = id
         mehrfachSelektionAufheben = False
@@ -654,7 +661,8 @@ Partial Public Class FrmMain
     Private Sub PanelSeite_MouseMoveAusschnitt(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelSeite.MouseMove
         If Not e.Button = MouseButtons.Left Then Exit Sub
         If Not ausschnittZiehen Then
-            If bild_select Is Nothing OrElse bild_select.image Is Nothing Then Exit Sub
+            ' Like the other editing items, a region only comes in the picture state.
+            If bild_select Is Nothing OrElse bild_select.image Is Nothing OrElse tab.TabpageRechtsStatus <> ClassTabPage.MyTabpage.Bild Then Exit Sub
             If Not bildRechteckBildschirm(bild_select).Contains(punktAusschnitt) Then Exit Sub
             ' An earlier frame is drawn once more to erase it before the stores are cleared.
             If Not recRubber.IsEmpty Then foto.rubber(recRubber, recClip)
@@ -973,6 +981,7 @@ Partial Public Class FrmMain
         If b Is Nothing OrElse TextBoxBilddatei.Text = b.fileNameOhneExt Then Exit Sub
         Dim nameNeu As String = TextBoxBilddatei.Text & Mid(b.filename, Len(b.fileNameOhneExt) + 1)
         Try
+            If TextBoxBilddatei.Text = "" Then Throw New IO.IOException("Der neue Name ist leer.")
             IO.File.Move(b.file, IO.Path.Combine(b.path, nameNeu))
             Dim eintrag As String = If(b.art = ClassThumbBild.MyThumbBildart.Verknüpfung, TextBoxBilddatei.Text & ".Verk", nameNeu)
             If foto.diashowOrdner And diashow.getIndex(b.filename) > 0 Then diashowBild(diashow.getIndex(b.filename)).Bilddatei = eintrag
