@@ -94,11 +94,32 @@ Namespace Tests
         Public Sub SoundHintergrundUndBild()
             Dim log As String = Environment.GetEnvironmentVariable("SFSOUND_LOG")
             If IO.File.Exists(log) Then IO.File.Delete(log)
-            laden("<SoundHintergrund>musik.wav</SoundHintergrund>", "<Bilddatei>a.jpg</Bilddatei><SoundDateiHintergrund>wind.wav</SoundDateiHintergrund><Warte>True</Warte>")
+            ' Der Name einer Übergangs-Sounddatei davor hält das Laden nicht an
+            laden("<SounddateiÜbergang>klick.wav</SounddateiÜbergang><SoundHintergrund>musik.wav</SoundHintergrund>", "<Bilddatei>a.jpg</Bilddatei><SoundDateiHintergrund>wind.wav</SoundDateiHintergrund><Warte>True</Warte>")
+            Assert.AreEqual("klick.wav", ModInit.diashow.SounddateiÜbergang)
             Dim form As FrmDiashow2 = starten()
             form.Close()
             Assert.AreEqual({"sndPlaySound musik.wav 0x0B ASYNC NODEFAULT LOOP", "sndPlaySound wind.wav 0x03 ASYNC NODEFAULT", "sndPlaySound (stop) 0x00 SYNC"},
                             IO.File.ReadAllLines(log))
+        End Sub
+
+        ' Wie ausgeliefert liegt das Programm im Show-Ordner; gestartet wird es aus einem anderen
+        ' Arbeitsordner (Verknüpfung) und spielt die Show neben sich bis zum Ende.
+        <Test>
+        Public Sub StartAusAnderemOrdnerSpieltDieShowNebenDemProgramm()
+            For Each datei As String In {"SFDiashow.exe", "SFDiashow.exe.config", "libwinmm.so"}
+                IO.File.Copy(IO.Path.Combine(TestContext.CurrentContext.TestDirectory, datei), IO.Path.Combine(ordner, datei))
+            Next
+            IO.File.WriteAllText(IO.Path.Combine(ordner, "SFDiashow.xml"), "<?xml version=""1.0"" encoding=""utf-8""?><Diashow><Optionen>" &
+                "<Anzeigedauer>1</Anzeigedauer><Überblendeffekt>0</Überblendeffekt></Optionen><Diashowbilder><Bild><Bilddatei>a.jpg</Bilddatei></Bild></Diashowbilder></Diashow>")
+            Dim start As New ProcessStartInfo("mono", """" & IO.Path.Combine(ordner, "SFDiashow.exe") & """") With {
+                .WorkingDirectory = IO.Path.GetTempPath(), .UseShellExecute = False}
+            Using player As Process = Process.Start(start)
+                Dim beendet As Boolean = player.WaitForExit(20000)
+                If Not beendet Then player.Kill()
+                Assert.IsTrue(beendet, "ohne Meldung ""Dateifehler"" gespielt und beendet")
+                Assert.AreEqual(0, player.ExitCode)
+            End Using
         End Sub
 
         <Test>

@@ -643,6 +643,7 @@ Public Class ClassDiashow
         ' Reads SFDiashow.xml from Pfad into the properties and the picture list. Any exception is
         ' logged and ends the reading, and values read before it stay set. check runs afterwards
         ' in every case, also when the file is missing.
+        Dim fileXML As XmlTextReader
         Try
 
             Pfad = Pfad
@@ -651,7 +652,6 @@ Public Class ClassDiashow
             ' they held.
             If System.IO.File.Exists(Pfad & "\SFDiashow.xml") = True Then
 
-                Dim fileXML As XmlTextReader
                 ' Defaults are set first, so a setting absent from the file keeps its default.
                 ' This also empties the picture list.
                 clear()
@@ -764,7 +764,7 @@ Public Class ClassDiashow
                                                 Case "soundhintergrundlautstärke"
                                                     SoundLautstärke = CInt(fileXML.ReadString)
                                                 Case "sounddateiübergang"
-                                                    SounddateiÜbergang = CInt(fileXML.ReadString)
+                                                    SounddateiÜbergang = fileXML.ReadString
                                                 Case "überblendeffekt"
                                                     Überblendeffekt = CInt(fileXML.ReadString)
                                                 Case "überblendschritte"
@@ -870,7 +870,8 @@ Public Class ClassDiashow
 
         Catch excep As Exception
             ' The error is only logged, not rethrown, so the caller cannot tell a failed load from
-            ' a successful one.
+            ' a successful one. The reader is closed so the file is not left open.
+            If Not IsNothing(fileXML) Then fileXML.Close()
             sf.fehlerLog("LadenXML - " & excep.Message)
         End Try
 
@@ -1295,10 +1296,10 @@ Public Class ClassDiashow
 
                 gr_schreiben = Graphics.FromImage(pic_schreiben)
 
-                Dim black_pen As New SolidBrush(Color.Black)
+                Dim black_pen As New SolidBrush(Hintergrundfarbe)
 
-                ' The frame is always filled black here, and Hintergrundfarbe is not read by
-                ' paint. Any part of GrößePic outside rec stays black.
+                ' The frame is filled with Hintergrundfarbe, so any part of GrößePic outside rec
+                ' shows the background colour.
                 gr_schreiben.FillRectangle(black_pen, 0, 0, GrößePic.Width, GrößePic.Height)
 
                 gr_schreiben.DrawImage(imagebild, rec)
@@ -1679,6 +1680,8 @@ Public Class ClassDiashow
                                 gr.DrawImage(picTemp, MoveRec)
 
                             Next i
+                            graTemp.Dispose()
+                            picTemp.Dispose()
 
                         End If
 
@@ -1689,7 +1692,9 @@ Public Class ClassDiashow
                 End Select
 
                 ' The clone outlives the Dispose below and is the image effect 8 fades from on the
-                ' next call. It is stored even when effekt matched no case.
+                ' next call. It is stored even when effekt matched no case; the one it replaces is
+                ' disposed.
+                If Not IsNothing(imagealt) Then imagealt.Dispose()
                 imagealt = pic_schreiben.Clone
 
                 ' Whenever imagebild is not Nothing, paint disposes it. The caller hands the image

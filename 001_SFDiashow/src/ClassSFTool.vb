@@ -290,6 +290,9 @@ Public Class ClassDiashowBild
                     Next j
                 End If
                 ClassDiashowBild.count -= 1
+                ' The current slide keeps its place: it moves down with the later slides, and one
+                ' that was last stays on the new last slot.
+                If ClassDiashowBild.index > i Or ClassDiashowBild.index > ClassDiashowBild.count Then ClassDiashowBild.index -= 1
                 ReDim Preserve ModInit.diashowBild(ClassDiashowBild.count)
                 Exit For
             End If
@@ -581,6 +584,7 @@ Public Class ClassSFTool
         End If
         frmMeldung1.ShowDialog()
         MSG = frmMeldung.TextBoxEingabe.Text
+        frmMeldung.Dispose()
     End Function
 
     ''' <summary>
@@ -634,10 +638,11 @@ Public Class ClassSFTool
     ''' </summary>
     Public Function GetSpeicherMB() As Integer
         Try
-            Dim PC As New System.Diagnostics.PerformanceCounter
-            PC.CategoryName = "Memory"
-            PC.CounterName = "Available MBytes"
-            Return PC.NextValue
+            Using PC As New System.Diagnostics.PerformanceCounter
+                PC.CategoryName = "Memory"
+                PC.CounterName = "Available MBytes"
+                Return PC.NextValue
+            End Using
         Catch ex As Exception
             Return 1
         End Try
@@ -721,7 +726,8 @@ Public Class ClassSFTool
     End Function
 
     ''' <summary>
-    ''' Returns False when RegSub cannot be opened or the delete throws.
+    ''' Deletes the value RegKey. Returns False when RegSub cannot be opened or the delete throws,
+    ''' True when the value is deleted.
     ''' </summary>
     Public Function RegistryDelete(ByVal RegSub As String, ByVal RegKey As String, ByVal RegValue As String) As Boolean
         Dim regKeys As Microsoft.Win32.RegistryKey
@@ -732,9 +738,12 @@ Public Class ClassSFTool
         Else
             If Not regKeys Is Nothing Then
                 Try
-                    regKeys.DeleteValue(RegKey, RegValue)
+                    regKeys.DeleteValue(RegKey)
+                    Return True
                 Catch
                     Return False
+                Finally
+                    regKeys.Close()
                 End Try
             End If
         End If
@@ -803,11 +812,12 @@ Public Class ClassSFTool
     End Function
 
     ''' <summary>
-    ''' Hands a mailto link to the shell. Any failure to start the mail client is swallowed.
+    ''' Hands a mailto link to the shell; subject and body are percent-encoded so that characters
+    ''' such as &amp;, # or line breaks stay in them. Any failure to start the mail client is swallowed.
     ''' </summary>
     Public Shared Sub MailSendenEasy(ByVal nach As String, ByVal Betreff As String, ByVal Text As String)
         Try
-            Process.Start("mailto:" + nach + "?subject=" + Betreff + "&body=" + Text)
+            Process.Start("mailto:" + nach + "?subject=" + Uri.EscapeDataString(Betreff) + "&body=" + Uri.EscapeDataString(Text))
         Catch
         End Try
     End Sub

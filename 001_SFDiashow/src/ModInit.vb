@@ -63,7 +63,8 @@ Module ModInit
 
         diashow.Pfad = sf.PfadProgramm
         'Prüfe, ob die Datei vorhanden ist.
-        If System.IO.File.Exists("SFDiashow.xml") Then
+        ' It is looked for in Pfad, the program's folder, where ladenXML reads it.
+        If System.IO.File.Exists(diashow.Pfad & "\SFDiashow.xml") Then
             diashow.ladenXML()
         Else
             ' Without the show file, End stops the process before the main form is created.
@@ -74,6 +75,9 @@ Module ModInit
 
         formmain = New FrmDiashow2()
         System.Windows.Forms.Application.Run(formmain)
+        ' Keeps the mutex alive until the end, so the garbage collector cannot release it while the
+        ' program runs.
+        GC.KeepAlive(mtxobj)
     End Sub
 
 End Module
