@@ -125,15 +125,22 @@ Namespace Tests
                 Next
             End Using
             Assert.That(meldungen.Texte, Has.Some.Contains("erfolgreich"))
-            Assert.IsFalse(IO.File.Exists(anhang(0)), "verkleinerte Kopie gelöscht")
+            Assert.IsFalse(IO.File.Exists(IO.Path.Combine(sf.PfadTemp, "a.jpg")), "verkleinerte Kopie gelöscht")
             Assert.IsTrue(IO.File.Exists(IO.Path.Combine(ordner, "a.jpg")), "Original bleibt")
         End Sub
 
+        ' Ohne Server, ohne "@" und nach einem Fehler (b lässt sich nicht laden) bleibt der Dialog
+        ' offen; ein neuer Versuch verkleinert wieder die Originale.
         <Test>
-        Public Sub MaildialogBleibtOhneServerOderOhneAtOffen()
+        Public Sub MaildialogBleibtOhneServerOhneAtUndNachEinemFehlerOffen()
             bildAuswählen("a.jpg", Color.Red)
-            ReDim anhang(0)
+            Dim b As String = IO.Path.Combine(ordner, "b.jpg")
+            IO.File.WriteAllText(b, "kein Bild")
+            ReDim anhang(1)
             anhang(0) = bild(1).file
+            anhang(1) = b
+            foto.mailBildgröße = 50
+            foto.mailKompression = 50
             Using server As New SmtpServer
                 Dim frm As New FrmMailversand
                 frm.Show()
@@ -147,8 +154,19 @@ Namespace Tests
                 frm.TextBoxMailadresse.Text = "empfaenger.example.com"
                 frm.ButtonVersenden.PerformClick()
                 Assert.IsTrue(frm.Visible, "ohne @ offen")
-                Assert.AreEqual(0, server.Nachrichten().Length)
-                frm.Close()
+                frm.TextBoxMailadresse.Text = "empfaenger@example.com"
+                frm.ButtonVersenden.PerformClick()
+                Assert.IsTrue(frm.Visible, "nach dem Fehler offen")
+                bildAuswählen("b.jpg", Color.Blue)
+                frm.ButtonVersenden.PerformClick()
+                Assert.IsFalse(frm.Visible, "gesendet")
+                Dim nachrichten As String() = server.Nachrichten()
+                Assert.AreEqual(1, nachrichten.Length, "nur der letzte Versuch sendet")
+                For Each anlage In SmtpServer.Anlagen(nachrichten(0))
+                    Using img As Image = Image.FromStream(New IO.MemoryStream(anlage))
+                        Assert.AreEqual(New Size(160, 120), img.Size)
+                    End Using
+                Next
             End Using
         End Sub
 

@@ -297,6 +297,16 @@ Namespace Tests
                 Assert.AreEqual(Imaging.PixelFormat.Format8bppIndexed, bmp.PixelFormat)
                 Assert.AreEqual(New Size(400, 300), bmp.Size)
             End Using
+
+            ' Eine Datei, die sich nicht laden lässt, bleibt wie sie ist
+            IO.File.WriteAllText(datei("c_kaputt.jpg"), "kein Bild")
+            form.MenuItemSortName.PerformClick()
+            wählen(2)
+            form.ComboBoxBildtyp.SelectedIndex = ClassThumbBild.MyBildTyp.BMP
+            auslösen(form.ComboBoxBildtyp, "OnSelectionChangeCommitted", EventArgs.Empty)
+            link(form.LinkLabelBildtypÄndern)
+            Assert.AreEqual("kein Bild", IO.File.ReadAllText(datei("c_kaputt.jpg")))
+            Assert.IsFalse(IO.File.Exists(datei("c_kaputt.BMP")))
         End Sub
 
         <Test>

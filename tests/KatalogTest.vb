@@ -145,6 +145,18 @@ Namespace Tests
             Assert.AreEqual(4, ModInit.thumb(ClassThumbColl.SelectedIndex).bildCount)
         End Sub
 
+        ' Eine leere Verknüpfungsdatei im Katalog: ein Hinweis, dann geht es weiter.
+        <Test>
+        Public Sub LeereVerknüpfungGibtEinenHinweis()
+            meldungen.Eingaben.Enqueue(katalog)
+            ModInit.formmain.MenuItemNeuKatalog.PerformClick()
+            IO.File.WriteAllText(katalogPfad() & "\leer.Verk", "")
+            ModInit.formmain.TreeViewKatalog.SelectedNode = knoten(katalog)
+            Assert.That(meldungen.Texte, Has.Some.StartsWith("Hinweis!"))
+            ModDaten.parameter_speichern()
+            Assert.That(meldungen.Texte, Has.None.Contains("Parameterdatei"))
+        End Sub
+
         Private Sub knotenKlick(ByVal baum As TreeView, ByVal n As TreeNode)
             auslösen(baum, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 1, n.Bounds.X + 2, n.Bounds.Y + 2))
         End Sub
@@ -209,6 +221,16 @@ Namespace Tests
             Assert.AreEqual("zu C", ModInit.diashowBild(i).MenüText3)
             Assert.AreEqual(ModInit.diashow.getIndex("c.Verk"), ModInit.diashow.getIndex(ModInit.diashowBild(i).MenüBildSprung3))
             Assert.IsTrue(ModInit.diashow.Endlos)
+
+            ' Ein Wert, der sich nicht umwandeln lässt, beendet das Laden; die Datei bleibt nicht
+            ' offen, und die nächste Änderung wird gespeichert.
+            ModInit.diashow.ladenXML(bilder)
+            Dim xml As String = katalogPfad() & "\SFDiashow.xml"
+            IO.File.WriteAllText(xml, IO.File.ReadAllText(xml).Replace("<Endlos>True</Endlos>", "<Endlos>ja</Endlos>"))
+            ModInit.diashow.ladenXML(katalogPfad())
+            ModInit.diashow.setKopfzeile(name, "Kopf B")
+            ModInit.diashow.speichernXML()
+            Assert.That(IO.File.ReadAllText(xml), Does.Contain("Kopf B"))
         End Sub
 
         <Test>

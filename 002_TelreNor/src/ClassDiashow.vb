@@ -452,10 +452,11 @@ Public Class ClassDiashow
         End If
         ' Defaults are set first, so any element missing from the file keeps its default value.
         Me.clear()
+        Dim reader As XmlTextReader
         Try
             Pfad = pfadNeu
             If System.IO.File.Exists(pfadNeu & "\SFDiashow.xml") Then
-                Dim reader As New XmlTextReader(pfadNeu & "\SFDiashow.xml")
+                reader = New XmlTextReader(pfadNeu & "\SFDiashow.xml")
                 ' With no resolver, the file cannot pull in external entities or DTDs.
                 reader.XmlResolver = Nothing
                 Dim liste As String
@@ -539,7 +540,7 @@ Public Class ClassDiashow
                                             ElseIf liste = "soundhintergrundlautstärke" Then
                                                 Me.SoundLautstärke = CInt(reader.ReadString)
                                             ElseIf liste = "sounddateiübergang" Then
-                                                Me.SounddateiÜbergang = CInt(reader.ReadString)
+                                                Me.SounddateiÜbergang = reader.ReadString
                                             ElseIf liste = "überblendeffekt" Then
                                                 Me.Überblendeffekt = CInt(reader.ReadString)
                                             ElseIf liste = "überblendschritte" Then
@@ -621,6 +622,8 @@ Public Class ClassDiashow
                 reader.Close()
             End If
         Catch ex As Exception
+            ' The reader is closed, or the file would stay locked for the save in check.
+            If Not IsNothing(reader) Then reader.Close()
             sf.fehlerLog("LadenXML - " & ex.Message)
         End Try
         ' The form is filled and the folder synced even when the file was missing or failed to
@@ -912,7 +915,7 @@ Public Class ClassDiashow
     End Sub
 
     ''' <summary>
-    ''' Builds the frame in a bitmap of size GrößePic: a black background, the picture in rec, a
+    ''' Builds the frame in a bitmap of size GrößePic: the background colour, the picture in rec, a
     ''' header centred at the top and a footer at the bottom right. It then shows the frame on gr
     ''' with the transition effekt. Effect 9 picks one at random.
     ''' </summary>
@@ -923,7 +926,7 @@ Public Class ClassDiashow
         If Not IsNothing(imagebild) Then
             Dim bit As New Bitmap(GrößePic.Width, GrößePic.Height)
             Dim gra As Graphics = Graphics.FromImage(bit)
-            Dim schwarzBrush As New SolidBrush(Color.Black)
+            Dim schwarzBrush As New SolidBrush(Hintergrundfarbe)
             gra.FillRectangle(schwarzBrush, 0, 0, GrößePic.Width, GrößePic.Height)
             gra.DrawImage(imagebild, rec)
 
@@ -1129,6 +1132,8 @@ Public Class ClassDiashow
                             bildgr.DrawImage(bit, recClip, 0, 0, recClip.Width, recClip.Height, GraphicsUnit.Pixel, iattr)
                             gr.DrawImage(bild, recClip)
                         Next
+                        bildgr.Dispose()
+                        bild.Dispose()
                     End If
                     ' The final full draw runs whether or not a fade happened.
                     gr.DrawImage(bit, recClip)
@@ -1137,7 +1142,8 @@ Public Class ClassDiashow
 
 
             ' A copy of the finished frame is kept as the start of the next cross-fade, because
-            ' bit is disposed just below.
+            ' bit is disposed just below; the copy it replaces is disposed.
+            If Not IsNothing(imagealt) Then imagealt.Dispose()
             imagealt = bit.Clone()
 
             ' The picture passed in is disposed here, so the caller must not use it after paint

@@ -276,6 +276,9 @@ Public Class ClassDiashowBild
                     Next
                 End If
                 count -= 1
+                ' The current picture keeps its place: it moves down with the later pictures, and
+                ' one that was last stays on the new last slot.
+                If index > x Or index > count Then index -= 1
                 ' Shrinking drops the last object, whose values now also sit one slot lower.
                 ReDim Preserve diashowBild(count)
                 ' Stops at the first match. The loop bound was fixed while count was still one

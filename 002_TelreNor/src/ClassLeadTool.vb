@@ -34,11 +34,13 @@ Public Class ClassLeadTool
         Dim cmd As New Leadtools.ImageProcessing.Effects.SharpenCommand()
 
         ' Set replaces any region already on the image, so the command only touches the pixels
-        ' inside rec.
+        ' inside rec. The region is emptied again afterwards, so a later command on the same
+        ' image works on the whole image.
         image.AddRectangleToRegion(RasterRegionXForm.Default, rec, RasterRegionCombineMode.Set)
         cmd.Sharpness = stärke * 20
 
         cmd.Run(image)
+        image.MakeRegionEmpty()
     End Function
 
     Public Function Kontrast(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer)
@@ -57,6 +59,7 @@ Public Class ClassLeadTool
         cmd.Contrast = stärke * 20
 
         cmd.Run(image)
+        image.MakeRegionEmpty()
     End Function
 
     Public Function Helligkeit(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer)
@@ -74,6 +77,7 @@ Public Class ClassLeadTool
         cmd.Brightness = stärke * 20
 
         cmd.Run(image)
+        image.MakeRegionEmpty()
     End Function
 
     Public Function farbintensität(ByVal image As Leadtools.IRasterImage, ByVal stärke As Integer)
@@ -87,6 +91,7 @@ Public Class ClassLeadTool
         Dim cmd As New Leadtools.ImageProcessing.Color.ChangeSaturationCommand()
         cmd.Change = stärke * 20
         cmd.Run(image)
+        image.MakeRegionEmpty()
     End Function
 
     Public Function drehen(ByVal image As Leadtools.IRasterImage, ByVal winkel As Integer)
@@ -135,6 +140,7 @@ Public Class ClassLeadTool
         cmd.Threshold = 125
         cmd.Lightness = 100
         cmd.Run(image)
+        image.MakeRegionEmpty()
     End Function
 
     Public Function readComments(ByVal file As String) As Leadtools.RasterCommentMetadataCollection
@@ -198,9 +204,9 @@ Public Class ClassLeadTool
     Public Function writeComments(ByVal file As String, ByVal comments As Leadtools.RasterCommentMetadataCollection)
         Try
             Dim raster As New Leadtools.Codecs.RasterCodecs
-            Dim str As New IO.FileStream(file, System.IO.FileMode.Open)
-            raster.WriteComments(str, 0, comments)
-            str.Close()
+            Using str As New IO.FileStream(file, System.IO.FileMode.Open)
+                raster.WriteComments(str, 0, comments)
+            End Using
         Catch ex As Exception
             sf.fehlerLog("writecomment - " & ex.Message)
         End Try

@@ -234,6 +234,7 @@ Public Class ClassSFTool
         ' The input text is returned in every mode. In Frage and Ok mode the box is hidden, but
         ' its text is still returned.
         MSG = frm.TextBoxEingabe.Text
+        frm.Dispose()
 
     End Function
 
@@ -287,10 +288,11 @@ Public Class ClassSFTool
     Public Function GetSpeicherMB() As Integer
         Try
 
-            Dim Ram As New PerformanceCounter
-            Ram.CategoryName = "Memory"
-            Ram.CounterName = "Available MBytes"
-            GetSpeicherMB = CInt(Ram.NextValue)
+            Using Ram As New PerformanceCounter
+                Ram.CategoryName = "Memory"
+                Ram.CounterName = "Available MBytes"
+                GetSpeicherMB = CInt(Ram.NextValue)
+            End Using
         Catch ex As Exception
             ' On any failure this reports 1 MB instead of throwing.
             GetSpeicherMB = 1
@@ -394,9 +396,12 @@ Public Class ClassSFTool
 
         If Not (key Is Nothing) Then
             Try
-                key.DeleteValue(RegKey, RegValue)
+                key.DeleteValue(RegKey)
+                Return True
             Catch
                 Return False
+            Finally
+                key.Close()
             End Try
         End If
     End Function
@@ -472,9 +477,9 @@ Public Class ClassSFTool
 
     Public Shared Sub MailSendenEasy(ByVal nach As String, ByVal Betreff As String, ByVal Text As String)
         Try
-            ' Subject and body are appended as they are, so characters such as & or ? in them
-            ' change the URI. All errors are swallowed.
-            Process.Start("mailto:" & nach & "?subject=" & Betreff & "&body=" & Text)
+            ' Subject and body are percent-encoded, so characters such as & or ? in them stay in
+            ' the text. All errors are swallowed.
+            Process.Start("mailto:" & nach & "?subject=" & Uri.EscapeDataString(Betreff) & "&body=" & Uri.EscapeDataString(Text))
         Catch
         End Try
     End Sub

@@ -830,7 +830,7 @@ Public Class ClassThumbBild
                     art = MyThumbBildart.Verknüpfung
                 Else
                     '------Ermitteln ob es eine Kopie ist-----------
-                    If IO.File.Exists(Left(file, Len(file) - 3) & ".Kopi") Then
+                    If IO.File.Exists(Left(file, Len(file) - Len(extension)) & ".Kopi") Then
                         ' art changes to Kopie only when the companion ".Kopi" file exists;
                         ' otherwise it keeps its earlier value.
                         art = MyThumbBildart.Kopie
@@ -909,6 +909,8 @@ Public Class ClassThumbBild
             Catch ex As Exception
 
                 Me.fehlerBeimLaden = True
+                ' A link file that cannot be read must not keep file number 1 open.
+                FileClose(1)
                 sf.fehlerLog("ClassBild-Load 004" & Chr(13) & Chr(10) & ex.Message)
             End Try
             Return Me.count
@@ -1580,16 +1582,20 @@ Public Class ClassThumbBild
     Public Sub verknüpfungLaden()
         ' For Kopie the companion file is read instead. "a.jpg" with extension ".JPG" gives
         ' "a.Kopi". The first field is stored in verknüpfung only for Kopie and Verknüpfung.
-        ' Opening for input throws if the file does not exist.
+        ' Opening for input throws if the file does not exist, reading throws if it is empty;
+        ' file number 1 is closed again either way.
         Dim dat As String
         dat = Me.file
         If Me.art = MyThumbBildart.Kopie Then dat = Left(dat, Len(dat) - Len(Me.extension)) & ".Kopi"
 
         FileOpen(1, dat, OpenMode.Input)
-        If Me.art = MyThumbBildart.Kopie Or Me.art = MyThumbBildart.Verknüpfung Then
-            Input(1, Me.verknüpfung)
-        End If
-        FileClose(1)
+        Try
+            If Me.art = MyThumbBildart.Kopie Or Me.art = MyThumbBildart.Verknüpfung Then
+                Input(1, Me.verknüpfung)
+            End If
+        Finally
+            FileClose(1)
+        End Try
     End Sub
     ''' <summary>
     ''' Loads the full-resolution image for editing and updates breiteBild, höheBild, dateigröße and
@@ -1700,16 +1706,19 @@ Public Class ClassThumbBild
                     Catch
                     End Try
 
+                    ' A failed save is passed on to the Catch below, which tells the user.
                     If Not IO.File.Exists(Me.file) Then
                         Try
                             codec.Save(imageLead, Me.file, bildformat, Me.bitsPerPixel)
                         Catch
+                            Throw
                         End Try
                     Else
                         If IO.File.GetAttributes(Me.file) Then
                             Try
                                 codec.Save(imageLead, Me.file, bildformat, Me.bitsPerPixel)
                             Catch
+                                Throw
                             End Try
                         End If
                     End If
@@ -1794,11 +1803,11 @@ Public Class ClassThumbBild
                     Dim filelead As IRasterImage
 
                     filelead = load()
-                    ' The old file is deleted before the new one is written, so until save below
-                    ' finishes, filelead holds the only copy of the image. load() returns Nothing
-                    ' when the file is missing or cannot be read. In that case filelead.Dispose
-                    ' below throws, and the outer Catch logs it.
-                    IO.File.Delete(Me.file)
+                    ' load() returns Nothing, and has told the user, when the file is missing or
+                    ' cannot be read: then nothing changes. The old file is deleted only after the
+                    ' new one is written, below.
+                    If IsNothing(filelead) Then Exit Try
+                    Dim alt As String = Me.file
 
                     ' bitsPerPixel is the depth save writes with. JPG, TIF and RAW are forced to
                     ' 24. For BMP and GIF the requested depth is kept only if it appears in that
@@ -1847,6 +1856,13 @@ Public Class ClassThumbBild
                     ' picks the format.
                     Me.file = Left(Me.file, Len(Me.file) - 3) & endung
                     save(filelead)
+                    ' Without a new file the picture keeps its old one. A new file under another
+                    ' name replaces the old one; a name that differs only in case is the same file.
+                    If Not IO.File.Exists(Me.file) Then
+                        Me.file = alt
+                    ElseIf String.Compare(alt, Me.file, True) <> 0 Then
+                        IO.File.Delete(alt)
+                    End If
 
                     filelead.Dispose()
                     dateiinfo = New FileInfo(Me.file)
@@ -1870,6 +1886,7 @@ Public Class ClassThumbBild
                             WriteLine(1, Me.file)
                             FileClose(1)
                         Catch ex As Exception
+                            FileClose(1)
                             sf.fehlerLog("Bildtypänder-Katalog" & ex.Message)
                         End Try
                     End If

@@ -129,9 +129,8 @@ Public Class ClassThumbColl
         End Get
         Set(ByVal p_wert As Boolean)
             bool1 = p_wert
-            ' This runs on every assignment, so setting selected to False still writes this id
-            ' into the shared SelectedIndex.
-            selectedIndex = id
+            ' Only selecting makes this id the shared SelectedIndex.
+            If p_wert Then selectedIndex = id
         End Set
     End Property
     ''' <summary>
@@ -205,7 +204,7 @@ Public Class ClassThumbColl
         End If
         ' An empty folder path makes OptionenAnzeigen show the start info instead of details.
         verzeichnis = ""
-        ' Setting False here still makes this entry the shared SelectedIndex.
+        ' Setting False leaves the shared SelectedIndex as it is.
         selected = False
     End Function
     Public Sub OptionenAnzeigen()

@@ -111,25 +111,28 @@ Public Class ClassTree
             Dim n As TreeNode
             For Each _ordner In dir.GetDirectories
                 If IO.File.Exists(_ordner.FullName & "\Katalog.ini") = True Then
-                    FileOpen(1, _ordner.FullName & "\Katalog.ini", OpenMode.Input)
-                    ' Input reads comma-separated fields. The fifth one read is kept.
-                    Input(1, x)
-                    Input(1, x)
-                    Input(1, x)
-                    Input(1, x)
-                    Input(1, x)
-                    ' Val of the text after "=" gives the icon offset: "x=2" gives 2 and
-                    ' ImageIndex 11. Without "=" the whole field goes to Val, and non-numeric text
-                    ' gives 0.
-                    I = Val(Right(x, Len(x) - InStr(x, "=")))
-                    FileClose(1)
+                    ' A Katalog.ini that cannot be read skips only this catalog, as in
+                    ' ReadDirectories, and file number 1 is closed again.
                     Try
+                        FileOpen(1, _ordner.FullName & "\Katalog.ini", OpenMode.Input)
+                        ' Input reads comma-separated fields. The fifth one read is kept.
+                        Input(1, x)
+                        Input(1, x)
+                        Input(1, x)
+                        Input(1, x)
+                        Input(1, x)
+                        ' Val of the text after "=" gives the icon offset: "x=2" gives 2 and
+                        ' ImageIndex 11. Without "=" the whole field goes to Val, and non-numeric
+                        ' text gives 0.
+                        I = Val(Right(x, Len(x) - InStr(x, "=")))
+                        FileClose(1)
                         n = tree.Nodes.Add(_ordner.Name)
                         n.ImageIndex = 9 + I
                         n.SelectedImageIndex = 8
                         directory = p_verzeichnis & "\" & n.FullPath
                         n.Nodes.Add(".")
                     Catch ex As Exception
+                        FileClose(1)
                         sf.fehlerLog("Fillverzeichnis 001" & vbNewLine & ex.Message)
                     End Try
                 End If
@@ -243,6 +246,7 @@ Public Class ClassTree
                         Directory = p_verzeichnis & "\" & node.FullPath
                         node.Nodes.Add(".")
                     Catch ex As Exception
+                        FileClose(1)
                         sf.fehlerLog("Readdirectories 002" & vbNewLine & ex.Message)
                     End Try
                 End If
@@ -251,7 +255,7 @@ Public Class ClassTree
             For Each file In dir.GetFiles
                 ' ".Verk" and ".Virt" are compared case-sensitively. Picture extensions are
                 ' uppercased before the lookup in filterExt.
-                If file.Extension = ".Verk" Or file.Extension = ".Virt" Or InStr(filterExt, UCase(file.Extension)) > 0 Then
+                If file.Extension = ".Verk" Or file.Extension = ".Virt" Or (file.Extension > "" And InStr(filterExt, UCase(file.Extension)) > 0) Then
                     Try
                         node = tn.Nodes.Add(file.Name)
                         node.ImageIndex = 9
@@ -276,151 +280,149 @@ Public Class ClassTree
         Pool.BildladenClear()
         Dim x As Integer
         If Directory.Exists(p_fullpath) = True Then
-            PathSelect = p_fullpath
-            ' 0 means no collection yet. The search below either finds one for this path or
-            ' creates one.
-            Album(1).thumbSelect = 0
-            formmain.PanelSeite.AutoScrollPosition = New Point(0, 0)
-            If ClassThumbBild.count > 0 Then
-                ' The bound includes count itself, so indices 0 through count are reset.
-                For x = 0 To ClassThumbBild.count
-                    bild(x).anzuzeigen = False
-                    bild(x).gezeichnet = False
-                    bild(x).selektiert = False
-                Next
-            End If
-            If Directory.Exists(PathSelect) Then
-                ' Non-Arbeitsplatz folders take their order from the slideshow file, so no sort
-                ' menu item stays checked.
-                If treeOrdnerartSelect <> ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then
-                    diashow.ladenXML(PathSelect)
-                    foto.diashowOrdner = True
-                    formmain.MenuItemSortDatum.Checked = False
-                    formmain.MenuItemSortGröße.Checked = False
-                    formmain.MenuItemSortName.Checked = False
-                Else
-                    formmain.MenuItemSortName.Checked = (foto.Sortierung = 0)
-                    formmain.MenuItemSortDatum.Checked = (foto.Sortierung = 1)
-                    formmain.MenuItemSortGröße.Checked = (foto.Sortierung = 2)
-                    foto.diashowOrdner = False
-                End If
-                If Album(0).thumbCount > 0 Then
-                    For x = 1 To Album(1).thumbCount
-                        If thumb(Album(1).thumbId(x)).verzeichnis = PathSelect Then
-                            thumb(Album(1).thumbId(x)).selected = True
-                            Album(1).thumbSelect = x
-                        Else
-                            thumb(Album(1).thumbId(x)).selected = False
-                        End If
+            Try
+                PathSelect = p_fullpath
+                ' 0 means no collection yet. The search below either finds one for this path or
+                ' creates one.
+                Album(1).thumbSelect = 0
+                formmain.PanelSeite.AutoScrollPosition = New Point(0, 0)
+                If ClassThumbBild.count > 0 Then
+                    ' The bound includes count itself, so indices 0 through count are reset.
+                    For x = 0 To ClassThumbBild.count
+                        bild(x).anzuzeigen = False
+                        bild(x).gezeichnet = False
+                        bild(x).selektiert = False
                     Next
                 End If
-                ' The path has no cached collection yet, so a new one is created and filled. A
-                ' found one is reused as is.
-                If Album(1).thumbSelect = 0 Then
-                    Album(1).thumbSelect = CInt(Album(1).thumbNeu())
-                    thumb(Album(1).thumbSelect).verzeichnis = PathSelect
-                    thumb(Album(1).thumbSelect).selected = True
-
-                    If Not thumb(Album(1).thumbSelect).ordnerTyp = ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then
-                        Dim files As IO.FileInfo
-                        Dim diashowci As Integer
-                        ' Catalog folders take their pictures from the slideshow entries loaded by
-                        ' ladenXML, in stored order.
-                        For diashowci = 1 To ClassDiashowBild.count
-                            files = New IO.FileInfo(PathSelect & "\" & diashowBild(diashowci).Bilddatei)
-                            x = CInt(thumb(Album(1).thumbSelect).bildNeu(files.FullName))
-                            bild(x).dateigröße = CInt(files.Length)
-                            If bild(x).extension = ".VERK" Then
-                                ' The catalog file is kept in fileKatalog because file is replaced
-                                ' by the link target for display.
-                                bild(x).fileKatalog = bild(x).file
-                                bild(x).art = ClassThumbBild.MyThumbBildart.Verknüpfung
-                                bild(x).verknüpfungLaden()
-                                bild(x).file = bild(x).verknüpfung
+                If Directory.Exists(PathSelect) Then
+                    ' Non-Arbeitsplatz folders take their order from the slideshow file, so no sort
+                    ' menu item stays checked.
+                    If treeOrdnerartSelect <> ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then
+                        diashow.ladenXML(PathSelect)
+                        foto.diashowOrdner = True
+                        formmain.MenuItemSortDatum.Checked = False
+                        formmain.MenuItemSortGröße.Checked = False
+                        formmain.MenuItemSortName.Checked = False
+                    Else
+                        formmain.MenuItemSortName.Checked = (foto.Sortierung = 0)
+                        formmain.MenuItemSortDatum.Checked = (foto.Sortierung = 1)
+                        formmain.MenuItemSortGröße.Checked = (foto.Sortierung = 2)
+                        foto.diashowOrdner = False
+                    End If
+                    If Album(0).thumbCount > 0 Then
+                        For x = 1 To Album(1).thumbCount
+                            If thumb(Album(1).thumbId(x)).verzeichnis = PathSelect Then
+                                thumb(Album(1).thumbId(x)).selected = True
+                                Album(1).thumbSelect = x
                             Else
-                                ' A ".Kopi" file with the same base name marks a copy. For "a.jpg"
-                                ' it looks for "a.Kopi".
-                                If IO.File.Exists(Left(files.FullName, Len(files.FullName) - Len(files.Extension)) & ".Kopi") = True Then
-                                    bild(x).art = ClassThumbBild.MyThumbBildart.Kopie
-                                    bild(x).verknüpfungLaden()
-                                    bild(x).fileKatalog = Left(files.FullName, Len(files.FullName) - Len(files.Extension)) & ".Kopi"
-                                End If
+                                thumb(Album(1).thumbId(x)).selected = False
                             End If
                         Next
-                    Else
-                        ' ############# ermitteln der Bilder des Ordners ############
-                        Dim d As New IO.DirectoryInfo(PathSelect)
-                        Dim fIO() As IO.FileInfo = d.GetFiles
-                        Dim f As IO.FileInfo
-                        ' Sorting comes before bildNeu so the picture indices follow the chosen
-                        ' order.
-                        Array.Sort(fIO, New ClassFileInfoComparer(foto.Sortierung))
-                        For Each f In fIO
-                            ' At least 4 characters means the dot plus three or more letters.
-                            If InStr(filterExt, UCase(f.Extension)) >= 1 And Len(f.Extension) >= 4 Then
-                                x = thumb(Album(1).thumbSelect).bildNeu(f.FullName)
-                                bild(x).dateigröße = CInt(f.Length)
+                    End If
+                    ' The path has no cached collection yet, so a new one is created and filled. A
+                    ' found one is reused as is.
+                    If Album(1).thumbSelect = 0 Then
+                        Album(1).thumbSelect = CInt(Album(1).thumbNeu())
+                        thumb(Album(1).thumbSelect).verzeichnis = PathSelect
+                        thumb(Album(1).thumbSelect).selected = True
+
+                        If Not thumb(Album(1).thumbSelect).ordnerTyp = ClassThumbColl.MyOrdnertyp.Arbeitsplatz Then
+                            Dim files As IO.FileInfo
+                            Dim diashowci As Integer
+                            ' Catalog folders take their pictures from the slideshow entries loaded by
+                            ' ladenXML, in stored order.
+                            For diashowci = 1 To ClassDiashowBild.count
+                                files = New IO.FileInfo(PathSelect & "\" & diashowBild(diashowci).Bilddatei)
+                                x = CInt(thumb(Album(1).thumbSelect).bildNeu(files.FullName))
+                                bild(x).dateigröße = CInt(files.Length)
                                 If bild(x).extension = ".VERK" Then
+                                    ' The catalog file is kept in fileKatalog because file is replaced
+                                    ' by the link target for display.
                                     bild(x).fileKatalog = bild(x).file
                                     bild(x).art = ClassThumbBild.MyThumbBildart.Verknüpfung
                                     bild(x).verknüpfungLaden()
                                     bild(x).file = bild(x).verknüpfung
                                 Else
-                                    If IO.File.Exists(Left(f.FullName, Len(f.FullName) - Len(f.Extension)) & ".Kopi") = True Then
+                                    ' A ".Kopi" file with the same base name marks a copy. For "a.jpg"
+                                    ' it looks for "a.Kopi".
+                                    If IO.File.Exists(Left(files.FullName, Len(files.FullName) - Len(files.Extension)) & ".Kopi") = True Then
                                         bild(x).art = ClassThumbBild.MyThumbBildart.Kopie
                                         bild(x).verknüpfungLaden()
-                                        bild(x).fileKatalog = Left(f.FullName, Len(f.FullName) - Len(f.Extension)) & ".Kopi"
+                                        bild(x).fileKatalog = Left(files.FullName, Len(files.FullName) - Len(files.Extension)) & ".Kopi"
                                     End If
                                 End If
+                            Next
+                        Else
+                            ' ############# ermitteln der Bilder des Ordners ############
+                            Dim d As New IO.DirectoryInfo(PathSelect)
+                            Dim fIO() As IO.FileInfo = d.GetFiles
+                            Dim f As IO.FileInfo
+                            ' Sorting comes before bildNeu so the picture indices follow the chosen
+                            ' order.
+                            Array.Sort(fIO, New ClassFileInfoComparer(foto.Sortierung))
+                            For Each f In fIO
+                                ' At least 4 characters means the dot plus three or more letters.
+                                If InStr(filterExt, UCase(f.Extension)) >= 1 And Len(f.Extension) >= 4 Then
+                                    x = thumb(Album(1).thumbSelect).bildNeu(f.FullName)
+                                    bild(x).dateigröße = CInt(f.Length)
+                                    If bild(x).extension = ".VERK" Then
+                                        bild(x).fileKatalog = bild(x).file
+                                        bild(x).art = ClassThumbBild.MyThumbBildart.Verknüpfung
+                                        bild(x).verknüpfungLaden()
+                                        bild(x).file = bild(x).verknüpfung
+                                    Else
+                                        If IO.File.Exists(Left(f.FullName, Len(f.FullName) - Len(f.Extension)) & ".Kopi") = True Then
+                                            bild(x).art = ClassThumbBild.MyThumbBildart.Kopie
+                                            bild(x).verknüpfungLaden()
+                                            bild(x).fileKatalog = Left(f.FullName, Len(f.FullName) - Len(f.Extension)) & ".Kopi"
+                                        End If
+                                    End If
 
-                            End If
-                        Next
-                        '' ############################## Ende Bild-ermittein
-                    End If
-                End If
-                ' The collection is chosen by Album(0).index, not by Album(1).
-                Dim thumbTMP As ClassThumbColl = thumb(Album(Album(0).index).thumbSelect)
-                ClassThumbColl.SelectedIndex = Album(Album(0).index).thumbSelect
-                thumbTMP.Seite = 1
-                If thumbTMP.bildCount > 0 Then
-
-                    '##### thumbAnzahlDarstellungsbereichHöhe
-
-                    Dim x1 As Integer = anzeige.thumbAbstand
-                    Dim y2 As Integer = anzeige.thumbAbstand
-                    ' Simulates the row wrap to get the page height. With a width of 500,
-                    ' thumbBreite 100 and thumbAbstand 10, a row holds 4. Ten pictures then make 3
-                    ' rows.
-                    For x = 1 To thumbTMP.bildCount
-                        If x1 + (anzeige.thumbBreite) > formmain.PanelSeite.Width Then
-                            x1 = anzeige.thumbAbstand
-                            y2 += anzeige.thumbHöhe + anzeige.thumbAbstand
+                                End If
+                            Next
+                            '' ############################## Ende Bild-ermittein
                         End If
-                        x1 += anzeige.thumbBreite + anzeige.thumbAbstand
+                    End If
+                    ' The collection is chosen by Album(0).index, not by Album(1).
+                    Dim thumbTMP As ClassThumbColl = thumb(Album(Album(0).index).thumbSelect)
+                    ClassThumbColl.SelectedIndex = Album(Album(0).index).thumbSelect
+                    thumbTMP.Seite = 1
+                    If thumbTMP.bildCount > 0 Then
 
-                    Next x
-                    ' Adds the height of the last, unfinished row.
-                    y2 += anzeige.thumbHöhe + anzeige.thumbAbstand
-                    ' After the For loop x is bildCount + 1, and that is the value stored here.
-                    thumbTMP.SeiteBilderanzahl = x
-                    thumbTMP.SeiteAnzahl = CInt(thumbTMP.bildCount / thumbTMP.SeiteBilderanzahl)
-                    thumbTMP.höheAnzeige = y2
+                        '##### thumbAnzahlDarstellungsbereichHöhe
 
-                    ' Keeps the current scroll width and sets only the height so the panel scrolls
-                    ' over all rows.
-                    formmain.PanelSeite.AutoScrollMinSize = New Size(formmain.PanelSeite.AutoScrollMinSize.Width, thumbTMP.höheAnzeige)
+                        Dim x1 As Integer = anzeige.thumbAbstand
+                        Dim y2 As Integer = anzeige.thumbAbstand
+                        ' Simulates the row wrap to get the page height. With a width of 500,
+                        ' thumbBreite 100 and thumbAbstand 10, a row holds 4. Ten pictures then make 3
+                        ' rows.
+                        For x = 1 To thumbTMP.bildCount
+                            If x1 + (anzeige.thumbBreite) > formmain.PanelSeite.Width Then
+                                x1 = anzeige.thumbAbstand
+                                y2 += anzeige.thumbHöhe + anzeige.thumbAbstand
+                            End If
+                            x1 += anzeige.thumbBreite + anzeige.thumbAbstand
 
-                    For x = thumbTMP.bildCount To 1 Step -1
-                        bild(thumbTMP.bildId(x)).anzuzeigen = True
-                    Next
+                        Next x
+                        ' Adds the height of the last, unfinished row.
+                        y2 += anzeige.thumbHöhe + anzeige.thumbAbstand
+                        ' After the For loop x is bildCount + 1, and that is the value stored here.
+                        thumbTMP.SeiteBilderanzahl = x
+                        thumbTMP.SeiteAnzahl = CInt(thumbTMP.bildCount / thumbTMP.SeiteBilderanzahl)
+                        thumbTMP.höheAnzeige = y2
+
+                        ' Keeps the current scroll width and sets only the height so the panel scrolls
+                        ' over all rows.
+                        formmain.PanelSeite.AutoScrollMinSize = New Size(formmain.PanelSeite.AutoScrollMinSize.Width, thumbTMP.höheAnzeige)
+
+                        For x = thumbTMP.bildCount To 1 Step -1
+                            bild(thumbTMP.bildId(x)).anzuzeigen = True
+                        Next
 
 
+                    End If
+                    thumbTMP = Nothing
                 End If
-                thumbTMP = Nothing
-            End If
-
-
-            Try
 
             Catch ex As Exception
                 MSG("Dateianzeigefehler", "Hinweis!" & vbNewLine & ex.Message, "ok")

@@ -102,7 +102,9 @@ Public Class ClassUndo
                         ' step, as after the ring has wrapped.
                         If UndoPos = 0 And feld4(50) > "" Then UndoPos = 50
 
-                        If UndoPos = 0 Then
+                        ' Nothing is left to undo at slot 0, which is never filled, or at a slot
+                        ' already undone after the ring has wrapped.
+                        If feld4(UndoPos) = "" Then
                             formmain.MenuItemUndo.Enabled = False
                             formmain.ToolBarButtonZurück.Enabled = False
                         End If

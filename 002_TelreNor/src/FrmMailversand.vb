@@ -29,16 +29,19 @@ Public Class FrmMailversand
                     Dim aktname As String
                     Dim i As Integer
                     Dim Format As Leadtools.RasterImageFormat
+                    Dim kopie(anhang.GetUpperBound(0)) As String
                     Cursor.Current = Cursors.WaitCursor
                     ProgressBar1.Visible = True
                     ' The bar is advanced before each load, so it reaches its maximum with the
                     ' last attachment.
                     ProgressBar1.Maximum = anhang.Length
+                    ' A new try after a failed one starts the bar again.
+                    ProgressBar1.Value = 0
                     For i = 0 To anhang.GetUpperBound(0)
                         ProgressBar1.Value += 1
                         Bild = mC.Load(anhang(i))
                         Format = Bild.OriginalFormat
-                        If FaktorBild < 100 Then
+                        If FaktorBild < 1 Then
                             lead.größeNeu(Bild, CInt(Bild.Width * FaktorBild), CInt(Bild.Height * FaktorBild))
                         End If
                         ' The trackbar minimum is 2, so at 2 or 3 the codec keeps its default JPEG
@@ -48,21 +51,21 @@ Public Class FrmMailversand
                         End If
                         aktname = IO.Path.GetFileName(anhang(i))
                         aktname = sf.PfadTemp & "\" & aktname
-                        ' The path is overwritten in place so that the mail carries the resized
-                        ' copies and the delete loop below removes only those copies, never the
-                        ' source files.
-                        anhang(i) = aktname
+                        ' The mail carries the resized copies, and the delete loop below removes
+                        ' only those copies, never the source files. anhang keeps the source
+                        ' files, so a new try after a failed one starts from them again.
+                        kopie(i) = aktname
                         ' The original format and bit depth are kept, so the quality factor only
                         ' affects JPEG output.
                         mC.Save(Bild, aktname, Format, Bild.BitsPerPixel)
                     Next
                     'Mail versenden
-                    ClassSFTool.MailSenden(TextBoxVon.Text, TextBoxMailadresse.Text, TextBoxBetreff.Text, TextBoxText.Text, anhang, TextBoxServer.Text, TextBoxBenutzer.Text, TextBoxPasswort.Text)
+                    ClassSFTool.MailSenden(TextBoxVon.Text, TextBoxMailadresse.Text, TextBoxBetreff.Text, TextBoxText.Text, kopie, TextBoxServer.Text, TextBoxBenutzer.Text, TextBoxPasswort.Text)
 
                     System.Windows.Forms.Cursor.Current = Cursors.Default
                     'Temporäre bildatein löschen
-                    For i = 0 To anhang.GetUpperBound(0)
-                        IO.File.Delete(anhang(i))
+                    For i = 0 To kopie.GetUpperBound(0)
+                        IO.File.Delete(kopie(i))
                     Next
 
                     ' The dialog closes only after sending and deleting succeed; on an exception

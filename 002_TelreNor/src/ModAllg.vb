@@ -29,6 +29,7 @@ Module ModAllg
         End With
         fensterMsg.ShowDialog()
         MSG = fensterMsg.TextBoxEingabe.Text
+        fensterMsg.Dispose()
     End Function
 
     Sub ende()

@@ -44,7 +44,8 @@ Module ModDaten
             WriteLine(1, foto.verhältnisFoto)
             WriteLine(1, foto.mailAdresse)
             WriteLine(1, foto.mailBenutzer)
-            WriteLine(1, foto.mailPasswort)
+            ' The password is stored protected for the current user (DPAPI), not in clear text.
+            WriteLine(1, Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(foto.mailPasswort), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)))
             WriteLine(1, foto.mailServer)
             WriteLine(1, foto.mailVon)
             WriteLine(1, foto.mailKompression)
@@ -184,6 +185,11 @@ Module ModDaten
                 Input(1, foto.mailAdresse)
                 Input(1, foto.mailBenutzer)
                 Input(1, foto.mailPasswort)
+                ' A file of an earlier version holds the password in clear text, which stays as read.
+                Try
+                    foto.mailPasswort = System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(foto.mailPasswort), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+                Catch
+                End Try
                 Input(1, foto.mailServer)
                 Input(1, foto.mailVon)
                 Input(1, foto.mailKompression)
@@ -362,7 +368,7 @@ Module ModDaten
         oldfile = System.IO.Path.GetFileNameWithoutExtension(oldfilename) + ".bak"
         backupfile = System.IO.Path.Combine(backupdir, oldfile)
 
-        If (System.IO.File.Exists(oldfile) = False) Then
+        If (System.IO.File.Exists(backupfile) = False) Then
 
             Try
                 System.IO.File.Copy(oldfilename, backupfile, True)
