@@ -813,7 +813,8 @@ Public Class ClassSFTool
 
     ''' <summary>
     ''' Hands a mailto link to the shell; subject and body are percent-encoded so that characters
-    ''' such as &amp;, # or line breaks stay in them. Any failure to start the mail client is swallowed.
+    ''' such as &amp;, # or line breaks stay in them. Any failure to start the mail client is
+    ''' swallowed.
     ''' </summary>
     Public Shared Sub MailSendenEasy(ByVal nach As String, ByVal Betreff As String, ByVal Text As String)
         Try
