@@ -45,7 +45,7 @@ Module ModDaten
             WriteLine(1, foto.mailAdresse)
             WriteLine(1, foto.mailBenutzer)
             ' The password is stored protected for the current user (DPAPI), not in clear text.
-            WriteLine(1, Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(foto.mailPasswort), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)))
+            WriteLine(1, Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(foto.mailPasswort), Nothing, DataProtectionScope.CurrentUser)))
             WriteLine(1, foto.mailServer)
             WriteLine(1, foto.mailVon)
             WriteLine(1, foto.mailKompression)
@@ -187,7 +187,7 @@ Module ModDaten
                 Input(1, foto.mailPasswort)
                 ' A file of an earlier version holds the password in clear text, which stays as read.
                 Try
-                    foto.mailPasswort = System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(foto.mailPasswort), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+                    foto.mailPasswort = System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(foto.mailPasswort), Nothing, DataProtectionScope.CurrentUser))
                 Catch
                 End Try
                 Input(1, foto.mailServer)
