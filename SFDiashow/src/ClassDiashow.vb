@@ -646,8 +646,6 @@ Public Class ClassDiashow
         Dim fileXML As XmlTextReader
         Try
 
-            Pfad = Pfad
-
             ' When the file is missing, clear is not called, and settings and list keep whatever
             ' they held.
             If System.IO.File.Exists(Pfad & "\SFDiashow.xml") = True Then
@@ -898,7 +896,7 @@ Public Class ClassDiashow
         FußzeileFontname = "Times New Roman"
         Hintergrundfarbe = Color.Black
         KopfzeileFarbe = Color.Snow
-        KopfzeileFontgröße = "16"
+        KopfzeileFontgröße = 16
         KopfzeileFontname = "Times New Roman"
         LichtpunktAktiv = False
         LichtpunktGröße = 6
@@ -933,7 +931,7 @@ Public Class ClassDiashow
         Dim dir As New System.IO.DirectoryInfo(Pfad)
         Dim datei As IO.FileInfo
         Dim fileList As IO.FileInfo() = dir.GetFiles
-        Dim einfügen As Boolean
+        Dim vorhanden As Boolean
 
         ' korrektur einfügen im Falle alle Daten falsch eingelesen werden sind.
         For Each datei In fileList
@@ -943,14 +941,14 @@ Public Class ClassDiashow
             ' length test.
             If InStr(".JPG", UCase(datei.Extension)) >= 1 And Len(datei.Extension) >= 4 Then
                 ' True here means the file is already listed.
-                einfügen = False
+                vorhanden = False
                 For t As Integer = 1 To ClassDiashowBild.count
                     If diashowBild(t).Bilddatei = datei.Name Then
-                        einfügen = True
+                        vorhanden = True
                         Exit For
                     End If
                 Next
-                If einfügen = False Then
+                If vorhanden = False Then
                     ' Unlisted files are appended in the order GetFiles returns them, which the
                     ' framework does not promise to be sorted. Each one is logged.
                     diashowBild(0).add(datei.Name)
@@ -1296,11 +1294,11 @@ Public Class ClassDiashow
 
                 gr_schreiben = Graphics.FromImage(pic_schreiben)
 
-                Dim black_pen As New SolidBrush(Hintergrundfarbe)
+                Dim hintergrundBrush As New SolidBrush(Hintergrundfarbe)
 
                 ' The frame is filled with Hintergrundfarbe, so any part of GrößePic outside rec
                 ' shows the background colour.
-                gr_schreiben.FillRectangle(black_pen, 0, 0, GrößePic.Width, GrößePic.Height)
+                gr_schreiben.FillRectangle(hintergrundBrush, 0, 0, GrößePic.Width, GrößePic.Height)
 
                 gr_schreiben.DrawImage(imagebild, rec)
 
@@ -1308,8 +1306,8 @@ Public Class ClassDiashow
                 ' The text box is inset 20 pixels from each edge of rec. Example: rec at (100,0)
                 ' sized 800×600 gives a box at (120,20) sized 760×560. A rec narrower or lower
                 ' than 40 gives a box with no positive size.
-                Dim rectangleftosieben As Drawing.RectangleF
-                With rectangleftosieben
+                Dim recT As Drawing.RectangleF
+                With recT
                     .X = rec.X + 20
                     .Y = rec.Y + 20
                     .Width = rec.Width - 40
@@ -1354,12 +1352,12 @@ Public Class ClassDiashow
                     ' and these three translations sum to zero. The footer block relies on that,
                     ' so changing one offset without the others shifts every later string.
                     gr_schreiben.TranslateTransform(1, -1)
-                    gr_schreiben.DrawString(.KopfzeileText, kopfzeilefont, schattenkopfzeilefont, rectangleftosieben, kopfzeileformat)
+                    gr_schreiben.DrawString(.KopfzeileText, kopfzeilefont, schattenkopfzeilefont, recT, kopfzeileformat)
                     gr_schreiben.TranslateTransform(1, -1)
-                    gr_schreiben.DrawString(.KopfzeileText, kopfzeilefont, schattenkopfzeilefont, rectangleftosieben, kopfzeileformat)
+                    gr_schreiben.DrawString(.KopfzeileText, kopfzeilefont, schattenkopfzeilefont, recT, kopfzeileformat)
 
                     gr_schreiben.TranslateTransform(-2, 2)
-                    gr_schreiben.DrawString(.KopfzeileText, kopfzeilefont, kopfzeilesolidbrushfont, rectangleftosieben, kopfzeileformat)
+                    gr_schreiben.DrawString(.KopfzeileText, kopfzeilefont, kopfzeilesolidbrushfont, recT, kopfzeileformat)
                 End If
 
                 If .FußzeileText > "" Then
@@ -1391,12 +1389,12 @@ Public Class ClassDiashow
                     fußzeileformat.LineAlignment = StringAlignment.Far 'der Text wird unten angeschrieben
 
                     gr_schreiben.TranslateTransform(1, -1)
-                    gr_schreiben.DrawString(.FußzeileText, fußzeilefont, schattenfußzeilefont, rectangleftosieben, fußzeileformat)
+                    gr_schreiben.DrawString(.FußzeileText, fußzeilefont, schattenfußzeilefont, recT, fußzeileformat)
                     gr_schreiben.TranslateTransform(1, -1)
-                    gr_schreiben.DrawString(.FußzeileText, fußzeilefont, schattenfußzeilefont, rectangleftosieben, fußzeileformat)
+                    gr_schreiben.DrawString(.FußzeileText, fußzeilefont, schattenfußzeilefont, recT, fußzeileformat)
 
                     gr_schreiben.TranslateTransform(-2, 2)
-                    gr_schreiben.DrawString(.FußzeileText, fußzeilefont, fußzeilesolidbrushfont, rectangleftosieben, fußzeileformat)
+                    gr_schreiben.DrawString(.FußzeileText, fußzeilefont, fußzeilesolidbrushfont, recT, fußzeileformat)
                 End If
 
 

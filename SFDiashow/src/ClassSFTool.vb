@@ -561,7 +561,6 @@ Public Class ClassSFTool
     ''' </summary>
     Public Function MSG(ByVal titel As String, ByVal frage As String, ByVal art As MyMessageBox) As String
         Dim frmMeldung As New FrmMsg()
-        Dim frmMeldung1 As FrmMsg = frmMeldung
 
         frmMeldung.TextTitel.Text = titel
         frmMeldung.TextBox1.Text = frage
@@ -582,7 +581,7 @@ Public Class ClassSFTool
             frmMeldung.ButtonOk.Visible = True
             frmMeldung.TextBoxEingabe.Visible = False
         End If
-        frmMeldung1.ShowDialog()
+        frmMeldung.ShowDialog()
         MSG = frmMeldung.TextBoxEingabe.Text
         frmMeldung.Dispose()
     End Function
@@ -687,7 +686,6 @@ Public Class ClassSFTool
     ''' </summary>
     Public Function FarbeHeller(ByVal farbe As Color, ByVal stärke As Integer) As Color
         Dim r, g, b As Integer
-        Dim f As Color
         r = farbe.R + stärke
         If r > 255 Then
             r = 255
@@ -703,8 +701,7 @@ Public Class ClassSFTool
             b = 255
         End If
         If b < 0 Then b = 0
-        f = Color.FromArgb(r, g, b)
-        Return f
+        Return Color.FromArgb(r, g, b)
     End Function
 
     ''' <summary>

@@ -402,10 +402,8 @@ Public Class ClassDiashow
             If ClassDiashowBild.count > 0 Then
                 For Wert = 1 To ClassDiashowBild.count
                     writer.WriteStartElement("Bild")
-                    Dim bilddatei As String
                     If export = True Then
-                        bilddatei = exportName(diashowBild(wert).Bilddatei)
-                        writer.WriteElementString("Bilddatei", bilddatei)
+                        writer.WriteElementString("Bilddatei", exportName(diashowBild(wert).Bilddatei))
                     Else
                         writer.WriteElementString("Bilddatei", diashowBild(wert).Bilddatei)
                     End If
@@ -459,7 +457,7 @@ Public Class ClassDiashow
                 reader = New XmlTextReader(pfadNeu & "\SFDiashow.xml")
                 ' With no resolver, the file cannot pull in external entities or DTDs.
                 reader.XmlResolver = Nothing
-                Dim liste As String
+                Dim elementName As String
                 Dim strTemp As String
                 Do While reader.Read
                     Select Case reader.NodeType
@@ -478,72 +476,72 @@ Public Class ClassDiashow
                                             ' Names are compared in lower case, so the element
                                             ' names in the file are matched without regard to
                                             ' case.
-                                            liste = LCase(reader.Name)
-                                            If liste = "anzeigedauer" Then
+                                            elementName = LCase(reader.Name)
+                                            If elementName = "anzeigedauer" Then
                                                 ' CInt or CBool on text that will not convert
                                                 ' throws. That ends the whole load in the Catch,
                                                 ' keeping the values read so far plus the defaults
                                                 ' for the rest.
                                                 Me.Anzeigedauer = CInt(reader.ReadString)
-                                            ElseIf liste = "endlos" Then
+                                            ElseIf elementName = "endlos" Then
                                                 Me.Endlos = CBool(reader.ReadString)
-                                            ElseIf liste = "kopfzeilefarbe" Then
+                                            ElseIf elementName = "kopfzeilefarbe" Then
                                                 Me.KopfzeileFarbe = Color.FromArgb(CInt(reader.ReadString))
-                                            ElseIf liste = "kopfzeilegröße" Then
+                                            ElseIf elementName = "kopfzeilegröße" Then
                                                 Me.KopfzeileFontgröße = CInt(reader.ReadString)
-                                            ElseIf liste = "kopfzeilefontname" Then
+                                            ElseIf elementName = "kopfzeilefontname" Then
                                                 Me.KopfzeileFontname = reader.ReadString
-                                            ElseIf liste = "kopfzeilefontbold" Then
+                                            ElseIf elementName = "kopfzeilefontbold" Then
                                                 Me.KopfzeileFontBold = CBool(reader.ReadString)
-                                            ElseIf liste = "kopfzeilefontkursiv" Then
+                                            ElseIf elementName = "kopfzeilefontkursiv" Then
                                                 Me.KopfzeileFontKursiv = CBool(reader.ReadString)
-                                            ElseIf liste = "kopfzeilefontunderline" Then
+                                            ElseIf elementName = "kopfzeilefontunderline" Then
                                                 Me.KopfzeileFontUnderline = CBool(reader.ReadString)
-                                            ElseIf liste = "kopfzeilefontstrike" Then
+                                            ElseIf elementName = "kopfzeilefontstrike" Then
                                                 Me.KopfzeileFontStrike = CBool(reader.ReadString)
-                                            ElseIf liste = "fußzeilefarbe" Then
+                                            ElseIf elementName = "fußzeilefarbe" Then
                                                 Me.FußzeileFarbe = Color.FromArgb(CInt(reader.ReadString))
-                                            ElseIf liste = "fußzeilegröße" Then
+                                            ElseIf elementName = "fußzeilegröße" Then
                                                 Me.FußzeileFontgröße = CInt(reader.ReadString)
-                                            ElseIf liste = "fußzeilefontname" Then
+                                            ElseIf elementName = "fußzeilefontname" Then
                                                 Me.FußzeileFontname = reader.ReadString
-                                            ElseIf liste = "fußzeilefontbold" Then
+                                            ElseIf elementName = "fußzeilefontbold" Then
                                                 Me.FußzeileFontBold = CBool(reader.ReadString)
-                                            ElseIf liste = "fußzeilefontkursiv" Then
+                                            ElseIf elementName = "fußzeilefontkursiv" Then
                                                 Me.FußzeileFontKursiv = CBool(reader.ReadString)
-                                            ElseIf liste = "fußzeilefontunderline" Then
+                                            ElseIf elementName = "fußzeilefontunderline" Then
                                                 Me.FußzeileFontUnderline = CBool(reader.ReadString)
-                                            ElseIf liste = "fußzeilefontstrike" Then
+                                            ElseIf elementName = "fußzeilefontstrike" Then
                                                 Me.FußzeileFontStrike = CBool(reader.ReadString)
-                                            ElseIf liste = "menüfarbe" Then
+                                            ElseIf elementName = "menüfarbe" Then
                                                 Me.Menüfarbe = Color.FromArgb(CInt(reader.ReadString))
-                                            ElseIf liste = "menügröße" Then
+                                            ElseIf elementName = "menügröße" Then
                                                 Me.MenüFontgröße = CInt(reader.ReadString)
-                                            ElseIf liste = "menüfontname" Then
+                                            ElseIf elementName = "menüfontname" Then
                                                 Me.MenüFontname = reader.ReadString
-                                            ElseIf liste = "menüfontbold" Then
+                                            ElseIf elementName = "menüfontbold" Then
                                                 Me.MenüFontBold = CBool(reader.ReadString)
-                                            ElseIf liste = "menüfontkursiv" Then
+                                            ElseIf elementName = "menüfontkursiv" Then
                                                 Me.MenüFontKursiv = CBool(reader.ReadString)
-                                            ElseIf liste = "menüfontunderline" Then
+                                            ElseIf elementName = "menüfontunderline" Then
                                                 Me.MenüFontUnderline = CBool(reader.ReadString)
-                                            ElseIf liste = "menüfontstrike" Then
+                                            ElseIf elementName = "menüfontstrike" Then
                                                 Me.MenüFontStrike = CBool(reader.ReadString)
-                                            ElseIf liste = "hintergrundfarbe" Then
+                                            ElseIf elementName = "hintergrundfarbe" Then
                                                 Me.Hintergrundfarbe = Color.FromArgb(CInt(reader.ReadString))
-                                            ElseIf liste = "lichtpunktaktiv" Then
+                                            ElseIf elementName = "lichtpunktaktiv" Then
                                                 Me.LichtpunktAktiv = CBool(reader.ReadString)
-                                            ElseIf liste = "lichtpunktgröße" Then
+                                            ElseIf elementName = "lichtpunktgröße" Then
                                                 Me.LichtpunktGröße = CInt(reader.ReadString)
-                                            ElseIf liste = "soundhintergrund" Then
+                                            ElseIf elementName = "soundhintergrund" Then
                                                 Me.Sounddatei = reader.ReadString
-                                            ElseIf liste = "soundhintergrundlautstärke" Then
+                                            ElseIf elementName = "soundhintergrundlautstärke" Then
                                                 Me.SoundLautstärke = CInt(reader.ReadString)
-                                            ElseIf liste = "sounddateiübergang" Then
+                                            ElseIf elementName = "sounddateiübergang" Then
                                                 Me.SounddateiÜbergang = reader.ReadString
-                                            ElseIf liste = "überblendeffekt" Then
+                                            ElseIf elementName = "überblendeffekt" Then
                                                 Me.Überblendeffekt = CInt(reader.ReadString)
-                                            ElseIf liste = "überblendschritte" Then
+                                            ElseIf elementName = "überblendschritte" Then
                                                 Me.DiashowGeschwindigkeit = CInt(reader.ReadString)
                                             End If
                                     End Select
@@ -555,59 +553,59 @@ Public Class ClassDiashow
                                         Case XmlNodeType.EndElement
                                             Exit Do
                                         Case XmlNodeType.Element
-                                            liste = LCase(reader.Name)
-                                            If liste = "bild" Then
+                                            elementName = LCase(reader.Name)
+                                            If elementName = "bild" Then
                                                 Do While True
                                                     reader.Read()
                                                     Select Case reader.NodeType
                                                         Case XmlNodeType.EndElement
                                                             Exit Do
                                                         Case XmlNodeType.Element
-                                                            liste = LCase(reader.Name)
-                                                            If liste = "bilddatei" Then
+                                                            elementName = LCase(reader.Name)
+                                                            If elementName = "bilddatei" Then
                                                                 ' Adding the file name opens a new entry. The
                                                                 ' elements after it are assigned to
                                                                 ' ClassDiashowBild.index, so Bilddatei must come
                                                                 ' first in each Bild element, which is the order
                                                                 ' speichernXML writes.
                                                                 diashowBild(0).add(reader.ReadString)
-                                                            ElseIf liste = "anzeigedauer" Then
+                                                            ElseIf elementName = "anzeigedauer" Then
                                                                 diashowBild(ClassDiashowBild.index).Anzeigedauer = CInt(reader.ReadString)
-                                                            ElseIf liste = "fußzeiletext" Then
+                                                            ElseIf elementName = "fußzeiletext" Then
                                                                 diashowBild(ClassDiashowBild.index).FußzeileText = reader.ReadString
-                                                            ElseIf liste = "kopfzeiletext" Then
+                                                            ElseIf elementName = "kopfzeiletext" Then
                                                                 diashowBild(ClassDiashowBild.index).KopfzeileText = reader.ReadString
-                                                            ElseIf liste = "lichtpunktaktiv" Then
+                                                            ElseIf elementName = "lichtpunktaktiv" Then
                                                                 diashowBild(ClassDiashowBild.index).LichtpunktAktiv = CBool(reader.ReadString)
-                                                            ElseIf liste = "menübildsprung1" Then
+                                                            ElseIf elementName = "menübildsprung1" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüBildSprung1 = reader.ReadString
-                                                            ElseIf liste = "menübildsprung2" Then
+                                                            ElseIf elementName = "menübildsprung2" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüBildSprung2 = reader.ReadString
-                                                            ElseIf liste = "menübildsprung3" Then
+                                                            ElseIf elementName = "menübildsprung3" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüBildSprung3 = reader.ReadString
-                                                            ElseIf liste = "menübildsprung4" Then
+                                                            ElseIf elementName = "menübildsprung4" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüBildSprung4 = reader.ReadString
-                                                            ElseIf liste = "menübildsprung5" Then
+                                                            ElseIf elementName = "menübildsprung5" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüBildSprung5 = reader.ReadString
-                                                            ElseIf liste = "menütext1" Then
+                                                            ElseIf elementName = "menütext1" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüText1 = reader.ReadString
-                                                            ElseIf liste = "menütext2" Then
+                                                            ElseIf elementName = "menütext2" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüText2 = reader.ReadString
-                                                            ElseIf liste = "menütext3" Then
+                                                            ElseIf elementName = "menütext3" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüText3 = reader.ReadString
-                                                            ElseIf liste = "menütext4" Then
+                                                            ElseIf elementName = "menütext4" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüText4 = reader.ReadString
-                                                            ElseIf liste = "menütext5" Then
+                                                            ElseIf elementName = "menütext5" Then
                                                                 diashowBild(ClassDiashowBild.index).MenüText5 = reader.ReadString
-                                                            ElseIf liste = "soundbildlautstärke" Then
+                                                            ElseIf elementName = "soundbildlautstärke" Then
                                                                 diashowBild(ClassDiashowBild.index).SoundBildLautstärke = CInt(reader.ReadString)
-                                                            ElseIf liste = "sounddateihintergrund" Then
+                                                            ElseIf elementName = "sounddateihintergrund" Then
                                                                 diashowBild(ClassDiashowBild.index).SounddateiHintergrund = reader.ReadString
-                                                            ElseIf liste = "soundhintergrundlautstärke" Then
+                                                            ElseIf elementName = "soundhintergrundlautstärke" Then
                                                                 diashowBild(ClassDiashowBild.index).SoundLautstärke = CInt(reader.ReadString)
-                                                            ElseIf liste = "warte" Then
+                                                            ElseIf elementName = "warte" Then
                                                                 diashowBild(ClassDiashowBild.index).Warte = reader.ReadString
-                                                            ElseIf liste = "überblendeffekt" Then
+                                                            ElseIf elementName = "überblendeffekt" Then
                                                                 diashowBild(ClassDiashowBild.index).Überblendefekt = CInt(reader.ReadString)
                                                             End If
                                                     End Select
@@ -647,7 +645,7 @@ Public Class ClassDiashow
         FußzeileFontBold = True
         Hintergrundfarbe = Color.Black
         KopfzeileFarbe = Color.Silver
-        KopfzeileFontgröße = "48"
+        KopfzeileFontgröße = 48
         KopfzeileFontname = "Times New Roman"
         KopfzeileFontKursiv = False
         KopfzeileFontStrike = False
@@ -859,7 +857,7 @@ Public Class ClassDiashow
 
     ''' <summary>
     ''' Returns the 1-based position of the entry whose Bilddatei equals filename, trying the
-    ''' preview name as a second chance.
+    ''' link name (the extension replaced by Verk) as a second chance.
     ''' </summary>
     Public Function getIndex(ByVal filename As String) As Integer
         Dim i As Integer
@@ -926,8 +924,8 @@ Public Class ClassDiashow
         If Not IsNothing(imagebild) Then
             Dim bit As New Bitmap(GrößePic.Width, GrößePic.Height)
             Dim gra As Graphics = Graphics.FromImage(bit)
-            Dim schwarzBrush As New SolidBrush(Hintergrundfarbe)
-            gra.FillRectangle(schwarzBrush, 0, 0, GrößePic.Width, GrößePic.Height)
+            Dim hintergrundBrush As New SolidBrush(Hintergrundfarbe)
+            gra.FillRectangle(hintergrundBrush, 0, 0, GrößePic.Width, GrößePic.Height)
             gra.DrawImage(imagebild, rec)
 
             ' Text is kept 20 pixels inside the picture on each side.
@@ -1121,11 +1119,11 @@ Public Class ClassDiashow
                         ' 10) = 1/24, which gives about 25 blended frames from the old picture to
                         ' the new one.
                         Dim zuwachs As Single = 1 / (34 - (DiashowGeschwindigkeit / 3))
-                        Dim i2 As Single
-                        For i2 = 0 To 1 Step zuwachs
+                        Dim alpha As Single
+                        For alpha = 0 To 1 Step zuwachs
                             ' Matrix33 scales the alpha channel, so the new bitmap is drawn over
-                            ' the old picture with opacity i2.
-                            CMatrix.matrix33 = i2
+                            ' the old picture with opacity alpha.
+                            CMatrix.matrix33 = alpha
                             Dim iattr As Object = New System.Drawing.Imaging.ImageAttributes
                             iattr.setcolormatrix(CMatrix)
                             bildgr.DrawImage(imagealt, recClip)
@@ -1161,7 +1159,6 @@ Public Class ClassDiashow
         ' An empty list gives an empty array, and nothing is moved.
         Dim FI(ClassDiashowBild.count - 1) As IO.FileInfo
         Dim i, j As Integer
-        Dim komp As ClassFileInfoComparer
         For i = 1 To ClassDiashowBild.count
             FI(i - 1) = New IO.FileInfo(diashow.Pfad & "\" & diashowBild(i).Bilddatei)
         Next

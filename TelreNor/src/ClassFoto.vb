@@ -388,7 +388,6 @@ Public Class ClassFoto
 #Region " Allgemein "
     Public Function RecAuswahlLöschen()
         Dim frm As FrmMain
-        Dim rec As New Rectangle
         ' Runs only when a selection or rubber-band rectangle exists. Crop, 1:4 crop, zoom and
         ' red-eye are disabled along with clearing it. Each rectangle is reset to an empty
         ' Rectangle, so IsEmpty is true afterwards.
@@ -406,9 +405,8 @@ Public Class ClassFoto
             frm = Nothing
             recRubber = New Rectangle
             recAuswahl = New Rectangle
-            ' rec is still a fresh empty Rectangle here, so the thumbnail class's selection is
-            ' cleared too.
-            ClassThumbBild.recAuswahl = rec
+            ' The thumbnail class's selection is cleared too.
+            ClassThumbBild.recAuswahl = New Rectangle
             recClip = New Rectangle
         End If
     End Function

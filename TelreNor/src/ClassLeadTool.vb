@@ -123,8 +123,6 @@ Public Class ClassLeadTool
     End Function
 
     Public Function zuschneiden(ByVal image As Leadtools.IRasterImage, ByVal rec As Rectangle)
-        Dim rectangle As New Rectangle
-
         Dim cmd As New Leadtools.ImageProcessing.CropCommand()
         ' rec is in image pixel coordinates, and everything outside it is discarded.
         cmd.Rectangle = rec
@@ -156,43 +154,43 @@ Public Class ClassLeadTool
         ' ReadComment fails for a type that is not in the file. Resuming skips that type and still
         ' tries the rest, so the result holds only the types that are present.
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(32, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Flash))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(35, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.FNumber))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(34, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.ExposureTime))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(0, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Artist))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(2, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.DateTime))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(3, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Description))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(25, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Aperture))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(29, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.SubjectDistance))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(1, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Copyright))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(230, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.WhiteBalance))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(30, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.MeteringMode))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(6, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Model))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(5, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Make))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(162, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.ISOSpeedRatings))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(26, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Brightness))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(235, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.Contrast))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(23, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.DateTimeDigitized))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(22, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.DateTimeOriginal))
         On Error Resume Next
-        readComments.Add(raster.ReadComment(str, 0, CType(165, RasterCommentMetadataType)))
+        readComments.Add(raster.ReadComment(str, 0, RasterCommentMetadataType.FlashEnergy))
 
         str.Close()
     End Function

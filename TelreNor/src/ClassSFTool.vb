@@ -209,7 +209,6 @@ Public Class ClassSFTool
 
     Public Function MSG(ByVal titel As String, ByVal frage As String, ByVal art As MyMessageBox) As String
         Dim frm As New FrmMsg
-        Dim obj As FrmMsg = frm
         frm.TextTitel.Text = titel
         frm.TextBox1.Text = frage
         Select Case art
@@ -230,7 +229,7 @@ Public Class ClassSFTool
                 frm.ButtonOk.Visible = True
                 frm.TextBoxEingabe.Visible = False
         End Select
-        obj.ShowDialog()
+        frm.ShowDialog()
         ' The input text is returned in every mode. In Frage and Ok mode the box is hidden, but
         ' its text is still returned.
         MSG = frm.TextBoxEingabe.Text
