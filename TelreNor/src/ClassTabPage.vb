@@ -83,7 +83,6 @@ Public Class ClassTabPage
         Drawformat.LineAlignment = StringAlignment.Center
         Drawformat.Alignment = StringAlignment.Center
 
-        Dim a1 = Me.text(1)
         ' The text is drawn twice in the shadow colour, offset by 1 and 2 pixels, and then once
         ' more at the original position. Drawing it last keeps the text above its shadow.
         Dim RecSchatten As Rectangle = Rec
@@ -123,7 +122,6 @@ Public Class ClassTabPage
             Drawformat.LineAlignment = StringAlignment.Center
             Drawformat.Alignment = StringAlignment.Center
 
-            Dim a1 = Me.text(1)
             Dim RecSchatten As Rectangle = Rec
             RecSchatten.X = RecSchatten.X + 1
             RecSchatten.Y = RecSchatten.Y + 1

@@ -57,7 +57,7 @@ Public Class ClassThread
             ThreadLadenFertig = False
 
             If ModInit.Pool.BildladenCount > 0 Then
-                Dim s1 As Integer = ModInit.Pool.BildladenSub
+                Dim BildNr As Integer = ModInit.Pool.BildladenSub
 
                 'Bilder löschen
                 If ModInit.sf.GetSpeicherMB < 50 Then
@@ -106,10 +106,10 @@ Public Class ClassThread
 
                 ' Any failure while loading or painting is ignored so the loop keeps running.
                 Try
-                    If Not IsNothing(ModInit.bild(s1)) AndAlso Not ModInit.bild(s1).geladen Then
-                        ModInit.bild(s1).load(ModInit.design.größe(ModInit.anzeige.thumbGröße, 1), ModInit.design.größe(ModInit.anzeige.thumbGröße, 2))
+                    If Not IsNothing(ModInit.bild(BildNr)) AndAlso Not ModInit.bild(BildNr).geladen Then
+                        ModInit.bild(BildNr).load(ModInit.design.größe(ModInit.anzeige.thumbGröße, 1), ModInit.design.größe(ModInit.anzeige.thumbGröße, 2))
                     End If
-                    If Not IsNothing(ModInit.bild(s1)) Then ModInit.bild(s1).paintThread()
+                    If Not IsNothing(ModInit.bild(BildNr)) Then ModInit.bild(BildNr).paintThread()
                     ModInit.formmain.StatusBarPanel1.Text = ""
                 Catch ex As Exception
 

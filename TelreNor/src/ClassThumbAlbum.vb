@@ -113,9 +113,9 @@ Public Class ClassThumbAlbum
     Function thumbNeu()
         Album(id).thumbCount = Album(id).thumbCount + 1
         ReDim Preserve feld1(Album(id).thumbCount + 1)
-        Dim i1 As Integer = thumb(0).neu
-        feld1(thumbCount) = i1
-        Return i1
+        Dim nummer As Integer = thumb(0).neu
+        feld1(thumbCount) = nummer
+        Return nummer
     End Function
 
     ''' <summary>
@@ -181,8 +181,6 @@ Public Class ClassThumbAlbum
 
     Sub thumbSelectChange()
         ClassThumbColl.SelectedIndex = thumbSelect
-
-        Dim a1 = ClassThumbColl.SelectedIndex
     End Sub
 
 End Class

@@ -327,7 +327,7 @@ Public Class ClassThumbBild
             ' throw.
             s1 = Value
 
-            Dim myfile As New Io.FileInfo(s1)
+            Dim myfile As New IO.FileInfo(s1)
             extension = UCase(myfile.Extension)
             Select Case extension
                 Case ".JPG"
@@ -662,7 +662,7 @@ Public Class ClassThumbBild
         ' below the view are therefore still handled.
         SyncLock Me
             If Me.breite >= 0 And (p_y + p_höhe + formmain.PanelSeite.AutoScrollPosition.Y) > 0 Then
-                If p_y < formmain.PanelSeite.Height * 5 - formmain.panelseite.AutoScrollPosition.Y Then
+                If p_y < formmain.PanelSeite.Height * 5 - formmain.PanelSeite.AutoScrollPosition.Y Then
                     Try
                         Me.x = p_x
                         Me.y = p_y
@@ -732,7 +732,7 @@ Public Class ClassThumbBild
                         End If
                     Catch ex As Exception
                         MSG("Bildateifehler", "Beim Anzeigen der Bilddatei" & file & " ist ein Fehler aufgetreten! " & ex.ToString, "ok")
-                        sf.fehlerLog("ClassBild-Paint 001" & Chr(13) & Chr(10) & ex.Message)
+                        sf.fehlerLog("ClassBild-Paint 001" & vbNewLine & ex.Message)
                     End Try
                 End If
             End If
@@ -788,7 +788,7 @@ Public Class ClassThumbBild
                 End If
             Catch ex As Exception
                 MSG("Bildateifehler", "Beim Anzeigen der Bilddatei" & file & " ist ein Fehler aufgetreten! " & ex.ToString, "ok")
-                sf.fehlerLog("ClassBild-PaintThrad 001" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-PaintThrad 001" & vbNewLine & ex.Message)
             End Try
         End SyncLock
     End Function
@@ -801,15 +801,11 @@ Public Class ClassThumbBild
         ' clears it, so that item is never tried again.
         SyncLock Me
             Dim sizeCommand As New SizeCommand
-            Dim com As New RasterCommentMetadata
-            Dim size As Int32
             Dim breitenc As Int32
             Dim höhec As Int32
             Dim fileold As String
             Dim myfile As FileInfo
             Dim codec As New RasterCodecs
-            Dim fileoldlnk As Integer
-            Dim line As String
 
 
             p_breite = p_breite - (design.diaRand * 2)
@@ -911,7 +907,7 @@ Public Class ClassThumbBild
                 Me.fehlerBeimLaden = True
                 ' A link file that cannot be read must not keep file number 1 open.
                 FileClose(1)
-                sf.fehlerLog("ClassBild-Load 004" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-Load 004" & vbNewLine & ex.Message)
             End Try
             Return Me.count
         End SyncLock
@@ -1127,7 +1123,7 @@ Public Class ClassThumbBild
                 End If
             Catch ex As Exception
                 MSG("Bildateifehler", "Beim Anzeigen der Bilddatei" & file & " ist ein Fehler aufgetreten! " & ex.ToString, "ok")
-                sf.fehlerLog("ClassBild-selektiern 001" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-selektiern 001" & vbNewLine & ex.Message)
             End Try
         End If
         ' After deselecting, bild_select moves to the lowest id still selected, or to Nothing. The
@@ -1211,7 +1207,7 @@ Public Class ClassThumbBild
                             End If
                         Catch ex As Exception
                             MSG("Bildateifehler", "Beim Selektieren der Bilddatei" & file & " ist ein Fehler aufgetreten! " & ex.ToString, "ok")
-                            sf.fehlerLog("ClassBild-SelektierenAlle 001" & Chr(13) & Chr(10) & ex.Message)
+                            sf.fehlerLog("ClassBild-SelektierenAlle 001" & vbNewLine & ex.Message)
                         End Try
 
                     End If
@@ -1233,10 +1229,7 @@ Public Class ClassThumbBild
     Public Function Bildoptionen(ByVal einzelbild As Boolean)
 
         '------------Formeinstellungen je nach Art-----------------------------
-        Dim formenIndex As Int32
         Dim datum As String
-        Dim rec As Rectangle
-        Dim boxExif As TextBox
         Dim i As Int32
 
         foto.RecAuswahlLöschen()
@@ -1251,8 +1244,7 @@ Public Class ClassThumbBild
                 ' so tags that were never read add no line.
                 If ExifKamera > "" Then
 
-                    boxExif = .TextBoxExifInfo
-                    boxExif.Text = boxExif.Text & ExifKamera
+                    .TextBoxExifInfo.Text &= ExifKamera
 
                 End If
 
@@ -1261,36 +1253,30 @@ Public Class ClassThumbBild
                 If ExifDatum > "" Then
                     datum = Left(ExifDatum, 10)
                     datum = Right(datum, 2) & "." & Mid(datum, 6, 2) & "." & Mid(datum, 3, 2)
-                    boxExif = .TextBoxExifInfo
-                    boxExif.Text = boxExif.Text & Chr(13) & Chr(10) & "Datum      " & datum
+                    .TextBoxExifInfo.Text &= vbNewLine & "Datum      " & datum
 
                 End If
 
                 ' The last eight characters are the time part hh:mm:ss.
                 If ExifDatum > "" Then
-                    boxExif = .TextBoxExifInfo
-                    boxExif.Text = boxExif.Text & Chr(13) & Chr(10) & "Uhrzeit    " & Right(ExifDatum, 8)
+                    .TextBoxExifInfo.Text &= vbNewLine & "Uhrzeit    " & Right(ExifDatum, 8)
 
                 End If
 
                 If ExifBlende > "" Then
-                    boxExif = .TextBoxExifInfo
-                    boxExif.Text = boxExif.Text & Chr(13) & Chr(10) & "Blende     " & ExifBlende
+                    .TextBoxExifInfo.Text &= vbNewLine & "Blende     " & ExifBlende
                 End If
 
                 If ExifZeit > "" Then
-                    boxExif = .TextBoxExifInfo
-                    boxExif.Text = boxExif.Text & Chr(13) & Chr(10) & "Zeit       " & ExifZeit
+                    .TextBoxExifInfo.Text &= vbNewLine & "Zeit       " & ExifZeit
                 End If
 
                 If ExifEnfernung > "" Then
-                    boxExif = .TextBoxExifInfo
-                    boxExif.Text = boxExif.Text & Chr(13) & Chr(10) & "Entfernung " & ExifEnfernung
+                    .TextBoxExifInfo.Text &= vbNewLine & "Entfernung " & ExifEnfernung
                 End If
 
                 If ExifBlitz > "" Then
-                    boxExif = .TextBoxExifInfo
-                    boxExif.Text = boxExif.Text & Chr(13) & Chr(10) & "Blitz      " & ExifBlitz
+                    .TextBoxExifInfo.Text &= vbNewLine & "Blitz      " & ExifBlitz
                 End If
 
                 .TextBoxExifAutor.Text = ExifAutor
@@ -1533,7 +1519,7 @@ Public Class ClassThumbBild
                 refresh()
             Catch ex As Exception
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
-                sf.fehlerLog("ClassBild-Übernehmen 001" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-Übernehmen 001" & vbNewLine & ex.Message)
             End Try
             If Not IsNothing(filezoom) Then filezoom.Dispose()
 
@@ -1639,7 +1625,7 @@ Public Class ClassThumbBild
                 End If
             Catch ex As Exception
                 MSG("Bildladefehler", "Die Datei " & Me.file & " konnte nicht geladen werden! " & ex.ToString, "ok")
-                sf.fehlerLog("ClassBild-Load 006" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-Load 006" & vbNewLine & ex.Message)
             End Try
         End SyncLock
     End Function
@@ -1731,7 +1717,7 @@ Public Class ClassThumbBild
                 End If
             Catch ex As Exception
                 MSG("Bildspeichernfehler", "Beim speichern der Bilddatei " & Me.file & " ist ein Fehler aufgetreten! " & ex.ToString, "ok")
-                sf.fehlerLog("ClassBild-Save 001" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-Save 001" & vbNewLine & ex.Message)
             End Try
         End SyncLock
     End Sub
@@ -1755,7 +1741,7 @@ Public Class ClassThumbBild
                     End If
                 Catch ex As Exception
                     MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
-                    sf.fehlerLog("ClassBild-Zuschneiden 001" & Chr(13) & Chr(10) & ex.Message)
+                    sf.fehlerLog("ClassBild-Zuschneiden 001" & vbNewLine & ex.Message)
                 End Try
                 If Not IsNothing(image) Then image.Dispose()
             End If
@@ -1779,7 +1765,7 @@ Public Class ClassThumbBild
                     End If
                 Catch ex As Exception
                     MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
-                    sf.fehlerLog("ClassBild-Zuschneiden 001" & Chr(13) & Chr(10) & ex.Message)
+                    sf.fehlerLog("ClassBild-Zuschneiden 001" & vbNewLine & ex.Message)
                 End Try
                 If Not IsNothing(image) Then image.Dispose()
             End If
@@ -1792,8 +1778,8 @@ Public Class ClassThumbBild
         '-------------------------------------------------
         SyncLock Me
             Dim endung As String
-            Dim bildeigenschaft As Int32
-            Dim einmal As Int32
+            Dim gefunden As Int32
+            Dim spalte As Int32
 
 
 
@@ -1803,9 +1789,9 @@ Public Class ClassThumbBild
                     Dim filelead As IRasterImage
 
                     filelead = load()
-                    ' load() returns Nothing, and has told the user, when the file is missing or
-                    ' cannot be read: then nothing changes. The old file is deleted only after the
-                    ' new one is written, below.
+                    ' load() returns Nothing when the file is missing or cannot be read (a read
+                    ' error it shows to the user): then nothing changes. The old file is deleted
+                    ' only after the new one is written, below.
                     If IsNothing(filelead) Then Exit Try
                     Dim alt As String = Me.file
 
@@ -1820,31 +1806,31 @@ Public Class ClassThumbBild
                             Me.bitsPerPixel = 24
                         Case MyBildTyp.BMP
                             endung = "BMP"
-                            ' einmal and bildeigenschaft start at 0, and only one Case runs, so
+                            ' spalte and gefunden start at 0, and only one Case runs, so
                             ' each scan walks its row from the start. The row ends at the first
                             ' value that is not greater than 0.
-                            Do While farbenAnzahl(MyBildTyp.BMP, einmal) > 0
-                                If farbenAnzahl(MyBildTyp.BMP, einmal) = Me.bitsPerPixel Then
-                                    bildeigenschaft = -1
+                            Do While farbenAnzahl(MyBildTyp.BMP, spalte) > 0
+                                If farbenAnzahl(MyBildTyp.BMP, spalte) = Me.bitsPerPixel Then
+                                    gefunden = -1
                                 End If
-                                einmal = einmal + 1
+                                spalte = spalte + 1
                             Loop
-                            If bildeigenschaft = 0 Then
-                                Me.bitsPerPixel = farbenAnzahl(MyBildTyp.BMP, einmal - 1)
+                            If gefunden = 0 Then
+                                Me.bitsPerPixel = farbenAnzahl(MyBildTyp.BMP, spalte - 1)
                             End If
                         Case MyBildTyp.TIF
                             endung = "TIF"
                             Me.bitsPerPixel = 24
                         Case MyBildTyp.GIF
                             endung = "GIF"
-                            Do While farbenAnzahl(MyBildTyp.GIF, einmal) > 0
-                                If farbenAnzahl(MyBildTyp.GIF, einmal) = Me.bitsPerPixel Then
-                                    bildeigenschaft = -1
+                            Do While farbenAnzahl(MyBildTyp.GIF, spalte) > 0
+                                If farbenAnzahl(MyBildTyp.GIF, spalte) = Me.bitsPerPixel Then
+                                    gefunden = -1
                                 End If
-                                einmal = einmal + 1
+                                spalte = spalte + 1
                             Loop
-                            If bildeigenschaft = 0 Then
-                                Me.bitsPerPixel = farbenAnzahl(MyBildTyp.GIF, einmal - 1)
+                            If gefunden = 0 Then
+                                Me.bitsPerPixel = farbenAnzahl(MyBildTyp.GIF, spalte - 1)
                             End If
                         Case MyBildTyp.RAW
                             endung = "RAW"
@@ -1882,7 +1868,7 @@ Public Class ClassThumbBild
                         Catch
                         End Try
                         Try
-                            FileOpen(1, Me.FileKatalog, OpenMode.Output)
+                            FileOpen(1, Me.fileKatalog, OpenMode.Output)
                             WriteLine(1, Me.file)
                             FileClose(1)
                         Catch ex As Exception
@@ -1893,7 +1879,7 @@ Public Class ClassThumbBild
 
                 End If
             Catch ex As Exception
-                sf.fehlerLog("ClassBild-bildtyp" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-bildtyp" & vbNewLine & ex.Message)
             End Try
         End SyncLock
     End Sub
@@ -1929,7 +1915,7 @@ Public Class ClassThumbBild
                 save(image)
                 refresh()
             Catch ex As Exception
-                sf.fehlerLog("ClassBild-drehen 001" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-drehen 001" & vbNewLine & ex.Message)
             End Try
             If Not IsNothing(image) Then image.Dispose()
         End SyncLock
@@ -1953,7 +1939,7 @@ Public Class ClassThumbBild
                 refresh()
             Catch ex As Exception
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
-                sf.fehlerLog("ClassBild-drehen 001" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-drehen 001" & vbNewLine & ex.Message)
             End Try
             If Not IsNothing(filelead) Then filelead.Dispose()
         End SyncLock
@@ -1979,7 +1965,7 @@ Public Class ClassThumbBild
                 refresh()
             Catch ex As Exception
                 MSG("Fehler bei der Bildbearbeitung (Bild/Übernehmen)", Err.Description, "ok")
-                sf.fehlerLog("ClassBild-größeändern 001" & Chr(13) & Chr(10) & ex.Message)
+                sf.fehlerLog("ClassBild-größeändern 001" & vbNewLine & ex.Message)
             End Try
             If Not IsNothing(filelead) Then filelead.Dispose()
         End SyncLock
@@ -2001,12 +1987,10 @@ Public Class ClassThumbBild
     Public Function Histogram() As Integer()
         ' Works on the current preview image, not the full file. It throws if image is Nothing.
         Dim histo As New HistogramCommand
-        Dim histc As Integer()
 
         histo.Channel = HistogramCommandFlags.Master
         histo.Run(Me.image)
-        histc = histo.Histogram
-        Return histc
+        Return histo.Histogram
     End Function
    
     '-------------------------------------Beschriften -----------------------------------------------

@@ -130,7 +130,7 @@ Public Class ClassThumbColl
         Set(ByVal p_wert As Boolean)
             bool1 = p_wert
             ' Only selecting makes this id the shared SelectedIndex.
-            If p_wert Then selectedIndex = id
+            If p_wert Then SelectedIndex = id
         End Set
     End Property
     ''' <summary>
@@ -209,7 +209,6 @@ Public Class ClassThumbColl
     End Function
     Public Sub OptionenAnzeigen()
         Try
-            Dim a = id
             If verzeichnis <> "" Then
                 ModInit.formmain.TextBoxOrdnerGröße.Text = BilderDateiengröße.ToString("f") & " Mb"
                 ModInit.formmain.TextBoxOrdnerAnzahl.Text = bildCount

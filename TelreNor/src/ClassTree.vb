@@ -304,9 +304,9 @@ Public Class ClassTree
                         formmain.MenuItemSortGröße.Checked = False
                         formmain.MenuItemSortName.Checked = False
                     Else
-                        formmain.MenuItemSortName.Checked = (foto.Sortierung = 0)
-                        formmain.MenuItemSortDatum.Checked = (foto.Sortierung = 1)
-                        formmain.MenuItemSortGröße.Checked = (foto.Sortierung = 2)
+                        formmain.MenuItemSortName.Checked = (foto.Sortierung = FileInfoCompareType.Name)
+                        formmain.MenuItemSortDatum.Checked = (foto.Sortierung = FileInfoCompareType.CreateDate)
+                        formmain.MenuItemSortGröße.Checked = (foto.Sortierung = FileInfoCompareType.Size)
                         foto.diashowOrdner = False
                     End If
                     If Album(0).thumbCount > 0 Then

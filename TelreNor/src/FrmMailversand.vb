@@ -24,7 +24,6 @@ Public Class FrmMailversand
                     Dim FaktorBild As Single = CSng(TrackBarBildgröße.Value / 100)
                     Dim kompression As Integer = TrackBarKopression.Value
                     Dim mC As New Leadtools.Codecs.RasterCodecs
-                    Dim SizeC As New Leadtools.ImageProcessing.SizeCommand
                     Dim Bild As Leadtools.IRasterImage
                     Dim aktname As String
                     Dim i As Integer
@@ -94,8 +93,8 @@ Public Class FrmMailversand
         TextBoxVon.Text = foto.mailVon
         ' Value throws if the stored setting is outside the trackbar range, which is 2 to 230 here
         ' and 1 to 100 for the image size.
-        TrackBarKopression.Value = CInt(foto.mailKompression)
-        TrackBarBildgröße.Value = CInt(foto.mailBildgröße)
+        TrackBarKopression.Value = foto.mailKompression
+        TrackBarBildgröße.Value = foto.mailBildgröße
     End Sub
 
     ''' <summary>

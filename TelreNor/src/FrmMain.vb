@@ -1371,8 +1371,7 @@ Partial Public Class FrmMain
         OpenFileDialog1.InitialDirectory = diashow.Pfad
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        Dim name As String = IO.Path.GetFileName(OpenFileDialog1.FileName)
-        TextBoxMenübild.Text = ClassDiashow.exportName(name)
+        TextBoxMenübild.Text = ClassDiashow.exportName(IO.Path.GetFileName(OpenFileDialog1.FileName))
     End Sub
 
 #End Region ' Diashow-Editor

@@ -2,7 +2,7 @@ Module ModDaten
 
     Public Sub parameter_speichern()
 
-        Dim meinung_sxo As Boolean
+        Dim reserveBool As Boolean
         Dim reserveInt As Integer = 0
         Dim reserveStr As String = "reserve"
 
@@ -109,10 +109,10 @@ Module ModDaten
 
             WriteLine(1, sf.MeinungSendenNichtAnzeigen)
 
-            WriteLine(1, meinung_sxo)
-            WriteLine(1, meinung_sxo)
-            WriteLine(1, meinung_sxo)
-            WriteLine(1, meinung_sxo)
+            WriteLine(1, reserveBool)
+            WriteLine(1, reserveBool)
+            WriteLine(1, reserveBool)
+            WriteLine(1, reserveBool)
 
             FileClose(1)
 
@@ -128,7 +128,7 @@ Module ModDaten
     Public Sub parameter_laden()
 
         Dim puffer As String
-        Dim meinung_sxo As Boolean
+        Dim reserveBool As Boolean
         Dim seriennummer As String
         Dim pwort As String
         Dim benutzer As String
@@ -267,13 +267,13 @@ Module ModDaten
                 If foto.druckRahmenStärke < 1 Then foto.druckRahmenStärke = 10
 
                 Input(1, foto.Sortierung)
-                If foto.Sortierung = 0 Then
+                If foto.Sortierung = FileInfoCompareType.Name Then
                     formmain.MenuItemSortName.Checked = True
                 End If
-                If foto.Sortierung = 1 Then
+                If foto.Sortierung = FileInfoCompareType.CreateDate Then
                     formmain.MenuItemSortDatum.Checked = True
                 End If
-                If foto.Sortierung = 2 Then
+                If foto.Sortierung = FileInfoCompareType.Size Then
                     formmain.MenuItemSortGröße.Checked = True
                 End If
 
@@ -294,11 +294,11 @@ Module ModDaten
 
                 Input(1, sf.MeinungSendenNichtAnzeigen)
 
-                Input(1, meinung_sxo)
-                Input(1, meinung_sxo)
-                Input(1, meinung_sxo)
+                Input(1, reserveBool)
+                Input(1, reserveBool)
+                Input(1, reserveBool)
 
-                Input(1, meinung_sxo)
+                Input(1, reserveBool)
 
                 FileClose(1)
 
