@@ -176,7 +176,7 @@ Namespace Tests
             meldungen.Eingaben.Enqueue("4711")
             meldungen.Eingaben.Enqueue("123456")
             formmain.MenuItemFreischalten.PerformClick()
-            Dim felder As String = String.Join(",", {"", "", "4711", "123456", "Erika Muster"}.Select(Function(f) Chr(34) & f & Chr(34)))
+            Dim felder As String = String.Join(",", {"", "", "4711", "123456", "Erika Muster"}.Select(Function(f) ControlChars.Quote & f & ControlChars.Quote))
             Assert.That(IO.File.ReadAllText(IO.Path.Combine(ordner, "sf.ein")), Does.StartWith(felder), "Reihenfolge wie parameter_laden liest")
             Assert.IsFalse(sf.vollversion)
             Assert.IsTrue(sf.trial)

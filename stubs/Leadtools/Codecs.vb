@@ -8,6 +8,7 @@ Imports System.Drawing.Imaging
 Imports System.IO
 Imports TagLib.IFD
 Imports TagLib.IFD.Entries
+Imports TagLib.IFD.Tags
 
 Namespace Leadtools.Codecs
 
@@ -39,7 +40,7 @@ Namespace Leadtools.Codecs
     Public Class RasterCodecs
         Public ReadOnly Property Options As New CodecsOptions
 
-        Private Const TagExif As UShort = &H8769
+        Private Const TagExif As UShort = IFDEntryTag.ExifIFD
 
         ''' <summary>The file's format from its first bytes; Nothing when it is none of these.</summary>
         Private Shared Function Erkennen(kopf As Byte()) As RasterImageFormat?
@@ -121,8 +122,8 @@ Namespace Leadtools.Codecs
             Using strom As New FileStream(fileName, FileMode.Open)
                 Using datei = Öffnen(strom)
                     Dim exif = Verzeichnis(datei, TagExif, True)
-                    exif.SetEntry(0, New LongIFDEntry(&HA002, CUInt(größe.Width)))
-                    exif.SetEntry(0, New LongIFDEntry(&HA003, CUInt(größe.Height)))
+                    exif.SetEntry(0, New LongIFDEntry(ExifEntryTag.PixelXDimension, CUInt(größe.Width)))
+                    exif.SetEntry(0, New LongIFDEntry(ExifEntryTag.PixelYDimension, CUInt(größe.Height)))
                     datei.Save()
                 End Using
             End Using

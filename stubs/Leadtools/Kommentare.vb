@@ -3,6 +3,7 @@
 ' IFD entry it was read as or will be written as, and the collection that readComments fills.
 Imports TagLib.IFD
 Imports TagLib.IFD.Entries
+Imports TagLib.IFD.Tags
 
 Namespace Leadtools
 
@@ -76,32 +77,32 @@ Namespace Leadtools
         ''' <summary>Exif tag number of the kind.</summary>
         Friend Shared Function Tag(typ As RasterCommentMetadataType) As UShort
             Select Case typ
-                Case RasterCommentMetadataType.Artist : Return &H13B
-                Case RasterCommentMetadataType.Copyright : Return &H8298
-                Case RasterCommentMetadataType.DateTime : Return &H132
-                Case RasterCommentMetadataType.Description : Return &H10E
-                Case RasterCommentMetadataType.Make : Return &H10F
-                Case RasterCommentMetadataType.Model : Return &H110
-                Case RasterCommentMetadataType.DateTimeOriginal : Return &H9003
-                Case RasterCommentMetadataType.DateTimeDigitized : Return &H9004
-                Case RasterCommentMetadataType.Aperture : Return &H9202
-                Case RasterCommentMetadataType.Brightness : Return &H9203
-                Case RasterCommentMetadataType.SubjectDistance : Return &H9206
-                Case RasterCommentMetadataType.MeteringMode : Return &H9207
-                Case RasterCommentMetadataType.Flash : Return &H9209
-                Case RasterCommentMetadataType.ExposureTime : Return &H829A
-                Case RasterCommentMetadataType.FNumber : Return &H829D
-                Case RasterCommentMetadataType.ISOSpeedRatings : Return &H8827
-                Case RasterCommentMetadataType.FlashEnergy : Return &HA20B
-                Case RasterCommentMetadataType.WhiteBalance : Return &HA403
-                Case RasterCommentMetadataType.Contrast : Return &HA408
+                Case RasterCommentMetadataType.Artist : Return IFDEntryTag.Artist
+                Case RasterCommentMetadataType.Copyright : Return IFDEntryTag.Copyright
+                Case RasterCommentMetadataType.DateTime : Return IFDEntryTag.DateTime
+                Case RasterCommentMetadataType.Description : Return IFDEntryTag.ImageDescription
+                Case RasterCommentMetadataType.Make : Return IFDEntryTag.Make
+                Case RasterCommentMetadataType.Model : Return IFDEntryTag.Model
+                Case RasterCommentMetadataType.DateTimeOriginal : Return ExifEntryTag.DateTimeOriginal
+                Case RasterCommentMetadataType.DateTimeDigitized : Return ExifEntryTag.DateTimeDigitized
+                Case RasterCommentMetadataType.Aperture : Return ExifEntryTag.ApertureValue
+                Case RasterCommentMetadataType.Brightness : Return ExifEntryTag.BrightnessValue
+                Case RasterCommentMetadataType.SubjectDistance : Return ExifEntryTag.SubjectDistance
+                Case RasterCommentMetadataType.MeteringMode : Return ExifEntryTag.MeteringMode
+                Case RasterCommentMetadataType.Flash : Return ExifEntryTag.Flash
+                Case RasterCommentMetadataType.ExposureTime : Return ExifEntryTag.ExposureTime
+                Case RasterCommentMetadataType.FNumber : Return ExifEntryTag.FNumber
+                Case RasterCommentMetadataType.ISOSpeedRatings : Return ExifEntryTag.ISOSpeedRatings
+                Case RasterCommentMetadataType.FlashEnergy : Return ExifEntryTag.FlashEnergy
+                Case RasterCommentMetadataType.WhiteBalance : Return ExifEntryTag.WhiteBalance
+                Case RasterCommentMetadataType.Contrast : Return ExifEntryTag.Contrast
             End Select
             Throw New ArgumentException("Kommentarart " & CInt(typ))
         End Function
 
         ''' <summary>The tags of the first image directory; all others sit in the Exif sub-directory.</summary>
         Friend Shared Function InHauptverzeichnis(tagnummer As UShort) As Boolean
-            Return tagnummer < &H200 OrElse tagnummer = &H8298
+            Return tagnummer < &H200 OrElse tagnummer = IFDEntryTag.Copyright
         End Function
 
         ''' <summary>The entry to write: the one read, or the text as an ASCII entry.</summary>
