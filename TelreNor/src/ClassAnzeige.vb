@@ -284,8 +284,8 @@ Public Class ClassAnzeige
     'Setzt die Vorschaugröße
     '----------------------------------------------
     Sub zoomset(ByVal größe As Integer)
-        ' Both steps run before any size changes. ThreadLadenAbbruch is only ever set to True in
-        ' this class and never reset.
+        ' Both steps run before any size changes. ThreadLadenAbbruch stays True until the loader
+        ' thread or the next picture put in the pool sets it back.
         thread.ThreadLadenAbbruch = True
         Pool.BildladenClear()
 
